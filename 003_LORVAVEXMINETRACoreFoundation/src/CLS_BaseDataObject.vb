@@ -1,0 +1,78 @@
+Imports LORVAVEX.EVRERA
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Base class for data objects that run parameterised SQL. Each call opens its own connection and
+''' closes it before returning.
+''' </summary>
+Public Class CLS_BaseDataObject
+    Private _mstring_connectionstring As String
+    Public Property ConnectionString As String
+        Get
+            Return _mstring_connectionstring
+        End Get
+        Set(ByVal value As String)
+            _mstring_connectionstring = value
+        End Set
+    End Property
+    Public Sub New()
+        If [GLOBAL].CONFIG IsNot Nothing AndAlso Not String.IsNullOrEmpty([GLOBAL].CONFIG.SystemConnectionString) Then ConnectionString = [GLOBAL].CONFIG.SystemConnectionString.ToString
+    End Sub
+    ''' <summary>
+    ''' Names and values are paired by index. When the two arrays differ in length, no parameter is
+    ''' added and the command runs without any. ParamValues must not be Nothing when ParamNames is
+    ''' given.
+    ''' </summary>
+    Private Sub CreateParameters(ByVal cmd As SqlClient.SqlCommand, ByVal CommandText As String(), ByVal Parameters As Object())
+        If CommandText.Length = Parameters.Length Then
+            For i As Integer = 0 To CommandText.Length - 1
+                cmd.Parameters.AddWithValue(CommandText(i), Parameters(i))
+            Next
+        End If
+    End Sub
+    Public Function ExecuteNonQuery(ByVal CommandText As String, ByVal ParamNames As String(), ByVal ParamValues As Object()) As Integer
+        Dim myconn As New SqlClient.SqlConnection(ConnectionString)
+        myconn.Open()
+        Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
+        ' 120 seconds here and in ExecuteScalar, against 480 in ExecuteDatatable.
+        mycmd.CommandTimeout = 120
+        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+        Dim R As Integer = mycmd.ExecuteNonQuery
+        myconn.Close()
+        If myconn IsNot Nothing Then myconn.Dispose()
+        If mycmd IsNot Nothing Then mycmd.Dispose()
+        Return R
+    End Function
+    Public Function ExecuteScalar(ByVal CommandText As String, ByVal ParamNames As String(), ByVal ParamValues As Object()) As Object
+        Dim myconn As New SqlClient.SqlConnection(ConnectionString)
+        myconn.Open()
+        Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
+        mycmd.CommandTimeout = 120
+        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+        ' Nothing when the query returns no rows. DBNull.Value when the first column of the first
+        ' row is NULL.
+        Dim result As Object = mycmd.ExecuteScalar
+        myconn.Close()
+        If myconn IsNot Nothing Then myconn.Dispose()
+        If mycmd IsNot Nothing Then mycmd.Dispose()
+        Return result
+    End Function
+    ''' <summary>
+    ''' Returns an empty table, never Nothing, when the query yields no rows.
+    ''' </summary>
+    Public Function ExecuteDatatable(ByVal CommandText As String, ByVal ParamNames As String(), ByVal ParamValues As Object()) As DataTable
+        Dim Res As New DataTable
+        Dim myconn As New SqlClient.SqlConnection(ConnectionString)
+        myconn.Open()
+        Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
+        mycmd.CommandTimeout = 480
+        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+        Dim mydap As New SqlClient.SqlDataAdapter(mycmd)
+        mydap.Fill(Res)
+        myconn.Close()
+        If myconn IsNot Nothing Then myconn.Dispose()
+        If mycmd IsNot Nothing Then mycmd.Dispose()
+        If mydap IsNot Nothing Then mydap.Dispose()
+        Return Res
+    End Function
+End Class

@@ -39,7 +39,7 @@ Namespace BusinessLayer
         Throw New ArgumentException(String.Format("La cuenta {0} no es valida.", If(CuentaClabe Is Nothing, "", New String(CuentaClabe))))
       End If
 
-      Dim Celda() As Char = "3714 7371 4737 1473 7".ToCharArray
+      Dim Celda() As Char = "37137137137137137".ToCharArray
       Dim Resultado(17) As Char
 
       Dim Cont As Integer
@@ -57,7 +57,7 @@ Namespace BusinessLayer
         Suma = Suma + Val(Resultado(Cont))
       Next
 
-      Return Suma Mod 10
+      Return (10 - Suma Mod 10) Mod 10
 
     End Function
     ''' <summary>

@@ -1,0 +1,29 @@
+#!/usr/bin/env bash
+# Restores and builds the solution, then runs every test assembly under tests/ with the xunit
+# console runner under Mono (inside Xvfb, for the forms). The last line is "xunit: N passed, N failed";
+# the exit code is not zero after a build error or a failed test.
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+if ! dotnet build MINETRA.sln -nologo -v q -clp:ErrorsOnly; then
+  echo "xunit: 0 passed, 0 failed (build failed)"; exit 1
+fi
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+mkdir -p TestResults
+passed=0; failed=0; rc=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+  xml="TestResults/$(basename "$dll" .dll).xml"
+  rm -f "$xml"
+  xvfb-run -a mono "$runner" "$dll" -noappdomain -xml "$xml" || rc=1
+  if [ -f "$xml" ]; then
+    line=$(grep -o '<assembly [^>]*>' "$xml" | head -n 1)
+    p=$(printf '%s' "$line" | sed -n 's/.* passed="\([0-9]*\)".*/\1/p')
+    f=$(printf '%s' "$line" | sed -n 's/.* failed="\([0-9]*\)".*/\1/p')
+    passed=$((passed + ${p:-0})); failed=$((failed + ${f:-0}))
+  else
+    rc=1
+  fi
+done
+echo "xunit: $passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$rc" -eq 0 ]

@@ -10,7 +10,7 @@ Public Class EntityRulesTests
         Dim company As New CLS_HotelCompanyInfo
         company.CveCia = "ab  "
         Assert.Equal("AB", company.CveCia)
-        Assert.ThrowsAny(Of Exception)(Sub() company.CveCia = "ABCDE")
+        Assert.Throws(Of Exception)(Sub() company.CveCia = "ABCDE")
         Assert.Equal("AB", company.CveCia)
         company.CodPos = "  0123456789xyz "
         Assert.Equal("0123456789", company.CodPos)

@@ -217,7 +217,7 @@ Public Class CLS_Config99
         End Get
         Set(ByVal value As String)
             _DB_NAME_PASS = value
-            If Not String.IsNullOrEmpty(_USERNAME) Then
+            If Not String.IsNullOrEmpty(_USERNAME_PASS) Then
                 _PASS_CONNECTION_STRING = String.Format(PLAINTEXT_CONNECTION_STRING, _SERVER_PASS.Trim(), _USERNAME_PASS.Trim(), _PASSWORD_PASS.Trim(), _DB_NAME_PASS.Trim())
             Else
                 _PASS_CONNECTION_STRING = String.Format(TRUSTED_PLAINTEXT_CONNECTION_STRING, _DB_NAME_PASS.Trim(), _SERVER_PASS.Trim())
@@ -234,7 +234,7 @@ Public Class CLS_Config99
         End Get
         Set(ByVal value As String)
             _DB_NAME_WELRAVIA = value
-            If Not String.IsNullOrEmpty(_USERNAME) Then
+            If Not String.IsNullOrEmpty(_USERNAME_WELRAVIA) Then
                 _WELRAVIA_CONNECTION_STRING = String.Format(PLAINTEXT_CONNECTION_STRING, _SERVER_WELRAVIA.Trim(), _USERNAME_WELRAVIA.Trim(), _PASSWORD_WELRAVIA.Trim(), _DB_NAME_WELRAVIA.Trim())
             Else
                 _WELRAVIA_CONNECTION_STRING = String.Format(TRUSTED_PLAINTEXT_CONNECTION_STRING, _DB_NAME_WELRAVIA.Trim(), _SERVER_WELRAVIA.Trim())
@@ -557,31 +557,31 @@ Public Class CLS_Config99
         xmlSchema.Append("<DBConfig>")
         xmlSchema.Append("<Database/>")
         xmlSchema.Append("</DBConfig>")
-        xmlSchema.Append("<ConexionBD>")
-        xmlSchema.AppendFormat("<ServerName value=""" & EncryptValue(_SERVER_NAME) & """/>", "dic")
-        xmlSchema.AppendFormat("<Username value=""" & EncryptValue(_USERNAME) & """/>", "dic")
-        xmlSchema.AppendFormat("<Password value=""" & EncryptValue(_PASSWORD) & """/>", "dic")
-        xmlSchema.AppendFormat("<ServerNamePass value=""" & EncryptValue(_SERVER_PASS) & """/>", "dic")
-        xmlSchema.AppendFormat("<UsernamePass value=""" & EncryptValue(_USERNAME_PASS) & """/>", "dic")
-        xmlSchema.AppendFormat("<PasswordPass value=""" & EncryptValue(_PASSWORD_PASS) & """/>", "dic")
-        xmlSchema.AppendFormat("<ServerNameWelravia value=""" & EncryptValue(_SERVER_WELRAVIA) & """/>", "dic")
-        xmlSchema.AppendFormat("<UsernameWelravia value=""" & EncryptValue(_USERNAME_WELRAVIA) & """/>", "dic")
-        xmlSchema.AppendFormat("<PasswordWelravia value=""" & EncryptValue(_PASSWORD_WELRAVIA) & """/>", "dic")
-        xmlSchema.AppendFormat("<DBName value=""" & EncryptValue(_DB_NAME) & """/>", "dic")
-        xmlSchema.AppendFormat("<DBNamePass value=""" & EncryptValue(_DB_NAME_PASS) & """/>", "dic")
-        xmlSchema.AppendFormat("<DBNameWelravia value=""" & EncryptValue(_DB_NAME_WELRAVIA) & """/>", "dic")
-        xmlSchema.AppendFormat("<LicenseCode value=""" & EncryptValue(_LICENCIA_KEY) & """/>", "dic")
-        xmlSchema.AppendFormat("<ProjectCode value=""" & EncryptValue(_LICENCIA_PROYECT_KEY) & """/>", "dic")
-        xmlSchema.AppendFormat("<ProjectName value=""" & EncryptValue(_LICENCIA_PROYECT_NAME) & """/>", "dic")
-        xmlSchema.AppendFormat("<LicenseObjectId value=""" & EncryptValue(_LICENCIA_ObjectId) & """/>", "dic")
-        xmlSchema.AppendFormat("<LicenseSerial value=""" & EncryptValue(_LICENCIA_SERIAL) & """/>", "dic")
-        xmlSchema.Append("</ConexionBD>")
+        xmlSchema.Append("<DBSconfig>")
+        xmlSchema.AppendFormat("<servername><Database value=""" & EncryptValue(_SERVER_NAME) & """/></servername>", "dic")
+        xmlSchema.AppendFormat("<username><Database value=""" & EncryptValue(_USERNAME) & """/></username>", "dic")
+        xmlSchema.AppendFormat("<password><Database value=""" & EncryptValue(_PASSWORD) & """/></password>", "dic")
+        xmlSchema.AppendFormat("<servernamepass><Database value=""" & EncryptValue(_SERVER_PASS) & """/></servernamepass>", "dic")
+        xmlSchema.AppendFormat("<usernamepass><Database value=""" & EncryptValue(_USERNAME_PASS) & """/></usernamepass>", "dic")
+        xmlSchema.AppendFormat("<passwordpass><Database value=""" & EncryptValue(_PASSWORD_PASS) & """/></passwordpass>", "dic")
+        xmlSchema.AppendFormat("<servernamwelravia><Database value=""" & EncryptValue(_SERVER_WELRAVIA) & """/></servernamwelravia>", "dic")
+        xmlSchema.AppendFormat("<usernamwelravia><Database value=""" & EncryptValue(_USERNAME_WELRAVIA) & """/></usernamwelravia>", "dic")
+        xmlSchema.AppendFormat("<passwordstuder><Database value=""" & EncryptValue(_PASSWORD_WELRAVIA) & """/></passwordstuder>", "dic")
+        xmlSchema.AppendFormat("<dbname><Database value=""" & EncryptValue(_DB_NAME) & """/></dbname>", "dic")
+        xmlSchema.AppendFormat("<dbnamepass><Database value=""" & EncryptValue(_DB_NAME_PASS) & """/></dbnamepass>", "dic")
+        xmlSchema.AppendFormat("<dbnamwelravia><Database value=""" & EncryptValue(_DB_NAME_WELRAVIA) & """/></dbnamwelravia>", "dic")
+        xmlSchema.AppendFormat("<licensecode><Database value=""" & EncryptValue(_LICENCIA_KEY) & """/></licensecode>", "dic")
+        xmlSchema.AppendFormat("<projectcode><Database value=""" & EncryptValue(_LICENCIA_PROYECT_KEY) & """/></projectcode>", "dic")
+        xmlSchema.AppendFormat("<projectname><Database value=""" & EncryptValue(_LICENCIA_PROYECT_NAME) & """/></projectname>", "dic")
+        xmlSchema.AppendFormat("<licenseobjecid><Database value=""" & EncryptValue(_LICENCIA_ObjectId) & """/></licenseobjecid>", "dic")
+        xmlSchema.AppendFormat("<licenseserial><Database value=""" & EncryptValue(_LICENCIA_SERIAL) & """/></licenseserial>", "dic")
+        xmlSchema.Append("</DBSconfig>")
 
         xmlSchema.Append("<LicenseManagement>")
-        xmlSchema.AppendFormat("<ServerName value=""" & EncryptValue(_LICENSE_SERVER) & """/>", "dic")
-        xmlSchema.AppendFormat("<Username value=""" & EncryptValue(_LICENSE_USERNAME) & """/>", "dic")
-        xmlSchema.AppendFormat("<Password value=""" & EncryptValue(_LICENSE_PASSWORD) & """/>", "dic")
-        xmlSchema.AppendFormat("<Database value=""" & EncryptValue(_DB_LICENCIAS) & """/>", "dic")
+        xmlSchema.AppendFormat("<servername><Database value=""" & EncryptValue(_LICENSE_SERVER) & """/></servername>", "dic")
+        xmlSchema.AppendFormat("<username><Database value=""" & EncryptValue(_LICENSE_USERNAME) & """/></username>", "dic")
+        xmlSchema.AppendFormat("<password><Database value=""" & EncryptValue(_LICENSE_PASSWORD) & """/></password>", "dic")
+        xmlSchema.AppendFormat("<database><Database value=""" & EncryptValue(_DB_LICENCIAS) & """/></database>", "dic")
         xmlSchema.Append("</LicenseManagement>")
         xmlSchema.Append("</Configuration>")
 
@@ -590,11 +590,11 @@ Public Class CLS_Config99
     End Sub
 
     ''' <summary>
-    ''' Looks up parentNode/keyName/Database. A missing node yields defaultValue. A node without a
+    ''' Looks up Configuration/parentNode/keyName/Database. A missing node yields defaultValue. A node without a
     ''' value attribute throws NullReferenceException.
     ''' </summary>
     Private Function ReadValue(parentNode As String, keyName As String, defaultValue As String) As String
-        Dim node As Xml.XmlNode = _xd.SelectSingleNode(parentNode & "/" & keyName & "/Database")
+        Dim node As Xml.XmlNode = _xd.SelectSingleNode("Configuration/" & parentNode & "/" & keyName & "/Database")
         Dim val As String
         If Not node Is Nothing Then
             val = node.Attributes("value").InnerText
@@ -608,7 +608,7 @@ Public Class CLS_Config99
     ''' A missing node is skipped silently. No element is created, so the value is not stored.
     ''' </summary>
     Private Sub WriteValue(parentNode As String, keyName As String, value As String)
-        Dim node As Xml.XmlNode = _xd.SelectSingleNode(parentNode & "/" & keyName & "/Database")
+        Dim node As Xml.XmlNode = _xd.SelectSingleNode("Configuration/" & parentNode & "/" & keyName & "/Database")
         If Not node Is Nothing Then
             node.Attributes("value").InnerText = value
         End If

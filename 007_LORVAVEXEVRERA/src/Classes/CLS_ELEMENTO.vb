@@ -1,0 +1,10 @@
+Namespace Classes
+''' <summary>
+''' Usuario en sesión ([GLOBAL].gUsuario).
+''' </summary>
+Public Class CLS_ELEMENTO
+
+    Public Property Login As String
+
+End Class
+End Namespace

@@ -1,0 +1,25 @@
+''' <summary>
+''' Estado compartido del sistema: la configuración cargada, el usuario en sesión y los formatos de
+''' las cadenas de conexión que arma CLS_Config99.
+''' </summary>
+Public Module [GLOBAL]
+
+    ''' <summary>
+    ''' {0} servidor, {1} usuario, {2} contraseña, {3} base de datos.
+    ''' </summary>
+    Public Const PLAINTEXT_CONNECTION_STRING As String = "Server={0};User ID={1};Password={2};Database={3}"
+
+    ''' <summary>
+    ''' {0} base de datos, {1} servidor; autenticación integrada.
+    ''' </summary>
+    Public Const TRUSTED_PLAINTEXT_CONNECTION_STRING As String = "Database={0};Server={1};Integrated Security=SSPI"
+
+    Public CONFIG As BusinessLayer.CLS_Config99
+
+    Public gUsuario As Classes.CLS_ELEMENTO
+
+    Public LoadFromDbMinetra As Boolean
+
+    Public SateliteProductName As String
+
+End Module

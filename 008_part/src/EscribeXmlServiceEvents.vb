@@ -53,22 +53,11 @@ End Class
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code")>  _
 Public Class EscribeXmlCompletedEventArgs
-    Inherits System.ComponentModel.AsyncCompletedEventArgs
-    
-    Private results() As Object
+    Inherits BoolCompletedEventArgs
     
     Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
-        MyBase.New(exception, cancelled, userState)
-        Me.results = results
+        MyBase.New(results, exception, cancelled, userState)
     End Sub
-    
-    '''<remarks/>
-    Public ReadOnly Property Result() As Boolean
-        Get
-            Me.RaiseExceptionIfNecessary
-            Return CType(Me.results(0),Boolean)
-        End Get
-    End Property
 End Class
 
 '''<remarks/>
@@ -76,22 +65,11 @@ End Class
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code")>  _
 Public Class EscribeXmlTempCompletedEventArgs
-    Inherits System.ComponentModel.AsyncCompletedEventArgs
-    
-    Private results() As Object
+    Inherits BoolCompletedEventArgs
     
     Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
-        MyBase.New(exception, cancelled, userState)
-        Me.results = results
+        MyBase.New(results, exception, cancelled, userState)
     End Sub
-    
-    '''<remarks/>
-    Public ReadOnly Property Result() As Boolean
-        Get
-            Me.RaiseExceptionIfNecessary
-            Return CType(Me.results(0),Boolean)
-        End Get
-    End Property
 End Class
 
 '''<remarks/>
@@ -99,22 +77,11 @@ End Class
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code")>  _
 Public Class ExisteRptCompletedEventArgs
-    Inherits System.ComponentModel.AsyncCompletedEventArgs
-    
-    Private results() As Object
+    Inherits BoolCompletedEventArgs
     
     Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
-        MyBase.New(exception, cancelled, userState)
-        Me.results = results
+        MyBase.New(results, exception, cancelled, userState)
     End Sub
-    
-    '''<remarks/>
-    Public ReadOnly Property Result() As Boolean
-        Get
-            Me.RaiseExceptionIfNecessary
-            Return CType(Me.results(0),Boolean)
-        End Get
-    End Property
 End Class
 
 '''<remarks/>
@@ -122,22 +89,11 @@ End Class
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code")>  _
 Public Class BorraXmlTempCompletedEventArgs
-    Inherits System.ComponentModel.AsyncCompletedEventArgs
-    
-    Private results() As Object
+    Inherits BoolCompletedEventArgs
     
     Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
-        MyBase.New(exception, cancelled, userState)
-        Me.results = results
+        MyBase.New(results, exception, cancelled, userState)
     End Sub
-    
-    '''<remarks/>
-    Public ReadOnly Property Result() As Boolean
-        Get
-            Me.RaiseExceptionIfNecessary
-            Return CType(Me.results(0),Boolean)
-        End Get
-    End Property
 End Class
 
 '''<remarks/>

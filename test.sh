@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
-# Restores and builds the solution, then runs every test assembly under tests/ with the xunit
-# console runner under Mono (inside Xvfb, for the forms). The last line is "xunit: N passed, N failed";
+# Restores and builds the solution, starts the SQL Server stand-in (stubs/SqlServer), then runs every
+# test assembly under tests/ with the xunit console runner under Mono (inside Xvfb, for the forms),
+# and stops the stand-in. The last line is "xunit: N passed, N failed";
 # the exit code is not zero after a build error or a failed test.
 set -u
 cd "$(dirname "$0")"
@@ -11,6 +12,10 @@ fi
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 mkdir -p TestResults
+trap 'bash stubs/SqlServer/stop.sh' EXIT
+if ! bash stubs/SqlServer/start.sh; then
+  echo "xunit: 0 passed, 0 failed (SQL Server stand-in did not start)"; exit 1
+fi
 passed=0; failed=0; rc=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   xml="TestResults/$(basename "$dll" .dll).xml"

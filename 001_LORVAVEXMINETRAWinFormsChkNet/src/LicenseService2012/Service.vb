@@ -7,6 +7,9 @@ Imports System.Diagnostics
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
+Imports HelloWorldCompletedEventArgs = LORVAVEX.MINETRA.WinForms.Chk_Net.LicenseService.HelloWorldCompletedEventArgs
+Imports CreateProjectCompletedEventArgs = LORVAVEX.MINETRA.WinForms.Chk_Net.LicenseService.CreateProjectCompletedEventArgs
+Imports DeleteProjectCompletedEventArgs = LORVAVEX.MINETRA.WinForms.Chk_Net.LicenseService.DeleteProjectCompletedEventArgs
 
 Namespace LicenseService2012
     

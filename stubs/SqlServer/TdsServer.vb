@@ -41,7 +41,7 @@ Public Module Program
             For Each sqlFile In Directory.GetFiles(args(1), "*.sql").OrderBy(Function(f) f, StringComparer.Ordinal)
                 For Each batch In RegularExpressions.Regex.Split(File.ReadAllText(sqlFile), "^\s*GO\s*$", RegularExpressions.RegexOptions.Multiline Or RegularExpressions.RegexOptions.IgnoreCase)
                     If batch.Trim() = "" Then Continue For
-                    Using cmd As New NpgsqlCommand(TSql.Rewrite(batch, New Dictionary(Of String, String)), conn) : cmd.ExecuteNonQuery() : End Using
+                    Using cmd As New NpgsqlCommand(TSql.Rewrite(batch, New Dictionary(Of String, String), New List(Of NpgsqlParameter)), conn) : cmd.ExecuteNonQuery() : End Using
                 Next
             Next
         End Using
@@ -375,7 +375,7 @@ Public Class Session
         Dim names As New Dictionary(Of String, String)
         Dim endToken As Byte = CByte(If(rpc, &HFE, &HFD))
         Try
-            Using cmd As New NpgsqlCommand(TSql.Rewrite(sql, names), Db, Tx)
+            Using cmd As New NpgsqlCommand(TSql.Rewrite(sql, names, parameters), Db, Tx)
                 cmd.Parameters.AddRange(parameters.ToArray())
                 Using reader As NpgsqlDataReader = cmd.ExecuteReader()
                     Do

@@ -199,7 +199,7 @@ Public Class CLS_ITEM_PERMITS
                         ' A DBNull value becomes an empty string, which HasPermission never
                         ' matches.
                         .Type = drwRow("Tipo").ToString
-                        .Code = drwRow("Item").ToString
+                        .Code = drwRow("CODIGO").ToString
                     End With
 
                     objPer.Items.Add(objPermit)

@@ -12,80 +12,22 @@
 '   GetTemp(Nombre)                                 a new temporary name for Nombre
 ' Start: mono EscribeXmlService.exe [port] [folder]   (defaults 8731 and ./reportes)
 Imports System.IO
-Imports System.Net
-Imports System.Text
 Imports System.Threading
 Imports System.Xml
 Imports System.Xml.Serialization
 
 Public Class ServicioEscribeXML
+    Inherits ServicioSoap
     Public Const NS As String = "http://tempuri.org/WS_EscribeXML/Service1"
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
-    Private ReadOnly listener As New HttpListener()
     Private ReadOnly carpeta As String
 
     Public Sub New(ByVal port As Integer, ByVal folder As String)
+        MyBase.New(port, NS)
         carpeta = Path.GetFullPath(folder)
         Directory.CreateDirectory(carpeta)
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
     End Sub
 
-    Public Sub Start()
-        listener.Start()
-        Dim hilo As New Thread(AddressOf Escucha) With {.IsBackground = True}
-        hilo.Start()
-    End Sub
-
-    Public Sub [Stop]()
-        listener.Close()
-    End Sub
-
-    Private Sub Escucha()
-        Do While listener.IsListening
-            Dim ctx As HttpListenerContext
-            Try
-                ctx = listener.GetContext()
-            Catch ex As Exception
-                Exit Do ' the listener was closed
-            End Try
-            Atiende(ctx)
-        Loop
-    End Sub
-
-    Private Sub Atiende(ByVal ctx As HttpListenerContext)
-        Dim op As XmlElement = Nothing
-        Dim result As Object = Nothing
-        Dim fault As Exception = Nothing
-        Try
-            Dim doc As New XmlDocument()
-            doc.Load(ctx.Request.InputStream)
-            op = CType(doc.DocumentElement("Body", SOAP).FirstChild, XmlElement)
-            result = Ejecuta(op)
-        Catch ex As Exception
-            fault = ex
-        End Try
-        Dim ms As New MemoryStream()
-        Using w = XmlWriter.Create(ms, New XmlWriterSettings With {.Encoding = New UTF8Encoding(False)})
-            w.WriteStartElement("soap", "Envelope", SOAP)
-            w.WriteStartElement("soap", "Body", SOAP)
-            If fault Is Nothing Then
-                w.WriteStartElement(op.LocalName & "Response", NS)
-                w.WriteElementString(op.LocalName & "Result", NS, If(TypeOf result Is Boolean, XmlConvert.ToString(CBool(result)), CStr(result)))
-                w.WriteEndElement()
-            Else
-                w.WriteStartElement("soap", "Fault", SOAP)
-                w.WriteElementString("faultcode", "soap:Server")
-                w.WriteElementString("faultstring", fault.Message)
-                w.WriteEndElement()
-            End If
-        End Using
-        ctx.Response.StatusCode = If(fault Is Nothing, 200, 500)
-        ctx.Response.ContentType = "text/xml; charset=utf-8"
-        ctx.Response.OutputStream.Write(ms.ToArray(), 0, CInt(ms.Length))
-        ctx.Response.Close()
-    End Sub
-
-    Private Function Ejecuta(ByVal op As XmlElement) As Object
+    Protected Overrides Function Ejecuta(ByVal op As XmlElement) As Object
         Dim p = Function(name As String) If(op(name, NS) Is Nothing, Nothing, op(name, NS).InnerText)
         Select Case op.LocalName
             Case "EscribeXML"

@@ -11,94 +11,36 @@
 '   RegisterGuardataPurchase(...)     False: no purchase is ever paid here
 ' Start: mono Guardata.exe   (port and connection info from Guardata.exe.config)
 Imports System.Configuration
-Imports System.IO
-Imports System.Net
-Imports System.Text
 Imports System.Threading
 Imports System.Xml
 
 Public Class ServicioGuardata
+    Inherits ServicioSoap
     Private Const NS As String = "http://tempuri.org/"
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Const DC As String = "http://schemas.datacontract.org/2004/07/GuardataWcfService.EntityObjects"
     Private Const XSI As String = "http://www.w3.org/2001/XMLSchema-instance"
     Private Shared ReadOnly Campos As String() = {"Email", "Id", "IsActivated", "Name", "Password", "UserName"}
-    Private ReadOnly listener As New HttpListener()
     Private ReadOnly contactos As New List(Of Dictionary(Of String, String))()
 
     Public Sub New(ByVal port As Integer)
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        MyBase.New(port, NS)
     End Sub
 
-    Public Sub Start()
-        listener.Start()
-        Dim hilo As New Thread(AddressOf Escucha) With {.IsBackground = True}
-        hilo.Start()
+    ''' <summary>A contact or the connection info as its fields, Nothing as nil, else as text.</summary>
+    Protected Overrides Sub EscribeResultado(ByVal w As XmlWriter, ByVal result As Object)
+        If TypeOf result Is Dictionary(Of String, String) Then
+            w.WriteAttributeString("xmlns", "a", Nothing, DC)
+            For Each campo In CType(result, Dictionary(Of String, String))
+                w.WriteElementString(campo.Key, DC, campo.Value)
+            Next
+        ElseIf result Is Nothing Then
+            w.WriteAttributeString("nil", XSI, "true")
+        Else
+            MyBase.EscribeResultado(w, result)
+        End If
     End Sub
 
-    Public Sub [Stop]()
-        listener.Close()
-    End Sub
-
-    Private Sub Escucha()
-        Do While listener.IsListening
-            Dim ctx As HttpListenerContext
-            Try
-                ctx = listener.GetContext()
-            Catch ex As Exception
-                Exit Do ' the listener was closed
-            End Try
-            Atiende(ctx)
-        Loop
-    End Sub
-
-    Private Sub Atiende(ByVal ctx As HttpListenerContext)
-        Dim op As XmlElement = Nothing
-        Dim result As Object = Nothing
-        Dim fault As Exception = Nothing
-        Try
-            Dim doc As New XmlDocument()
-            doc.Load(ctx.Request.InputStream)
-            op = CType(doc.DocumentElement("Body", SOAP).FirstChild, XmlElement)
-            SyncLock contactos
-                result = Ejecuta(op)
-            End SyncLock
-        Catch ex As Exception
-            fault = ex
-        End Try
-        Dim ms As New MemoryStream()
-        Using w = XmlWriter.Create(ms, New XmlWriterSettings With {.Encoding = New UTF8Encoding(False)})
-            w.WriteStartElement("s", "Envelope", SOAP)
-            w.WriteStartElement("s", "Body", SOAP)
-            If fault Is Nothing Then
-                w.WriteStartElement(op.LocalName & "Response", NS)
-                w.WriteStartElement(op.LocalName & "Result", NS)
-                If TypeOf result Is Dictionary(Of String, String) Then
-                    w.WriteAttributeString("xmlns", "a", Nothing, DC)
-                    For Each campo In CType(result, Dictionary(Of String, String))
-                        w.WriteElementString(campo.Key, DC, campo.Value)
-                    Next
-                ElseIf result Is Nothing Then
-                    w.WriteAttributeString("nil", XSI, "true")
-                Else
-                    w.WriteString(If(TypeOf result Is Boolean, XmlConvert.ToString(CBool(result)), CStr(result)))
-                End If
-                w.WriteEndElement()
-                w.WriteEndElement()
-            Else
-                w.WriteStartElement("s", "Fault", SOAP)
-                w.WriteElementString("faultcode", "s:Server")
-                w.WriteElementString("faultstring", fault.Message)
-                w.WriteEndElement()
-            End If
-        End Using
-        ctx.Response.StatusCode = If(fault Is Nothing, 200, 500)
-        ctx.Response.ContentType = "text/xml; charset=utf-8"
-        ctx.Response.OutputStream.Write(ms.ToArray(), 0, CInt(ms.Length))
-        ctx.Response.Close()
-    End Sub
-
-    Private Function Ejecuta(ByVal op As XmlElement) As Object
+    Protected Overrides Function Ejecuta(ByVal op As XmlElement) As Object
         Dim p = Function(name As String) If(op(name, NS) Is Nothing, Nothing, op(name, NS).InnerText)
         Dim busca = Function(campo As String, valor As String) contactos.Find(Function(c) String.Equals(c(campo), valor, StringComparison.OrdinalIgnoreCase))
         Select Case op.LocalName

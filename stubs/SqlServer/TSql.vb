@@ -103,6 +103,14 @@ Public Module TSql
         Return -1
     End Function
 
+    ''' <summary>The index of the token before i that is not space or comment, or -1.</summary>
+    Private Function PrevSig(t As List(Of Token), i As Integer) As Integer
+        For j As Integer = i - 1 To 0 Step -1
+            If t(j).Kind <> Kind.Space AndAlso t(j).Kind <> Kind.Comment Then Return j
+        Next
+        Return -1
+    End Function
+
     Private Function Is_(t As List(Of Token), i As Integer, text As String) As Boolean
         Return i >= 0 AndAlso i < t.Count AndAlso (t(i).Kind = Kind.Word OrElse t(i).Kind = Kind.Symbol OrElse t(i).Kind = Kind.Quoted) AndAlso
             String.Equals(t(i).Text, text, StringComparison.OrdinalIgnoreCase)
@@ -147,8 +155,7 @@ Public Module TSql
                     out.Append(If(tk.Text.Equals("@@IDENTITY", StringComparison.OrdinalIgnoreCase), "scope_identity()", tk.Text))
                 Case Kind.Word
                     Dim w As String = tk.Text.ToLowerInvariant()
-                    Dim before As Integer = i - 1
-                    While before >= 0 AndAlso (t(before).Kind = Kind.Space OrElse t(before).Kind = Kind.Comment) : before -= 1 : End While
+                    Dim before As Integer = PrevSig(t, i)
                     If depth = 0 AndAlso Statements.Contains(w) AndAlso Not (w = "select" AndAlso (insertSelect OrElse
                         Is_(t, before, "union") OrElse Is_(t, before, "all") OrElse Is_(t, before, "except") OrElse Is_(t, before, "intersect"))) Then
                         If open Then
@@ -239,8 +246,7 @@ Public Module TSql
 
     ''' <summary>Keeps the spelling of a name made by CREATE TABLE or written after AS.</summary>
     Private Sub Remember(name As String, creating As Boolean, names As Dictionary(Of String, String), t As List(Of Token), i As Integer)
-        Dim before As Integer = i - 1
-        While before >= 0 AndAlso (t(before).Kind = Kind.Space OrElse t(before).Kind = Kind.Comment) : before -= 1 : End While
+        Dim before As Integer = PrevSig(t, i)
         If before >= 0 AndAlso Is_(t, before, "as") Then names(name.ToLowerInvariant()) = name
         If creating Then
             SyncLock Spellings

@@ -238,9 +238,7 @@ Public Class Session
         Dim id As Byte() = BitConverter.GetBytes(TxId)
         Select Case request
             Case 5
-                Tx = Db.BeginTransaction()
-                TxId += 1
-                EnvChange(8, BitConverter.GetBytes(TxId), New Byte() {})
+                Begin()
             Case 7, 8
                 If request = 7 Then Tx.Commit() Else Tx.Rollback()
                 Tx = Nothing
@@ -248,13 +246,18 @@ Public Class Session
                 ' The flag after the transaction's name asks for a new one at once.
                 Dim flags As Integer = at + 3 + 2 * msg(at + 2)
                 If flags < msg.Length AndAlso (msg(flags) And 1) <> 0 Then
-                    Tx = Db.BeginTransaction()
-                    TxId += 1
-                    EnvChange(8, BitConverter.GetBytes(TxId), New Byte() {})
+                    Begin()
                 End If
         End Select
         Done(&HFD, 0, 0, 0)
         Flush()
+    End Sub
+
+    ''' <summary>A new transaction, announced to the client under the next id.</summary>
+    Private Sub Begin()
+        Tx = Db.BeginTransaction()
+        TxId += 1
+        EnvChange(8, BitConverter.GetBytes(TxId), New Byte() {})
     End Sub
 
     Private Sub Rpc(msg As Byte())

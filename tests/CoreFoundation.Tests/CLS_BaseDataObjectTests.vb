@@ -5,9 +5,7 @@ Public Class CLS_BaseDataObjectTests
 
     <Fact>
     Public Sub RunsStatementsWithTheirParameters()
-        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(CLS_BaseDataObjectTests).Assembly.Location))
-        config.Read()
-        LORVAVEX.EVRERA.GLOBAL.CONFIG = config
+        UseShippedConfig()
         Dim data As New CLS_BaseDataObject()
         Dim table As String = "C33_" & Guid.NewGuid().ToString("N")
         data.ExecuteNonQuery("CREATE TABLE " & table & " (Clave INT, Nombre NVARCHAR(50))", Nothing, Nothing)
@@ -18,6 +16,15 @@ Public Class CLS_BaseDataObjectTests
         Dim rows As DataTable = data.ExecuteDatatable("SELECT Clave FROM " & table & " WHERE Nombre = @Nombre", {"@Nombre"}, {"Siete"})
         Assert.Equal(1, rows.Rows.Count)
         Assert.Equal(7, CInt(rows.Rows(0)("Clave")))
+    End Sub
+
+    ''' <summary>
+    ''' The shipped configuration (Config.xml beside the tests, pointing at the SQL Server stand-in) as [GLOBAL].CONFIG.
+    ''' </summary>
+    Friend Shared Sub UseShippedConfig()
+        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(CLS_BaseDataObjectTests).Assembly.Location))
+        config.Read()
+        LORVAVEX.EVRERA.GLOBAL.CONFIG = config
     End Sub
 
 End Class

@@ -91,7 +91,7 @@ Public Class CLS_SuperUser
                                  .CreateDate = Now(),
                                  .CreateUser = 1,
                                  .ClaveGroup = "ADMIN",
-                                 .Status = CLS_RelGroupUserInfo.eStatus.Activo})
+                                 .Status = CLS_RelGroupUserInfo.eStatus.Active})
             Usuario.Name = Name
             Usuario.Password = Password
             Usuario.PositionId = 1

@@ -84,7 +84,7 @@ Public Class CLS_User
 
     Public Function GetGroupsForUser(ByVal UserId As Integer) As List(Of CLS_RelGroupUserInfo)
         Dim Info As New CLS_RelGroupUserInfo With {.UserId = UserId, _
-                                                   .Status = CLS_RelGroupUserInfo.eStatus.Activo}
+                                                   .Status = CLS_RelGroupUserInfo.eStatus.Active}
         Return New CLS_RelGroupUser(Me.ConnectionString).FindBy(Info)
     End Function
 
@@ -117,7 +117,7 @@ Public Class CLS_User
                                  .CreateDate = Now(),
                                  .CreateUser = 1,
                                  .GroupId = 1,
-                                 .Status = CLS_RelGroupUserInfo.eStatus.Activo})
+                                 .Status = CLS_RelGroupUserInfo.eStatus.Active})
             Usuario.Name = Name
             Usuario.Password = Password
             Usuario.PositionId = 1

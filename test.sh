@@ -6,6 +6,8 @@
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# One run at a time on this machine: the stand-ins listen on fixed ports.
+exec 9>/tmp/minetra-test.lock; flock 9
 if ! dotnet build MINETRA.sln -nologo -v q -clp:ErrorsOnly; then
   echo "xunit: 0 passed, 0 failed (build failed)"; exit 1
 fi

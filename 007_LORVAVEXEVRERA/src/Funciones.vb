@@ -27,4 +27,11 @@ Public Module Funciones
         Return Regex.Replace(Value, "[^\w]", String.Empty)
     End Function
 
+    ''' <summary>
+    ''' Codifica el texto con la llave del proyecto (CLS_Encryption).
+    ''' </summary>
+    Public Function Codifica_(ByVal Value As String) As String
+        Return BusinessLayer.CLS_Encryption.Encrypt(Value)
+    End Function
+
 End Module

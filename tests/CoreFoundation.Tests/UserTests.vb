@@ -1,7 +1,10 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects
+Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects.CLS_EnvironmentVariables
 
-' C1: users and their groups, through ABCP.BusinessLayer.CLS_User on the SQL Server stand-in.
+' C1 users and their groups (CLS_User), C2 super users (CLS_SuperUser), C34 the session user's
+' environment variables, on the SQL Server stand-in.
 Public Class UserTests
 
     Public Sub New()
@@ -45,6 +48,35 @@ Public Class UserTests
         Assert.Equal(1, users.GetGroupsForUser(id).Single().GroupId)
         Assert.Equal(id, users.CreateAdminUser("Administrador", initials, "admin@example.com", "admin" & initials, "dos"))
         Assert.Equal("dos", users.GetEntityObject(id).Password)
+    End Sub
+
+    <Fact>
+    Public Sub CreateSuperUserStoresItInTheAdminGroup()
+        Dim superUsers As New CLS_SuperUser
+        Dim initials As String = Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim id As Integer = superUsers.CreateSuperUser("Super", initials, "su@example.com", "555 0100", "su" & initials, "clave", "LICENCIA-1")
+
+        Dim found As CLS_SuperUserInfo = superUsers.FindBy(New CLS_SuperUserInfo With {.Login = "su" & initials}).Single()
+        Assert.Equal(id, found.Id)
+        Assert.Equal("555 0100", superUsers.GetUser(initials).Telefono)
+        Dim link As DataRow = New CLS_BaseDataObject().ExecuteDatatable("SELECT R.LICENSE, G.Clave FROM REL_GRUPO_USUARIO R INNER JOIN GRUPOS G ON G.Id = R.Group_Id WHERE R.User_Id = @Id AND R.LICENSE IS NOT NULL", {"@Id"}, {id}).Rows(0)
+        Assert.Equal("ADMIN", link("Clave"))
+        Assert.Equal("LICENCIA-1", link("LICENSE"))
+    End Sub
+
+    <Fact>
+    Public Sub EnvironmentVariablesGiveTheSessionUserAndItsSubordinates()
+        Dim users As New CLS_User
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim chief As Integer = users.Save(New CLS_UserInfo With {.Initials = "J" & tag, .Login = "jefe" & tag, .Name = "Jefa"})
+        Dim clerk As Integer = users.Save(New CLS_UserInfo With {.Initials = "A" & tag, .Login = "aux" & tag, .ChiefId = chief})
+        users.Save(New CLS_UserInfo With {.Initials = "B" & tag, .Login = "bec" & tag, .ChiefId = clerk})
+        LORVAVEX.EVRERA.GLOBAL.gUsuario = New LORVAVEX.EVRERA.Classes.CLS_ELEMENTO With {.Id = chief, .Login = "jefe" & tag, .Nombre = "Jefa", .Iniciales = "J" & tag}
+
+        Assert.Equal("jefe" & tag, GetEnvironmentVariableValue(eVariable.Usuario))
+        Assert.Equal("Jefa", GetEnvironmentVariableValue(eVariable.NombreDelUsuario))
+        Assert.Equal(String.Format("J{0},A{0},B{0}", tag), GetEnvironmentVariableValue(eVariable.InicialesYSusSubordinados))
+        Assert.Null(GetEnvironmentVariableValue(eVariable.MesProcesoSinf))
     End Sub
 
 End Class

@@ -74,7 +74,6 @@ Public Class CLS_SuperUser
 
         If Usuario Is Nothing Then
             Usuario = New CLS_SuperUserInfo
-            Usuario.Id = 1
             Usuario.ChiefId = 1
             Usuario.Code = String.Empty
             Usuario.Days = "1111111"

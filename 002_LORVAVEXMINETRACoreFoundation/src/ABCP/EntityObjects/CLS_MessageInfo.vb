@@ -53,6 +53,7 @@ Namespace ABCP.EntityObjects
         Public Enum eMessageType
             Message = 0
             Flag = 1
+            Mail = 2
         End Enum
 
         ''' <summary>

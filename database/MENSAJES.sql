@@ -1,0 +1,36 @@
+-- Internal messages, flags and mail records between users (ABCP DataLayer.CLS_Message, from
+-- CLS_MessageInfo.FieldName). MTIPO__77 is eMessageType (0 message, 1 flag, 2 mail), MSTATUS77 is
+-- eStatus (0 read, 1 new). The message text is kept across the five MLINEA columns in order.
+CREATE TABLE MENSAJES (
+    ID INT IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    MTIPO__77 INT NOT NULL,
+    MSTATUS77 INT NOT NULL,
+    MCVEDES77 INT NOT NULL,
+    MNOMORI77 NVARCHAR(100) NULL,
+    MFHACAP77 DATETIME NULL,
+    MHRACAP77 VARCHAR(10) NULL,
+    MFHAINI77 DATETIME NULL,
+    MFHAFIN77 DATETIME NULL,
+    MHORAINI VARCHAR(10) NULL,
+    MLINEA177 NVARCHAR(255) NULL,
+    MLINEA277 NVARCHAR(255) NULL,
+    MLINEA377 NVARCHAR(255) NULL,
+    MLINEA477 NVARCHAR(255) NULL,
+    MLINEA577 NVARCHAR(255) NULL,
+    MSENDER77 INT NOT NULL,
+    MCONFIRM77 BIT NOT NULL,
+    MCIDCONFIRM77 INT NULL,
+    mAsunto NVARCHAR(255) NULL,
+    mUbicacion NVARCHAR(255) NULL,
+    ScheduleCode VARCHAR(50) NULL,
+    ActivityId INT NULL,
+    HTMLField NVARCHAR(MAX) NULL,
+    DestinoMails NVARCHAR(MAX) NULL,
+    IdHelp1 INT NULL,
+    IdHelp2 INT NULL,
+    IdHelp3 INT NULL,
+    Ayuda1 NVARCHAR(255) NULL,
+    Ayuda2 NVARCHAR(255) NULL,
+    Ayuda3 NVARCHAR(255) NULL
+)
+GO

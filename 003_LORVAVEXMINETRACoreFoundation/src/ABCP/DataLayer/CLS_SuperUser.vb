@@ -3,12 +3,13 @@ Imports F = LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects.CLS_SuperUserInfo
 
 Namespace ABCP.DataLayer
 ''' <summary>
-''' Los super usuarios, en la tabla SUPERUSUARIOS, cada uno con la licencia con que se creó.
+''' Los super usuarios, en la tabla SUPERUSUARIOS: las columnas de USUARIOS (CLS_User), el teléfono y
+''' la licencia con que se creó cada uno.
 ''' </summary>
 Public Class CLS_SuperUser
     Inherits CLS_BaseDataObject
 
-    Private Const Columnas As String = "INICPW, NOMBREPW, LOGIN, PASET, PUESTO, NIVEL, DIAINI, DIAFIN, HORAINI, HORAFIN, DIAS, EMAIL, CODIGO, IDJEFE, USAR_EMAIL, TELEFONO"
+    Private Const Columnas As String = CLS_User.Columnas & ", TELEFONO"
 
 #Region "Constructor"
 
@@ -27,47 +28,23 @@ Public Class CLS_SuperUser
     ''' Devuelve el CVE_ENC del nuevo super usuario.
     ''' </summary>
     Public Function Insert(ByVal UserInfo As CLS_SuperUserInfo, ByVal License As String) As Integer
-        Return CInt(ExecuteScalar("INSERT INTO SUPERUSUARIOS (" & Columnas & ", LICENSE) VALUES (" & String.Join(", ", Nombres) & ", @License); SELECT SCOPE_IDENTITY()",
-                                  Nombres.Concat({"@License"}).ToArray(), Valores(UserInfo).Concat({License}).ToArray()))
+        Return CLS_User.Insertar(Me, "SUPERUSUARIOS", Columnas & ", LICENSE", Valores(UserInfo).Concat({License}).ToArray())
     End Function
 
     Public Function Update(ByVal UserInfo As CLS_SuperUserInfo) As Integer
-        Dim Asignaciones As String = String.Join(", ", Nombres.Select(Function(n) n.Substring(1) & " = " & n))
-        Return ExecuteNonQuery("UPDATE SUPERUSUARIOS SET " & Asignaciones & " WHERE CVE_ENC = @Id", Nombres.Concat({"@Id"}).ToArray(), Valores(UserInfo).Concat({UserInfo.Id}).ToArray())
+        Return CLS_User.Actualizar(Me, "SUPERUSUARIOS", F.Id, Columnas, Valores(UserInfo), UserInfo.Id)
     End Function
 
-    ''' <summary>
-    ''' Filtra por el Id y por cada texto que no esté vacío (iniciales, nombre, login, correo, código).
-    ''' </summary>
     Public Function FindBy(ByVal UserInfo As CLS_SuperUserInfo) As List(Of CLS_SuperUserInfo)
-        Dim Filtro As New List(Of String), Parametros As New List(Of String), Valores As New List(Of Object)
-        If UserInfo.Id > 0 Then Filtro.Add("CVE_ENC = @Id") : Parametros.Add("@Id") : Valores.Add(UserInfo.Id)
-        For Each Campo In {(F.Initials, UserInfo.Initials), (F.Name, UserInfo.Name), (F.Login, UserInfo.Login), (F.Email, UserInfo.Email), (F.Code, UserInfo.Code)}
-            If Not String.IsNullOrEmpty(Campo.Item2) Then Filtro.Add(Campo.Item1 & " = @" & Campo.Item1) : Parametros.Add("@" & Campo.Item1) : Valores.Add(Campo.Item2)
-        Next
-        Dim Sql As String = "SELECT CVE_ENC, " & Columnas & " FROM SUPERUSUARIOS" & If(Filtro.Count > 0, " WHERE " & String.Join(" AND ", Filtro), "") & " ORDER BY CVE_ENC"
-        Return ExecuteDatatable(Sql, Parametros.ToArray(), Valores.ToArray()).Rows.Cast(Of DataRow).Select(AddressOf Cargar).ToList()
+        Return CLS_User.Buscar(Me, "SUPERUSUARIOS", F.Id, Columnas, UserInfo).Rows.Cast(Of DataRow).Select(Function(Fila) _
+            CLS_User.Cargar(New CLS_SuperUserInfo With {.Telefono = If(TypeOf Fila(F.Telefono) Is DBNull, Nothing, CStr(Fila(F.Telefono)))}, Fila, F.Id)).ToList()
     End Function
 
 #End Region
 
-#Region "Private"
-
-    Private Shared ReadOnly Nombres As String() = Columnas.Split(","c).Select(Function(c) "@" & c.Trim()).ToArray()
-
-    Private Shared Function Valores(ByVal U As CLS_SuperUserInfo) As Object()
-        Return {U.Initials, U.Name, U.Login, U.Password, U.PositionId, U.Level, U.InitialDay, U.FinalDay, U.InitialHour, U.FinalHour, U.Days, U.Email, U.Code, U.ChiefId, U.UseMail, If(U.Telefono, CObj(DBNull.Value))}
+    Private Shared Function Valores(ByVal UserInfo As CLS_SuperUserInfo) As Object()
+        Return CLS_User.Valores(UserInfo).Concat({If(UserInfo.Telefono, CObj(DBNull.Value))}).ToArray()
     End Function
-
-    Private Shared Function Cargar(ByVal Fila As DataRow) As CLS_SuperUserInfo
-        Return New CLS_SuperUserInfo With {.Id = CInt(Fila(F.Id)), .Initials = CStr(Fila(F.Initials)), .Name = CStr(Fila(F.Name)), .Login = CStr(Fila(F.Login)),
-            .Password = CStr(Fila(F.Password)), .PositionId = CInt(Fila(F.PositionId)), .Level = CInt(Fila(F.Level)), .InitialDay = CShort(Fila(F.InitialDay)),
-            .FinalDay = CShort(Fila(F.FinalDay)), .InitialHour = CDate(Fila(F.InitialHour)), .FinalHour = CDate(Fila(F.FinalHour)), .Days = CStr(Fila(F.Days)),
-            .Email = CStr(Fila(F.Email)), .Code = CStr(Fila(F.Code)), .ChiefId = CInt(Fila(F.ChiefId)), .UseMail = CBool(Fila(F.UseEmail)),
-            .Telefono = If(TypeOf Fila(F.Telefono) Is DBNull, Nothing, CStr(Fila(F.Telefono)))}
-    End Function
-
-#End Region
 
 End Class
 End Namespace

@@ -3,12 +3,13 @@ Imports F = LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects.CLS_UserInfo.Fiel
 
 Namespace ABCP.DataLayer
 ''' <summary>
-''' Los usuarios del sistema, en la tabla USUARIOS.
+''' Los usuarios del sistema, en la tabla USUARIOS. Los super usuarios (CLS_SuperUser) tienen las
+''' mismas columnas en SUPERUSUARIOS y usan las funciones compartidas de esta clase.
 ''' </summary>
 Public Class CLS_User
     Inherits CLS_BaseDataObject
 
-    Private Const Columnas As String = "INICPW, NOMBREPW, LOGIN, PASET, PUESTO, NIVEL, DIAINI, DIAFIN, HORAINI, HORAFIN, DIAS, EMAIL, CODIGO, IDJEFE, USAR_EMAIL"
+    Friend Const Columnas As String = "INICPW, NOMBREPW, LOGIN, PASET, PUESTO, NIVEL, DIAINI, DIAFIN, HORAINI, HORAFIN, DIAS, EMAIL, CODIGO, IDJEFE, USAR_EMAIL"
 
 #Region "Constructor"
 
@@ -38,25 +39,15 @@ Public Class CLS_User
     ''' Devuelve el Id del nuevo usuario.
     ''' </summary>
     Public Function Insert(ByVal UserInfo As CLS_UserInfo) As Integer
-        Return CInt(ExecuteScalar("INSERT INTO USUARIOS (" & Columnas & ") VALUES (" & String.Join(", ", Nombres) & "); SELECT SCOPE_IDENTITY()", Nombres, Valores(UserInfo)))
+        Return Insertar(Me, "USUARIOS", Columnas, Valores(UserInfo))
     End Function
 
     Public Function Update(ByVal UserInfo As CLS_UserInfo) As Integer
-        Dim Asignaciones As String = String.Join(", ", Nombres.Select(Function(n) n.Substring(1) & " = " & n))
-        Return ExecuteNonQuery("UPDATE USUARIOS SET " & Asignaciones & " WHERE Id = @Id", Nombres.Concat({"@Id"}).ToArray(), Valores(UserInfo).Concat({UserInfo.Id}).ToArray())
+        Return Actualizar(Me, "USUARIOS", F.Id, Columnas, Valores(UserInfo), UserInfo.Id)
     End Function
 
-    ''' <summary>
-    ''' Filtra por el Id y por cada texto que no esté vacío (iniciales, nombre, login, correo, código).
-    ''' </summary>
     Public Function FindBy(ByVal UserInfo As CLS_UserInfo) As List(Of CLS_UserInfo)
-        Dim Filtro As New List(Of String), Parametros As New List(Of String), Valores As New List(Of Object)
-        If UserInfo.Id > 0 Then Filtro.Add("Id = @Id") : Parametros.Add("@Id") : Valores.Add(UserInfo.Id)
-        For Each Campo In {(F.Initials, UserInfo.Initials), (F.Name, UserInfo.Name), (F.Login, UserInfo.Login), (F.Email, UserInfo.Email), (F.Code, UserInfo.Code)}
-            If Not String.IsNullOrEmpty(Campo.Item2) Then Filtro.Add(Campo.Item1 & " = @" & Campo.Item1) : Parametros.Add("@" & Campo.Item1) : Valores.Add(Campo.Item2)
-        Next
-        Dim Sql As String = "SELECT Id, " & Columnas & " FROM USUARIOS" & If(Filtro.Count > 0, " WHERE " & String.Join(" AND ", Filtro), "") & " ORDER BY Id"
-        Return ExecuteDatatable(Sql, Parametros.ToArray(), Valores.ToArray()).Rows.Cast(Of DataRow).Select(AddressOf Cargar).ToList()
+        Return Buscar(Me, "USUARIOS", F.Id, Columnas, UserInfo).Rows.Cast(Of DataRow).Select(Function(Fila) Cargar(New CLS_UserInfo, Fila, F.Id)).ToList()
     End Function
 
     Public Function GetSimpleHelpTable() As DataTable
@@ -65,19 +56,49 @@ Public Class CLS_User
 
 #End Region
 
-#Region "Private"
+#Region "Shared with CLS_SuperUser"
 
-    Private Shared ReadOnly Nombres As String() = Columnas.Split(","c).Select(Function(c) "@" & c.Trim()).ToArray()
-
-    Private Shared Function Valores(ByVal U As CLS_UserInfo) As Object()
+    ''' <summary>
+    ''' Los valores de las columnas de Columnas, en su orden, de un CLS_UserInfo o CLS_SuperUserInfo.
+    ''' </summary>
+    Friend Shared Function Valores(ByVal U As Object) As Object()
         Return {U.Initials, U.Name, U.Login, U.Password, U.PositionId, U.Level, U.InitialDay, U.FinalDay, U.InitialHour, U.FinalHour, U.Days, U.Email, U.Code, U.ChiefId, U.UseMail}
     End Function
 
-    Private Shared Function Cargar(ByVal Fila As DataRow) As CLS_UserInfo
-        Return New CLS_UserInfo With {.Id = CInt(Fila(F.Id)), .Initials = CStr(Fila(F.Initials)), .Name = CStr(Fila(F.Name)), .Login = CStr(Fila(F.Login)),
-            .Password = CStr(Fila(F.Password)), .PositionId = CInt(Fila(F.PositionId)), .Level = CInt(Fila(F.Level)), .InitialDay = CShort(Fila(F.InitialDay)),
-            .FinalDay = CShort(Fila(F.FinalDay)), .InitialHour = CDate(Fila(F.InitialHour)), .FinalHour = CDate(Fila(F.FinalHour)), .Days = CStr(Fila(F.Days)),
-            .Email = CStr(Fila(F.Email)), .Code = CStr(Fila(F.Code)), .ChiefId = CInt(Fila(F.ChiefId)), .UseMail = CBool(Fila(F.UseEmail))}
+    Friend Shared Function Cargar(Of T)(ByVal U As T, ByVal Fila As DataRow, ByVal IdColumna As String) As T
+        Dim Usuario As Object = U
+        Usuario.Id = CInt(Fila(IdColumna)) : Usuario.Initials = CStr(Fila(F.Initials)) : Usuario.Name = CStr(Fila(F.Name)) : Usuario.Login = CStr(Fila(F.Login))
+        Usuario.Password = CStr(Fila(F.Password)) : Usuario.PositionId = CInt(Fila(F.PositionId)) : Usuario.Level = CInt(Fila(F.Level))
+        Usuario.InitialDay = CShort(Fila(F.InitialDay)) : Usuario.FinalDay = CShort(Fila(F.FinalDay)) : Usuario.InitialHour = CDate(Fila(F.InitialHour))
+        Usuario.FinalHour = CDate(Fila(F.FinalHour)) : Usuario.Days = CStr(Fila(F.Days)) : Usuario.Email = CStr(Fila(F.Email)) : Usuario.Code = CStr(Fila(F.Code))
+        Usuario.ChiefId = CInt(Fila(F.ChiefId)) : Usuario.UseMail = CBool(Fila(F.UseEmail))
+        Return U
+    End Function
+
+    Friend Shared Function Insertar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal Lista As String, ByVal Valores As Object()) As Integer
+        Return CInt(Datos.ExecuteScalar("INSERT INTO " & Tabla & " (" & Lista & ") VALUES (" & String.Join(", ", Parametros(Lista)) & "); SELECT SCOPE_IDENTITY()", Parametros(Lista), Valores))
+    End Function
+
+    Friend Shared Function Actualizar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal IdColumna As String, ByVal Lista As String, ByVal Valores As Object(), ByVal Id As Integer) As Integer
+        Dim Asignaciones As String = String.Join(", ", Parametros(Lista).Select(Function(n) n.Substring(1) & " = " & n))
+        Return Datos.ExecuteNonQuery("UPDATE " & Tabla & " SET " & Asignaciones & " WHERE " & IdColumna & " = @Id", Parametros(Lista).Concat({"@Id"}).ToArray(), Valores.Concat({Id}).ToArray())
+    End Function
+
+    ''' <summary>
+    ''' Filtra por el Id y por cada texto que no esté vacío (iniciales, nombre, login, correo, código).
+    ''' </summary>
+    Friend Shared Function Buscar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal IdColumna As String, ByVal Lista As String, ByVal U As Object) As DataTable
+        Dim Filtro As New List(Of String), Nombres As New List(Of String), Valores As New List(Of Object)
+        If U.Id > 0 Then Filtro.Add(IdColumna & " = @Id") : Nombres.Add("@Id") : Valores.Add(U.Id)
+        For Each Campo In {(F.Initials, CStr(U.Initials)), (F.Name, CStr(U.Name)), (F.Login, CStr(U.Login)), (F.Email, CStr(U.Email)), (F.Code, CStr(U.Code))}
+            If Not String.IsNullOrEmpty(Campo.Item2) Then Filtro.Add(Campo.Item1 & " = @" & Campo.Item1) : Nombres.Add("@" & Campo.Item1) : Valores.Add(Campo.Item2)
+        Next
+        Dim Sql As String = "SELECT " & IdColumna & ", " & Lista & " FROM " & Tabla & If(Filtro.Count > 0, " WHERE " & String.Join(" AND ", Filtro), "") & " ORDER BY " & IdColumna
+        Return Datos.ExecuteDatatable(Sql, Nombres.ToArray(), Valores.ToArray())
+    End Function
+
+    Private Shared Function Parametros(ByVal Lista As String) As String()
+        Return Lista.Split(","c).Select(Function(c) "@" & c.Trim()).ToArray()
     End Function
 
 #End Region

@@ -1,5 +1,4 @@
 Imports System.Text
-Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
@@ -8,13 +7,12 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 ' SMTP stand-in that test.sh starts (127.0.0.1:2525, each mail a file in /tmp/minetra-smtp/new).
 Public Class CLS_MessageTests
 
-    Private Shared ReadOnly ConnectionString As String = ShippedConnectionString()
+    Private ReadOnly ConnectionString As String
 
-    Private Shared Function ShippedConnectionString() As String
-        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(CLS_MessageTests).Assembly.Location))
-        config.Read()
-        Return config.SystemConnectionString
-    End Function
+    Public Sub New()
+        CLS_BaseDataObjectTests.UseShippedConfig()
+        ConnectionString = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+    End Sub
 
     Private Shared Function NewReceiverId() As Integer
         Return New Random().Next(1000000, Integer.MaxValue)

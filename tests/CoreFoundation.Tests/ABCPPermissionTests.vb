@@ -1,4 +1,3 @@
-Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 
@@ -7,9 +6,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 Public Class ABCPPermissionTests
 
     Public Sub New()
-        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(ABCPPermissionTests).Assembly.Location))
-        config.Read()
-        LORVAVEX.EVRERA.GLOBAL.CONFIG = config
+        CLS_BaseDataObjectTests.UseShippedConfig()
     End Sub
 
     <Fact>

@@ -12,8 +12,7 @@ Public Class CLS_Message
 #Region "Fields"
 
     ''' <summary>
-    ''' The text goes in pieces of this length into the first four line columns; the fifth takes
-    ''' the rest.
+    ''' The text goes in pieces of this length into the five line columns (MENSAJES holds 5 x 255).
     ''' </summary>
     Private Const LineLength As Integer = 255
 
@@ -132,7 +131,7 @@ Public Class CLS_Message
         Dim Text As String = If(Info.Message, String.Empty)
         Dim Lines(4) As Object
         For i As Integer = 0 To 4
-            Lines(i) = Mid(Text, i * LineLength + 1, If(i = 4, Text.Length, LineLength))
+            Lines(i) = Mid(Text, i * LineLength + 1, LineLength)
         Next
         Dim Values As Object() = {CInt(Info.MessageType), CInt(Info.Status), Info.DestinationId, Info.SenderName, Info.CreationDate, Info.CreationHour, _
             Info.InitialDate, Info.FinalDate, Info.InitialHour, Lines(0), Lines(1), Lines(2), Lines(3), Lines(4), _

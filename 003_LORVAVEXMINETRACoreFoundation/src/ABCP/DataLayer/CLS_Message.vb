@@ -90,15 +90,11 @@ Public Class CLS_Message
     ''' Returns the new message's id.
     ''' </summary>
     Public Function Insert(ByVal MessageInfo As CLS_MessageInfo) As Integer
-        Dim Sql As String = String.Format("INSERT INTO MENSAJES ({0}) VALUES (@{1}); SELECT SCOPE_IDENTITY()", _
-                                          String.Join(", ", Columns), String.Join(", @", Columns))
-        Return CInt(ExecuteScalar(Sql, Columns.Select(Function(Name) "@" & Name).ToArray(), ToValues(MessageInfo)))
+        Return InsertRow("MENSAJES", Columns, ToValues(MessageInfo))
     End Function
 
     Public Function Update(ByVal MessageInfo As CLS_MessageInfo) As Integer
-        Dim Sql As String = "UPDATE MENSAJES SET " & String.Join(", ", Columns.Select(Function(Name) Name & " = @" & Name)) & " WHERE ID = @Id"
-        Dim Names As String() = Columns.Select(Function(Name) "@" & Name).Concat({"@Id"}).ToArray()
-        Return ExecuteNonQuery(Sql, Names, ToValues(MessageInfo).Concat({MessageInfo.Id}).ToArray())
+        Return UpdateRow("MENSAJES", F.Id, MessageInfo.Id, Columns, ToValues(MessageInfo))
     End Function
 
     Public Function SetNotReaded(ByVal Id As Integer) As Integer

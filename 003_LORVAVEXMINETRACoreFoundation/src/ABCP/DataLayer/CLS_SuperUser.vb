@@ -9,7 +9,7 @@ Namespace ABCP.DataLayer
 Public Class CLS_SuperUser
     Inherits CLS_BaseDataObject
 
-    Private Const Columnas As String = CLS_User.Columnas & ", TELEFONO"
+    Private Shared ReadOnly Columnas As String() = CLS_User.Columnas.Concat({F.Telefono}).ToArray()
 
 #Region "Constructor"
 
@@ -28,11 +28,11 @@ Public Class CLS_SuperUser
     ''' Devuelve el CVE_ENC del nuevo super usuario.
     ''' </summary>
     Public Function Insert(ByVal UserInfo As CLS_SuperUserInfo, ByVal License As String) As Integer
-        Return CLS_User.Insertar(Me, "SUPERUSUARIOS", Columnas & ", LICENSE", Valores(UserInfo).Concat({License}).ToArray())
+        Return InsertRow("SUPERUSUARIOS", Columnas.Concat({"LICENSE"}).ToArray(), Valores(UserInfo).Concat({License}).ToArray())
     End Function
 
     Public Function Update(ByVal UserInfo As CLS_SuperUserInfo) As Integer
-        Return CLS_User.Actualizar(Me, "SUPERUSUARIOS", F.Id, Columnas, Valores(UserInfo), UserInfo.Id)
+        Return UpdateRow("SUPERUSUARIOS", F.Id, UserInfo.Id, Columnas, Valores(UserInfo))
     End Function
 
     Public Function FindBy(ByVal UserInfo As CLS_SuperUserInfo) As List(Of CLS_SuperUserInfo)

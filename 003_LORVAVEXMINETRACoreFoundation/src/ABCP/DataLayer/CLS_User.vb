@@ -9,7 +9,7 @@ Namespace ABCP.DataLayer
 Public Class CLS_User
     Inherits CLS_BaseDataObject
 
-    Friend Const Columnas As String = "INICPW, NOMBREPW, LOGIN, PASET, PUESTO, NIVEL, DIAINI, DIAFIN, HORAINI, HORAFIN, DIAS, EMAIL, CODIGO, IDJEFE, USAR_EMAIL"
+    Friend Shared ReadOnly Columnas As String() = {F.Initials, F.Name, F.Login, F.Password, F.PositionId, F.Level, F.InitialDay, F.FinalDay, F.InitialHour, F.FinalHour, F.Days, F.Email, F.Code, F.ChiefId, F.UseEmail}
 
 #Region "Constructor"
 
@@ -39,11 +39,11 @@ Public Class CLS_User
     ''' Devuelve el Id del nuevo usuario.
     ''' </summary>
     Public Function Insert(ByVal UserInfo As CLS_UserInfo) As Integer
-        Return Insertar(Me, "USUARIOS", Columnas, Valores(UserInfo))
+        Return InsertRow("USUARIOS", Columnas, Valores(UserInfo))
     End Function
 
     Public Function Update(ByVal UserInfo As CLS_UserInfo) As Integer
-        Return Actualizar(Me, "USUARIOS", F.Id, Columnas, Valores(UserInfo), UserInfo.Id)
+        Return UpdateRow("USUARIOS", F.Id, UserInfo.Id, Columnas, Valores(UserInfo))
     End Function
 
     Public Function FindBy(ByVal UserInfo As CLS_UserInfo) As List(Of CLS_UserInfo)
@@ -59,7 +59,7 @@ Public Class CLS_User
 #Region "Shared with CLS_SuperUser"
 
     ''' <summary>
-    ''' Los valores de las columnas de Columnas, en su orden, de un CLS_UserInfo o CLS_SuperUserInfo.
+    ''' Los valores de Columnas, en su orden, de un CLS_UserInfo o CLS_SuperUserInfo.
     ''' </summary>
     Friend Shared Function Valores(ByVal U As Object) As Object()
         Return {U.Initials, U.Name, U.Login, U.Password, U.PositionId, U.Level, U.InitialDay, U.FinalDay, U.InitialHour, U.FinalHour, U.Days, U.Email, U.Code, U.ChiefId, U.UseMail}
@@ -75,30 +75,17 @@ Public Class CLS_User
         Return U
     End Function
 
-    Friend Shared Function Insertar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal Lista As String, ByVal Valores As Object()) As Integer
-        Return CInt(Datos.ExecuteScalar("INSERT INTO " & Tabla & " (" & Lista & ") VALUES (" & String.Join(", ", Parametros(Lista)) & "); SELECT SCOPE_IDENTITY()", Parametros(Lista), Valores))
-    End Function
-
-    Friend Shared Function Actualizar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal IdColumna As String, ByVal Lista As String, ByVal Valores As Object(), ByVal Id As Integer) As Integer
-        Dim Asignaciones As String = String.Join(", ", Parametros(Lista).Select(Function(n) n.Substring(1) & " = " & n))
-        Return Datos.ExecuteNonQuery("UPDATE " & Tabla & " SET " & Asignaciones & " WHERE " & IdColumna & " = @Id", Parametros(Lista).Concat({"@Id"}).ToArray(), Valores.Concat({Id}).ToArray())
-    End Function
-
     ''' <summary>
     ''' Filtra por el Id y por cada texto que no esté vacío (iniciales, nombre, login, correo, código).
     ''' </summary>
-    Friend Shared Function Buscar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal IdColumna As String, ByVal Lista As String, ByVal U As Object) As DataTable
+    Friend Shared Function Buscar(ByVal Datos As CLS_BaseDataObject, ByVal Tabla As String, ByVal IdColumna As String, ByVal Lista As String(), ByVal U As Object) As DataTable
         Dim Filtro As New List(Of String), Nombres As New List(Of String), Valores As New List(Of Object)
         If U.Id > 0 Then Filtro.Add(IdColumna & " = @Id") : Nombres.Add("@Id") : Valores.Add(U.Id)
         For Each Campo In {(F.Initials, CStr(U.Initials)), (F.Name, CStr(U.Name)), (F.Login, CStr(U.Login)), (F.Email, CStr(U.Email)), (F.Code, CStr(U.Code))}
             If Not String.IsNullOrEmpty(Campo.Item2) Then Filtro.Add(Campo.Item1 & " = @" & Campo.Item1) : Nombres.Add("@" & Campo.Item1) : Valores.Add(Campo.Item2)
         Next
-        Dim Sql As String = "SELECT " & IdColumna & ", " & Lista & " FROM " & Tabla & If(Filtro.Count > 0, " WHERE " & String.Join(" AND ", Filtro), "") & " ORDER BY " & IdColumna
+        Dim Sql As String = "SELECT " & IdColumna & ", " & String.Join(", ", Lista) & " FROM " & Tabla & If(Filtro.Count > 0, " WHERE " & String.Join(" AND ", Filtro), "") & " ORDER BY " & IdColumna
         Return Datos.ExecuteDatatable(Sql, Nombres.ToArray(), Valores.ToArray())
-    End Function
-
-    Private Shared Function Parametros(ByVal Lista As String) As String()
-        Return Lista.Split(","c).Select(Function(c) "@" & c.Trim()).ToArray()
     End Function
 
 #End Region

@@ -34,4 +34,11 @@ Public Module Funciones
         Return BusinessLayer.CLS_Encryption.Encrypt(Value)
     End Function
 
+    ''' <summary>
+    ''' Dobla las comillas simples, para poner el texto dentro de '...' en una sentencia SQL.
+    ''' </summary>
+    Public Function sqlEscape(ByVal Value As String) As String
+        Return If(Value, "").Replace("'", "''")
+    End Function
+
 End Module

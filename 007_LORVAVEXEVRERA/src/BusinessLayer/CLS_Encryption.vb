@@ -32,9 +32,11 @@ Public Class CLS_Encryption
     End Function
 
     ''' <summary>
-    ''' Lanza una excepción si el texto no es Base64 o no se cifró con la llave del proyecto.
+    ''' Un texto vacío da una cadena vacía. Lanza una excepción si el texto no es Base64 o no se cifró
+    ''' con la llave del proyecto.
     ''' </summary>
     Public Shared Function Decrypt(ByVal Value As String) As String
+        If String.IsNullOrEmpty(Value) Then Return String.Empty
         Dim Data As Byte() = Convert.FromBase64String(Value)
         Using Algorithm As Aes = CreateAes()
             Dim IV(Algorithm.IV.Length - 1) As Byte

@@ -1,5 +1,6 @@
 '------------------------------------------------------------------------------
-' Configuración del proyecto (la llave de cifrado de CLS_Encryption).
+' Configuración del proyecto (la llave de cifrado de CLS_Encryption; enlace y dirección de los
+' servicios de soporte, CLS_SupportServiceModel).
 '------------------------------------------------------------------------------
 
 Option Strict On
@@ -23,6 +24,22 @@ Namespace My
         Public ReadOnly Property EncryptionKey() As String
             Get
                 Return CType(Me("EncryptionKey"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8734/{0}/Service.svc")>
+        Public ReadOnly Property SupportServiceUrl() As String
+            Get
+                Return CType(Me("SupportServiceUrl"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("None")>
+        Public ReadOnly Property SupportServiceSecurity() As Global.System.ServiceModel.SecurityMode
+            Get
+                Return CType(Me("SupportServiceSecurity"), Global.System.ServiceModel.SecurityMode)
             End Get
         End Property
     End Class

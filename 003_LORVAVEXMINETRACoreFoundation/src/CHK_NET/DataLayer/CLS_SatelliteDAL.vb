@@ -26,7 +26,7 @@ Namespace CHK_NET.DataLayer
             If [GLOBAL].CONFIG IsNot Nothing AndAlso Not String.IsNullOrEmpty([GLOBAL].CONFIG.SystemConnectionString) Then ConnectionString = [GLOBAL].CONFIG.SystemConnectionString
         End Sub
         ''' <summary>
-        ''' Returns Nothing for a null row. The row must contain SP_ProgramCode, hs_serialkey,
+        ''' Returns Nothing for a null row. The row must contain SP_ProgramCode, SP_SerialKey,
         ''' sp_creationdate, sp_isactive and SP_ExpirationDate. SP_version, SP_VerificationDate and
         ''' SP_LicenseEnabled are optional and checked with Columns.Contains, so tables without them
         ''' still load.
@@ -36,7 +36,7 @@ Namespace CHK_NET.DataLayer
                 Dim Oret_CLS_SatelliteInfo As New CLS_SatelliteInfo
                 With Oret_CLS_SatelliteInfo
                     .ProgramCode = Row("SP_ProgramCode").ToString.Trim
-                    .SerialKey = CLS_Encryption.Decrypt(Row("hs_serialkey").ToString.Trim)
+                    .SerialKey = CLS_Encryption.Decrypt(Row("SP_SerialKey").ToString.Trim)
                     If Not IsDBNull(Row("sp_creationdate")) Then .CreationDate = Row("sp_creationdate")
                     If Not IsDBNull(Row("sp_isactive")) Then .IsActive = Row("sp_isactive")
                     Dim my_str_expirationdate As String = CLS_Encryption.Decrypt(Row("SP_ExpirationDate").ToString.Trim)
@@ -195,8 +195,8 @@ Namespace CHK_NET.DataLayer
                 Dim sql_get_columns As New System.Text.StringBuilder("select * from SatelliteProgram where 1=2")
                 Dim my_datatable_columns As DataTable = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(sql_get_columns.ToString, [GLOBAL].CONFIG.SystemConnectionString)
                 Dim Oret_arraylist_columns As New List(Of String)
-                For Each Row As DataRow In my_datatable_columns.Rows
-                    Oret_arraylist_columns.Add(Row("ColumnName").ToString.ToUpper)
+                For Each Column As DataColumn In my_datatable_columns.Columns
+                    Oret_arraylist_columns.Add(Column.ColumnName)
                 Next
                 Return Oret_arraylist_columns
             Catch ex As Exception

@@ -1,7 +1,8 @@
-' Shared by the SOAP stand-ins (stubs/EscribeXmlService, stubs/Guardata, stubs/LicenseService): an
-' HTTP listener on 127.0.0.1 that reads each SOAP 1.1 request, one at a time, hands the operation's
-' element to Ejecuta and answers with <operation>Response/<operation>Result, or with a SOAP fault that
-' carries the message of the exception Ejecuta throws. Guardata and LicenseService link this file.
+' Shared by the SOAP stand-ins (stubs/EscribeXmlService, stubs/Guardata, stubs/LicenseService,
+' stubs/StatisticalService): an HTTP listener on 127.0.0.1 that reads each SOAP 1.1 or 1.2 request, one
+' at a time, hands the operation's element to Ejecuta and answers in the request's SOAP version with
+' <operation>Response/<operation>Result, or with a SOAP fault (as SOAP 1.1 writes it) that carries the
+' message of the exception Ejecuta throws. Guardata, LicenseService and StatisticalService link this file.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -10,6 +11,7 @@ Imports System.Xml
 
 Public MustInherit Class ServicioSoap
     Protected Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
+    Private Const SOAP12 As String = "http://www.w3.org/2003/05/soap-envelope"
     Private ReadOnly listener As New HttpListener()
     Private ReadOnly espacio As String
 
@@ -49,21 +51,23 @@ Public MustInherit Class ServicioSoap
     End Sub
 
     Private Sub Atiende(ByVal ctx As HttpListenerContext)
+        Dim envelope As String = SOAP
         Dim op As XmlElement = Nothing
         Dim result As Object = Nothing
         Dim fault As Exception = Nothing
         Try
             Dim doc As New XmlDocument()
             doc.Load(ctx.Request.InputStream)
-            op = CType(doc.DocumentElement("Body", SOAP).FirstChild, XmlElement)
+            envelope = doc.DocumentElement.NamespaceURI
+            op = CType(doc.DocumentElement("Body", envelope).FirstChild, XmlElement)
             result = Ejecuta(op)
         Catch ex As Exception
             fault = ex
         End Try
         Dim ms As New MemoryStream()
         Using w = XmlWriter.Create(ms, New XmlWriterSettings With {.Encoding = New UTF8Encoding(False)})
-            w.WriteStartElement("soap", "Envelope", SOAP)
-            w.WriteStartElement("soap", "Body", SOAP)
+            w.WriteStartElement("soap", "Envelope", envelope)
+            w.WriteStartElement("soap", "Body", envelope)
             If fault Is Nothing Then
                 w.WriteStartElement(op.LocalName & "Response", espacio)
                 w.WriteStartElement(op.LocalName & "Result", espacio)
@@ -72,7 +76,7 @@ Public MustInherit Class ServicioSoap
                 w.WriteEndElement()
             Else
                 ' Without <detail/>, the client under Mono raises SoapHeaderException, not SoapException.
-                w.WriteStartElement("soap", "Fault", SOAP)
+                w.WriteStartElement("soap", "Fault", envelope)
                 w.WriteElementString("faultcode", "soap:Server")
                 w.WriteElementString("faultstring", fault.Message)
                 w.WriteElementString("detail", "")
@@ -80,7 +84,7 @@ Public MustInherit Class ServicioSoap
             End If
         End Using
         ctx.Response.StatusCode = If(fault Is Nothing, 200, 500)
-        ctx.Response.ContentType = "text/xml; charset=utf-8"
+        ctx.Response.ContentType = If(envelope = SOAP12, "application/soap+xml; charset=utf-8", "text/xml; charset=utf-8")
         ctx.Response.OutputStream.Write(ms.ToArray(), 0, CInt(ms.Length))
         ctx.Response.Close()
     End Sub

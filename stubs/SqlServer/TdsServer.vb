@@ -4,6 +4,8 @@
 ' transactions (begin, commit, rollback), several result sets, row counts, and PostgreSQL's errors as
 ' ERROR tokens so that SqlException carries the message. Each statement goes through TSql.Rewrite and
 ' runs on the local PostgreSQL that start.sh starts, as the login's user on the login's database.
+' SET FMTONLY and SET NO_BROWSETABLE (SchemaOnly and KeyInfo, which SqlCommandBuilder asks for) give
+' the result's columns with their tables, keys and identities from PostgreSQL's catalog (TABNAME, COLINFO).
 ' Result columns go back as int, bigint, smallint, bit, float, decimal, nvarchar, datetime, varbinary
 ' or uniqueidentifier.
 ' Start: dotnet SqlServer.dll <settings file> <folder of .sql files to apply first>
@@ -84,6 +86,12 @@ Public Class Session
     Private Db As NpgsqlConnection
     Private Tx As NpgsqlTransaction
     Private TxId As Long
+    ' SET FMTONLY ON: result columns only (CommandBehavior.SchemaOnly); SET NO_BROWSETABLE ON: with their
+    ' tables, keys and identities (CommandBehavior.KeyInfo, which SqlCommandBuilder asks for).
+    Private FmtOnly As Boolean
+    Private Browse As Boolean
+    Private Shared ReadOnly SetOption As New RegularExpressions.Regex("^\s*SET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\s*;?", RegularExpressions.RegexOptions.IgnoreCase)
+    Private Shared ReadOnly SetOptionsAtEnd As New RegularExpressions.Regex("(\s*SET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\s*;?)+\s*$", RegularExpressions.RegexOptions.IgnoreCase)
 
     Public Sub New(client As TcpClient)
         Me.Client = client
@@ -323,7 +331,8 @@ Public Class Session
                         If length = 8 Then value = BitConverter.ToDouble(data) Else If length = 4 Then value = CDbl(BitConverter.ToSingle(data))
                     Case &H6F
                         p.NpgsqlDbType = NpgsqlDbType.Timestamp
-                        If length = 8 Then value = Epoch.AddDays(BitConverter.ToInt32(data, 0)).AddMilliseconds(BitConverter.ToUInt32(data, 4) * 10.0 / 3)
+                        ' In whole milliseconds, as datetime columns hold them, so that a value read back compares equal.
+                        If length = 8 Then value = Epoch.AddDays(BitConverter.ToInt32(data, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(data, 4) * 10.0 / 3))
                         If length = 4 Then value = Epoch.AddDays(BitConverter.ToUInt16(data, 0)).AddMinutes(BitConverter.ToUInt16(data, 2))
                     Case &H24
                         p.NpgsqlDbType = NpgsqlDbType.Uuid
@@ -377,10 +386,18 @@ Public Class Session
     Private Sub Execute(sql As String, parameters As List(Of NpgsqlParameter), rpc As Boolean)
         Dim names As New Dictionary(Of String, String)
         Dim endToken As Byte = CByte(If(rpc, &HFE, &HFD))
+        ' The options before the statements hold for them, those after them for the next requests; in an
+        ' RPC's statement they hold for that call only, as in a procedure.
+        Dim fmtOnlyBefore As Boolean = FmtOnly, browseBefore As Boolean = Browse
+        sql = SetOptions(sql)
+        Dim after As String = SetOptionsAtEnd.Match(sql).Value
+        sql = sql.Substring(0, sql.Length - after.Length)
+        If sql.Trim() = "" Then Done(endToken, 0, 0, 0) : Flush() : Return
         Try
             Using cmd As New NpgsqlCommand(TSql.Rewrite(sql, names, parameters), Db, Tx)
                 cmd.Parameters.AddRange(parameters.ToArray())
-                Using reader As NpgsqlDataReader = cmd.ExecuteReader()
+                Using reader As NpgsqlDataReader = cmd.ExecuteReader(If(FmtOnly, Data.CommandBehavior.SchemaOnly, Data.CommandBehavior.Default) Or
+                                                                     If(Browse, Data.CommandBehavior.KeyInfo, Data.CommandBehavior.Default))
                     Do
                         If reader.FieldCount > 0 Then SendResult(reader, names, rpc)
                     Loop While reader.NextResult()
@@ -393,8 +410,22 @@ Public Class Session
             ErrorToken(50000, 16, message)
             Done(endToken, 2, 0, 0)
         End Try
+        SetOptions(after)
+        If rpc Then FmtOnly = fmtOnlyBefore : Browse = browseBefore
         Flush()
     End Sub
+
+    ''' <summary>Takes the SET FMTONLY and SET NO_BROWSETABLE options at the start of a batch; returns the rest.</summary>
+    Private Function SetOptions(sql As String) As String
+        Dim m As RegularExpressions.Match = SetOption.Match(sql)
+        While m.Success
+            Dim isOn As Boolean = m.Groups(2).Value.Equals("ON", StringComparison.OrdinalIgnoreCase)
+            If m.Groups(1).Value.Equals("FMTONLY", StringComparison.OrdinalIgnoreCase) Then FmtOnly = isOn Else Browse = isOn
+            sql = sql.Substring(m.Length)
+            m = SetOption.Match(sql)
+        End While
+        Return sql
+    End Function
 
     Private Sub SendResult(reader As NpgsqlDataReader, names As Dictionary(Of String, String), rpc As Boolean)
         Dim count As Integer = reader.FieldCount
@@ -405,6 +436,9 @@ Public Class Session
             rows.Add(row)
         End While
         Dim kinds(count - 1) As Col, scales(count - 1) As Integer, long_(count - 1) As Boolean
+        ' In browse mode PostgreSQL's catalog tells each column's table, key, identity, scale and length.
+        Dim schema As ObjectModel.ReadOnlyCollection(Of Schema.NpgsqlDbColumn) = If(Browse, reader.GetColumnSchema(), Nothing)
+        Dim spell = Function(name As String) If(names.ContainsKey(name), names(name), name)
         For c As Integer = 0 To count - 1
             Dim t As Type = reader.GetFieldType(c)
             kinds(c) = If(t Is GetType(Integer), Col.Int, If(t Is GetType(Long), Col.BigInt, If(t Is GetType(Short), Col.SmallInt,
@@ -422,11 +456,21 @@ Public Class Session
                     scales(c) = Math.Max(scales(c), (Decimal.GetBits(CDec(row(c)))(3) >> 16) And &HFF)
                 End If
             Next
+            If schema IsNot Nothing Then
+                If schema(c).NumericScale.HasValue Then scales(c) = schema(c).NumericScale.Value
+                long_(c) = long_(c) OrElse Not schema(c).ColumnSize.HasValue
+            End If
         Next
-        ' COLMETADATA
+        ' COLMETADATA; in browse mode the flags: 1 nullable, 8 updatable, &H10 identity.
         W(&H81) : U16(count)
         For c As Integer = 0 To count - 1
-            W(0, 0, 0, 0) : U16(1)
+            W(0, 0, 0, 0)
+            If schema Is Nothing Then
+                U16(1)
+            Else
+                U16(If(schema(c).AllowDBNull.GetValueOrDefault(True), 1, 0) Or
+                    If(schema(c).IsAutoIncrement.GetValueOrDefault(), &H10, If(schema(c).BaseTableName Is Nothing, 0, 8)))
+            End If
             Select Case kinds(c)
                 Case Col.Int : W(&H26, 4)
                 Case Col.BigInt : W(&H26, 8)
@@ -444,6 +488,21 @@ Public Class Session
             If names.TryGetValue(name, spelled) Then name = spelled
             BVarChar(If(name = "?column?", "", name))
         Next
+        If schema IsNot Nothing Then
+            ' TABNAME: each table as a name of one part; COLINFO: each column's number, table (0 for
+            ' an expression) and status (4 expression, 8 key, &H20 with the base column's own name).
+            Dim tables As List(Of String) = schema.Where(Function(s) s.BaseTableName IsNot Nothing).Select(Function(s) spell(s.BaseTableName)).Distinct().ToList()
+            W(&HA4) : U16(tables.Sum(Function(t) 3 + 2 * t.Length))
+            For Each t In tables : W(1) : UsVarChar(t) : Next
+            W(&HA5) : U16(schema.Sum(Function(s) 3 + If(s.BaseColumnName Is Nothing OrElse s.BaseColumnName = s.ColumnName, 0, 1 + 2 * s.BaseColumnName.Length)))
+            For c As Integer = 0 To count - 1
+                Dim s As Schema.NpgsqlDbColumn = schema(c)
+                Dim table As Integer = If(s.BaseTableName Is Nothing, 0, tables.IndexOf(spell(s.BaseTableName)) + 1)
+                Dim renamed As Boolean = s.BaseColumnName IsNot Nothing AndAlso s.BaseColumnName <> s.ColumnName
+                W(CByte(c + 1), CByte(table), CByte(If(table = 0, 4, 0) Or If(s.IsKey.GetValueOrDefault(), 8, 0) Or If(renamed, &H20, 0)))
+                If renamed Then BVarChar(spell(s.BaseColumnName))
+            Next
+        End If
         For Each row In rows
             W(&HD1)
             For c As Integer = 0 To count - 1

@@ -2,8 +2,9 @@
 -- and PostgreSQL lacks. The stand-in's server runs this file on its new database before database/.
 CREATE FUNCTION isnull(anycompatible, anycompatible) RETURNS anycompatible
     LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
-CREATE FUNCTION getdate() RETURNS timestamp(3)
-    LANGUAGE sql STABLE AS 'SELECT localtimestamp(3)';
+-- In steps of 1/300 second as SQL Server's datetime, so that a value read and sent back compares equal.
+CREATE FUNCTION getdate() RETURNS timestamp(3) LANGUAGE sql STABLE AS
+    'SELECT date_trunc(''second'', localtimestamp) + round(extract(microseconds FROM localtimestamp) % 1000000 * 0.0003) * interval ''10 ms'' / 3';
 CREATE FUNCTION len(text) RETURNS integer
     LANGUAGE sql IMMUTABLE AS 'SELECT length(rtrim($1))';
 CREATE FUNCTION charindex(text, text) RETURNS integer

@@ -20,6 +20,12 @@ Public Module [GLOBAL]
 
     Public LoadFromDbMinetra As Boolean
 
+    ''' <summary>
+    ''' La configuración corporativa: de dónde se leen, con LoadFromDbMinetra, el correo y el proxy
+    ''' (Welravia DataLayer.CLS_CONFIG99.GetConfigDbMinetra).
+    ''' </summary>
+    Public CONFIG_CORP As BusinessLayer.CLS_ConfigCorp
+
     Public SateliteProductName As String
 
 End Module

@@ -17,6 +17,7 @@
 '                                   to the length of a char type (1 when none is given)
 '   #name                        -> "#name"; SELECT ... INTO #name -> SELECT ... INTO TEMP "#name"
 '   IF (OBJECT_ID('tempdb..#t') IS NOT NULL) DROP TABLE #t -> DROP TABLE IF EXISTS "#t"
+'   DELETE alias FROM table alias ... -> DELETE FROM table WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
 ' Parameters stay as @name: Npgsql binds them.
 Imports System.Globalization
 Imports Npgsql
@@ -191,6 +192,13 @@ Public Module TSql
                         Dim drop As Integer = Match(t, n, "(", "object_id", "(", "?", ")", "is", "not", "null", ")", "drop", "table")
                         If drop < 0 Then drop = Match(t, n, "object_id", "(", "?", ")", "is", "not", "null", "drop", "table")
                         If drop >= 0 Then out.Append("DROP TABLE IF EXISTS ") : i = drop : Continue While
+                    End If
+                    If w = "delete" AndAlso n >= 0 AndAlso t(n).Kind = Kind.Word AndAlso Not Is_(t, n, "from") AndAlso Is_(t, NextSig(t, n), "from") Then
+                        Dim table As Token = t(NextSig(t, NextSig(t, n)))
+                        out.Append("DELETE FROM ").Append(If(table.Kind = Kind.Quoted, """" & table.Text.ToLowerInvariant() & """", table.Text))
+                        out.Append(" WHERE ctid IN (SELECT ").Append(t(n).Text).Append(".ctid FROM")
+                        limits.Push(New KeyValuePair(Of Integer, String)(depth, ")"))
+                        i = NextSig(t, n) + 1 : Continue While
                     End If
                     Remember(tk.Text, creating, names, t, i)
                     If w = "dbo" AndAlso Is_(t, i + 1, ".") Then

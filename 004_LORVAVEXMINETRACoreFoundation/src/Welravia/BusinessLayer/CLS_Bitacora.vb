@@ -3,6 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Corp.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.Classes
+Imports CLS_USUARIO = LORVAVEX.EVRERA.Classes.CLS_ELEMENTO
 
 Namespace Welravia.BusinessLayer
 Public Class CLS_Bitacora

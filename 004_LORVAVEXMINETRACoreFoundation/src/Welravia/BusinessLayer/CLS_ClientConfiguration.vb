@@ -252,7 +252,7 @@ Public Class CLS_ClientConfiguration
         Return LogData.UpdateOptionTypeId
     End Function
 
-    Private LogData As New CLS_CONFIG99
+    Private LogData As New DataLayer.CLS_CONFIG99
 
 End Class
 End Namespace

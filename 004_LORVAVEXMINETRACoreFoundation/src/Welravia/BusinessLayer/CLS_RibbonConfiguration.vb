@@ -3,7 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 
 Namespace Welravia.BusinessLayer
 ''' <summary>
-''' Business facade over the ribbon data layer. Pages are type 0, groups type 1 and items type 2,
+''' Business facade over the ribbon data layer. Pages are type 2, groups type 3 and items type 5,
 ''' each linked to its container through ParentId.
 ''' </summary>
 Public Class CLS_RibbonConfiguration
@@ -55,12 +55,12 @@ Public Class CLS_RibbonConfiguration
                 ' When the page already exists nothing is inserted, but the method still returns
                 ' True.
                 If Me.PageAlreadyExists(PageName) = False Then
-                    Dim RibbonConfigurationInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 0, .ParentId = 0, .ProgramCode = ProgramCode}
+                    Dim RibbonConfigurationInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 2, .ParentId = 0, .ProgramCode = ProgramCode}
                     pageId = Me.InsertParent(RibbonConfigurationInfo)
 
                     ' Each new page gets one group with the page's own name, and all options go
                     ' under it.
-                    Dim rcfgInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 1, .ParentId = pageId, .ProgramCode = ProgramCode}
+                    Dim rcfgInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 3, .ParentId = pageId, .ProgramCode = ProgramCode}
                     Dim groupId As Integer = Me.InsertParent(rcfgInfo)
 
                     Dim optionMenu As DataTable = Me.GetOptionMenu
@@ -68,7 +68,7 @@ Public Class CLS_RibbonConfiguration
                     For Each O In OptionNames
                         Dim M As Integer = Me.GetMenuOptionId(O, optionMenu)
                         If M > 0 Then
-                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = O, .ItemType = 2, .MenuOptionId = M, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
+                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = O, .ItemType = 5, .MenuOptionId = M, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
                             Me.InsertChild(childInfo)
                             ' The order only advances for options that resolved, so it stays
                             ' gapless. For A, unknown B and C the orders are 0 and 1.
@@ -104,7 +104,7 @@ Public Class CLS_RibbonConfiguration
             .Descripcion = PageName
             .ParentId = 0
             .Order = 0
-            .ItemType = 0
+            .ItemType = 2
             .ProgramCode = ProgramCode
             ' The lookup key is program code, item type, description and parent, so calling again
             ' returns the existing page instead of adding a duplicate.
@@ -122,7 +122,7 @@ Public Class CLS_RibbonConfiguration
             .Descripcion = GroupName
             .ParentId = PageId
             .Order = Order
-            .ItemType = 1
+            .ItemType = 3
             .ProgramCode = ProgramCode
             .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
         End With
@@ -146,7 +146,7 @@ Public Class CLS_RibbonConfiguration
                 ' only value that can change is its order.
                 .MenuOptionId = Me.CDR.GetOptionMenu(OptionName, ProgramCode)
                 .Descripcion = OptionName
-                .ItemType = 2
+                .ItemType = 5
                 .Order = pageOrder
                 .ParentId = GroupId
                 .ProgramCode = ProgramCode
@@ -182,7 +182,7 @@ Public Class CLS_RibbonConfiguration
         Dim RibbonConfigurationInfo As New CLS_RibbonConfigurationInfo
         With RibbonConfigurationInfo
             .Descripcion = GroupName
-            .ItemType = 1
+            .ItemType = 3
             .ParentId = PageId
             .Order = 9999
             .ProgramCode = ProgramCode

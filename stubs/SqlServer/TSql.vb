@@ -18,6 +18,8 @@
 '   #name                        -> "#name"; SELECT ... INTO #name -> SELECT ... INTO TEMP "#name"
 '   IF (OBJECT_ID('tempdb..#t') IS NOT NULL) DROP TABLE #t -> DROP TABLE IF EXISTS "#t"
 '   DELETE alias FROM table alias ... -> DELETE FROM table WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
+'   UPDATE alias SET alias.col = ... FROM table alias ... -> UPDATE table AS alias SET col = ...
+'                                   WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
 ' Parameters stay as @name: Npgsql binds them.
 Imports System.Globalization
 Imports Npgsql
@@ -138,6 +140,7 @@ Public Module TSql
         Dim limits As New Stack(Of KeyValuePair(Of Integer, String))
         Dim creating As Boolean = False
         Dim open As Boolean = False, statement As String = Nothing, insertSelect As Boolean = False
+        Dim updateAlias As String = Nothing
         SyncLock Spellings
             For Each pair In Spellings : names(pair.Key) = pair.Value : Next
         End SyncLock
@@ -164,7 +167,7 @@ Public Module TSql
                             out.Append(";"c)
                             creating = False
                         End If
-                        open = True : statement = w : insertSelect = (w = "insert")
+                        open = True : statement = w : insertSelect = (w = "insert") : updateAlias = Nothing
                     End If
                     If w = "select" OrElse w = "values" Then insertSelect = False
                     If w = "create" AndAlso Is_(t, n, "table") Then creating = True
@@ -192,6 +195,28 @@ Public Module TSql
                         Dim drop As Integer = Match(t, n, "(", "object_id", "(", "?", ")", "is", "not", "null", ")", "drop", "table")
                         If drop < 0 Then drop = Match(t, n, "object_id", "(", "?", ")", "is", "not", "null", "drop", "table")
                         If drop >= 0 Then out.Append("DROP TABLE IF EXISTS ") : i = drop : Continue While
+                    End If
+                    If w = "update" AndAlso n >= 0 AndAlso t(n).Kind = Kind.Word AndAlso Is_(t, NextSig(t, n), "set") Then
+                        Dim f As Integer = NextSig(t, n), d As Integer = 0
+                        While f >= 0 AndAlso Not Is_(t, f, ";") AndAlso Not (d = 0 AndAlso Is_(t, f, "from"))
+                            If Is_(t, f, "(") Then d += 1
+                            If Is_(t, f, ")") Then d -= 1
+                            f = NextSig(t, f)
+                        End While
+                        If f >= 0 AndAlso Is_(t, f, "from") AndAlso Is_(t, NextSig(t, NextSig(t, f)), t(n).Text) Then
+                            updateAlias = t(n).Text
+                            out.Append("UPDATE ").Append(t(NextSig(t, f)).Text).Append(" AS ").Append(updateAlias)
+                            i = n + 1 : Continue While
+                        End If
+                    End If
+                    If updateAlias IsNot Nothing AndAlso w = "from" AndAlso depth = 0 Then
+                        out.Append("WHERE ctid IN (SELECT ").Append(updateAlias).Append(".ctid FROM")
+                        limits.Push(New KeyValuePair(Of Integer, String)(depth, ")"))
+                        updateAlias = Nothing
+                        i += 1 : Continue While
+                    End If
+                    If updateAlias IsNot Nothing AndAlso tk.Text = updateAlias AndAlso Is_(t, i + 1, ".") AndAlso Is_(t, NextSig(t, i + 2), "=") Then
+                        i += 2 : Continue While
                     End If
                     If w = "delete" AndAlso n >= 0 AndAlso t(n).Kind = Kind.Word AndAlso Not Is_(t, n, "from") AndAlso Is_(t, NextSig(t, n), "from") Then
                         Dim table As Token = t(NextSig(t, NextSig(t, n)))

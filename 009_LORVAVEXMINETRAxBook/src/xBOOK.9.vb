@@ -68,7 +68,7 @@ Partial Public Class xBook
 								sNumConcepto_dif = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_Concepto_Dif from tep01OrdenesCambio with (nolock) where Num_OrdenTrabajo={0} and Activo=1", ResourceStrings.a(1443242986), ResourceStrings.a(1443273268)), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
 								sNumOrdenCambio = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", sNumConcepto_dif.ToString.Replace("'", "''"), iNumOrdenTrabajo), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
 
-								Dim loPrecioUnitario As New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")
+								Dim loPrecioUnitario As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")
 								Dim nPrecioUnitario As Double = 0
 								If loPrecioUnitario.HeaderTable IsNot Nothing AndAlso loPrecioUnitario.HeaderTable.Rows.Count > 0 AndAlso loPrecioUnitario.HeaderTable.Rows(0)("Precio_Unitario") <> 0 Then
 									nPrecioUnitario = loPrecioUnitario.HeaderTable.Rows(0)("Precio_Unitario")
@@ -123,7 +123,7 @@ Partial Public Class xBook
 					sNumConcepto = CallByName(oForm.spdEncabezado, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443273334)).ToString.Trim
 					Try
 						Dim sFiltro As String = String.Format("Num_Obra={0};Num_Concepto='{1}'", ResourceStrings.a(1443273334), sNumConcepto)
-						nNumVersion = New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("tep.usp_FactorActualizacionOC_GetVersion", sFiltro).HeaderTable.Rows(0)(ResourceStrings.a(1443273334))
+						nNumVersion = New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.usp_FactorActualizacionOC_GetVersion", sFiltro).HeaderTable.Rows(0)(ResourceStrings.a(1443273334))
 					Catch ex As Exception
 						MsgBox(String.Format("Error al obtener la versión actual del factor de actualización:{1}{0}", ex.Message, sSQL))
 						Return False
@@ -197,7 +197,7 @@ Partial Public Class xBook
 								Return False
 							End If
 
-							Dim loPrecio As New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumConcepto + ";Version_PU=0")
+							Dim loPrecio As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumConcepto + ";Version_PU=0")
 							Dim dcCostoUnitarioSistema As Double = 0 'validar los precios unitarios contra el sistema
 							If loPrecio.HeaderTable IsNot Nothing AndAlso loPrecio.HeaderTable.Rows.Count > 0 AndAlso loPrecio.HeaderTable.Rows(0)("Precio_Unitario") <> 0 Then
 								dcCostoUnitarioSistema = loPrecio.HeaderTable.Rows(0)("Precio_Unitario")
@@ -223,7 +223,7 @@ Partial Public Class xBook
 									sSQL = String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", sNumConcepto_dif.ToString.Replace("'", "''"), nNumOrdenTrabajo)
 									sNumOrdenCambio = SqlHelper.ExecuteScalar(sSQL, EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
 
-									Dim loPrecio As New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")
+									Dim loPrecio As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")
 									Dim dcCostoUnitarioSist As Double = 0 'validar los precios unitarios contra el sistema
 									If loPrecio.HeaderTable IsNot Nothing AndAlso loPrecio.HeaderTable.Rows.Count > 0 AndAlso loPrecio.HeaderTable.Rows(0)("Precio_Unitario") <> 0 Then
 										dcCostoUnitarioSist = loPrecio.HeaderTable.Rows(0)("Precio_Unitario")

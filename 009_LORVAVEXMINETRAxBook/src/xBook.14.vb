@@ -2,6 +2,7 @@ Imports System.Globalization
 Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.DataLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
 Partial Public Class xBook
 

@@ -4,6 +4,7 @@ Imports LORVAVEX.MINETRA.LogicLayer.BusinessLayer
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.[GLOBAL]
 Imports LORVAVEX.EVRERA.DataAccess
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
 Partial Public Class xBook
     Private Shared Function ValidateItemRowCode(item As Object, grid As Object) As Boolean

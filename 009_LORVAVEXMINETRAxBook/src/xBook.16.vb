@@ -3,6 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.Classes
 Imports LORVAVEX.EVRERA.DataAccess
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
 Partial Public Class xBook
 

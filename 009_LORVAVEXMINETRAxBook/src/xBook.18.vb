@@ -120,7 +120,7 @@ Partial Public Class xBook
                 ' outer handler.
                 Dim drenc = Dtenc.Rows(0)
                 Numdocto = drenc(ResourceStrings.GetString(1443274598))
-                Dim oDown As New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset(ResourceStrings.GetString(1443251154), String.Format(ResourceStrings.GetString(1443251145), Sel, Numdocto.ToString))
+                Dim oDown As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset(ResourceStrings.GetString(1443251154), String.Format(ResourceStrings.GetString(1443251145), Sel, Numdocto.ToString))
                 If oDown.HeaderTable IsNot Nothing AndAlso oDown.HeaderTable.Rows.Count > 0 Then
                     ' Each field is set under the same name as the source column of the first
                     ' returned row.

@@ -30,7 +30,7 @@ Partial Public Class xBook
                 If MsgBox(String.Format("Se encontró el procedimiento Nro {0}, agregarlo como hijo del módulo actual ?", numDocto.Trim), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     ' Apostrophes are doubled before the values go into the filter. Row 0 of
                     ' BookDoc's header table must exist, or this line throws.
-                    Dim bkPRC As New BusinessLayer.CLS_BookDataset(ResourceStrings.a(1443251154), String.Format(ResourceStrings.a(1443336812), ResourceStrings.a(1443248708), numDocto.Replace("'", "''"), ResourceStrings.a(1443273334), BookDoc.dtEnc.Rows(0).Item(ResourceStrings.a(1443274598)).ToString.Replace("'", "''")))
+                    Dim bkPRC As New DataLayer.Datasets.CLS_BookDataset(ResourceStrings.a(1443251154), String.Format(ResourceStrings.a(1443336812), ResourceStrings.a(1443248708), numDocto.Replace("'", "''"), ResourceStrings.a(1443273334), BookDoc.dtEnc.Rows(0).Item(ResourceStrings.a(1443274598)).ToString.Replace("'", "''")))
                     Dim BookPRC As New BusinessLayer.CLS_Book_Document(New BusinessLayer.CLS_Book().GetBook(ResourceStrings.a(1443251154)))
                     ' The procedure's book is positioned from the first header row, so a filter
                     ' matching nothing throws before the grid is touched.
@@ -60,7 +60,7 @@ Partial Public Class xBook
                         dr.Item(ResourceStrings.a(1443266744)) = drD.Item(ResourceStrings.a(1443273427))
                         dr.Item(ResourceStrings.a(1443266879)) = drD.Item(ResourceStrings.a(1443273450))
                         dr.Item(ResourceStrings.a(1443280265)) = drD.Item(ResourceStrings.a(1443280265))
-                        Dim RrdP As New BusinessLayer.CLS_BookDataset(ResourceStrings.a(1443336834), String.Format("{0} = '{1}'", ResourceStrings.a(1443270246), drD.Item(ResourceStrings.a(1443273450)).ToString.Replace("'", "''")))
+                        Dim RrdP As New DataLayer.Datasets.CLS_BookDataset(ResourceStrings.a(1443336834), String.Format("{0} = '{1}'", ResourceStrings.a(1443270246), drD.Item(ResourceStrings.a(1443273450)).ToString.Replace("'", "''")))
 
                         ' This header field is also the divisor tested below, so a detail row with
                         ' no matching header row throws, and the whole import goes to the error

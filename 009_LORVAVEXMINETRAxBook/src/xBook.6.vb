@@ -13,8 +13,8 @@ Partial Public Class xBook
         Dim rowData As System.Windows.Forms.DataGridViewRow
         Dim dRows As System.Data.DataTable
         Dim dt As System.Data.DataTable
-        Dim dsHead As LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_BookDataset  'Datatable
-        Dim dsCatalogo As LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_BookDataset
+        Dim dsHead As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset  'Datatable
+        Dim dsCatalogo As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset
         Dim doctoBok As LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_Book_Document  'recuperación del documento en BOOK
 
         Dim CveTrans As String
@@ -65,7 +65,7 @@ Partial Public Class xBook
                         ' Quotes are doubled so a key with an apostrophe stays one SQL literal,
                         ' e.g. O'B becomes 'O''B'.
                         tableId = String.Format("SELECT CveDocto FROM {0} WHERE CveDocto='{1}'", "CveDocto", CveBook.Replace("'", "''"))
-                        dsHead = New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("TableHead", tableId)
+                        dsHead = New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("TableHead", tableId)
 
                         Try
                             ' An empty header result means the document is not defined in BOOK;
@@ -142,7 +142,7 @@ Partial Public Class xBook
                                 dsGrid.CurrentRow.Cells("Surtir").Value = temp
                                 ' The catalog detail is looked up by order key and lot/serial; the
                                 ' cell keeps its value when nothing matches.
-                                dsCatalogo = New CoreFoundation.eBook.BusinessLayer.CLS_BookDataset("TableBody", "SELECT CatalogoDetalle FROM D_AuxVentas where CveDocto='" & clavePed.Replace("'", "''") & "' and Cve1Serie='" & CveTrans.Replace("'", "''") & "';")
+                                dsCatalogo = New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("TableBody", "SELECT CatalogoDetalle FROM D_AuxVentas where CveDocto='" & clavePed.Replace("'", "''") & "' and Cve1Serie='" & CveTrans.Replace("'", "''") & "';")
                                 If dsCatalogo IsNot Nothing AndAlso dsCatalogo.HeaderTable.Rows.Count > 0 Then
                                     dsGrid.CurrentRow.Cells("CveCatalogo").Value = dsCatalogo.HeaderTable.Rows(0).Item("CatalogoDetalle")
                                 End If

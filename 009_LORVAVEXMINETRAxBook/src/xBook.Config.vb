@@ -15,7 +15,7 @@ Partial Public Class xBook
                 o_Doc.SetNumDocto(1)
                 Dim iClvEnc As Integer = o_Doc.dtEnc.Rows(0).Item("clvEncBookV5")
 
-                Dim BDS As New BusinessLayer.CLS_BookDataset("EBOOKv5XConfig", String.Format("Select top 1 1 from BookTipoDoctoV5 with (nolock) Where clvEncBookV5='{0}' and tipoDoctoV5='{1}'", sTipoDocto.Replace("'", "''"), iClvEnc))
+                Dim BDS As New DataLayer.Datasets.CLS_BookDataset("EBOOKv5XConfig", String.Format("Select top 1 1 from BookTipoDoctoV5 with (nolock) Where clvEncBookV5='{0}' and tipoDoctoV5='{1}'", sTipoDocto.Replace("'", "''"), iClvEnc))
                 If Not BDS.HeaderTable Is Nothing Then
                     If BDS.HeaderTable.Rows.Count > 0 Then
                         If sFolioDocto.Trim = String.Empty Then

@@ -10,6 +10,8 @@ Namespace eBook.BusinessLayer
         Public Property ConnectionString As String
 #End Region
 #Region "Constructor"
+        Public Sub New()
+        End Sub
         ''' <summary>
         ''' A Nothing Template leaves every property at its initial value.
         ''' </summary>

@@ -1,0 +1,117 @@
+Imports System.Data.SqlClient
+Imports LORVAVEX.EVRERA.DataAccess
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
+Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
+
+' C22, C27 and xBook's book document: views, a book's header and detail rows, through the book
+' registry, the book tables and the SQL Server stand-in.
+Public Class BookTests
+
+    Private ReadOnly Data As New CLS_BaseDataObject()
+
+    Public Sub New()
+        CLS_BaseDataObjectTests.UseShippedConfig()
+        Data.ConnectionString = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        LORVAVEX.EVRERA.GLOBAL.gUsuario = New LORVAVEX.EVRERA.Classes.CLS_ELEMENTO With {.Login = "LIBROS"}
+    End Sub
+
+    ''' <summary>
+    ''' A registered book with its tables and one header row per name given; returns the book.
+    ''' </summary>
+    Private Function NewBook(ParamArray Documents As String()) As CLS_BookInfo
+        Dim Registry As New DAL.CLS_Conf_Bloq()
+        Dim Id As Integer = Registry.Insert(New CLS_BookInfo With {.Name = "LIBRO" & Guid.NewGuid().ToString("N").Substring(0, 12)})
+        Assert.True(New DAL.CLS_MAESTRA().CreateBookTablesOnlyFixedFields(Id))
+        For Each Document As String In Documents
+            Data.ExecuteNonQuery(String.Format("INSERT INTO BOOK_H_{0} (RowId, IdBook, Valid, Erased, ShowedName) VALUES (NEWID(), {0}, 1, 0, @Name)", Id), {"@Name"}, {Document})
+        Next
+        Return Registry.GetBook(Id)
+    End Function
+
+    Private Function Header(ByVal Book As CLS_BookInfo, ByVal ShowedName As String) As DataRow
+        Return Data.ExecuteDatatable(String.Format("SELECT * FROM BOOK_H_{0} WHERE ShowedName = @Name", Book.Id), {"@Name"}, {ShowedName}).Rows.Cast(Of DataRow).SingleOrDefault()
+    End Function
+
+    <Fact>
+    Public Sub BookDatasetSavesItsFilteredRowsStampedAndDeletesLogically()
+        Dim Book As CLS_BookInfo = NewBook("A", "B")
+        Dim Dataset As New CLS_BookDataset(Book.Name, "ShowedName = 'A'")
+        Assert.Equal("A", Dataset.HeaderTable.Rows.Cast(Of DataRow).Single()("ShowedName"))
+        Dataset.HeaderTable.Rows(0)("ShowedName") = "A2"
+        Dim Added As DataRow = Dataset.HeaderTable.NewRow()
+        Added("ShowedName") = "C"
+        Dataset.HeaderTable.Rows.Add(Added)
+        Dataset.Update()
+
+        Assert.Equal("LIBROS", Header(Book, "A2")("UpdateBy"))
+        Assert.False(IsDBNull(Header(Book, "A2")("UpdateOn")))
+        Dim Inserted As DataRow = Header(Book, "C")
+        Assert.Equal("LIBROS", Inserted("EntryBy"))
+        Assert.Equal(Book.Id, CInt(Inserted("IdBook")))
+        Assert.False(IsDBNull(Inserted("RowId")))
+
+        Dataset = New CLS_BookDataset(Book.Name, "ShowedName = 'B'")
+        Dataset.HeaderTable.Rows(0).Delete()
+        Dataset.Update()
+        Assert.True(CBool(Header(Book, "B")("Erased")))
+        Assert.Equal(3, CInt(Data.ExecuteScalar("SELECT COUNT(*) FROM BOOK_H_" & Book.Id, Nothing, Nothing)))
+    End Sub
+
+    <Fact>
+    Public Sub BookDatasetUpdateJoinsTheOpenSqlHelperTransaction()
+        Dim Book As CLS_BookInfo = NewBook("A")
+        Using Connection As New SqlConnection(Data.ConnectionString)
+            Connection.Open()
+            Dim Transaction As SqlTransaction = Connection.BeginTransaction()
+            SqlHelper.CHKConnections = New Dictionary(Of String, Tuple(Of SqlConnection, SqlTransaction)) From {{Data.ConnectionString, Tuple.Create(Connection, Transaction)}}
+            Try
+                Dim Dataset As New CLS_BookDataset(Book.Name, "ShowedName = 'A'")
+                Dataset.HeaderTable.Rows(0)("ShowedName") = "A2"
+                Dataset.Update()
+                Dim Inside As New SqlCommand("SELECT COUNT(*) FROM BOOK_H_" & Book.Id & " WHERE ShowedName = 'A2'", Connection, Transaction)
+                Assert.Equal(1, CInt(Inside.ExecuteScalar()))
+                Transaction.Rollback()
+            Finally
+                SqlHelper.CHKConnections = Nothing
+            End Try
+        End Using
+        Assert.NotNull(Header(Book, "A"))
+    End Sub
+
+    <Fact>
+    Public Sub BookDocumentLoadsTheHeaderAndDetailOfItsNumber()
+        Dim Book As CLS_BookInfo = NewBook("A", "B")
+        Dim First As DataRow = Header(Book, "A")
+        For Each RowId As Object In {First("RowId"), First("RowId"), Header(Book, "B")("RowId")}
+            Data.ExecuteNonQuery(String.Format("INSERT INTO BOOK_D_{0} (RowId, IdBook, Valid, deleted) VALUES (@RowId, {0}, 1, 0)", Book.Id), {"@RowId"}, {RowId})
+        Next
+        Dim Document As New CLS_Book_Document(New DAL.CLS_Conf_Bloq().GetBook(Book.Name))
+        Document.SetNumDocto(CInt(First("NUM_DOC")))
+        Assert.Equal("A", Document.dtEnc.Rows.Cast(Of DataRow).Single()("ShowedName"))
+        Assert.Equal(2, Document.dtDet.Rows.Count)
+        Document.SetNumDocto(CInt(First("NUM_DOC")) + 100)
+        Assert.Equal(0, Document.dtEnc.Rows.Count + Document.dtDet.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ViewIsFoundByItsCriteriaAndListedInItsBooksHelp()
+        Dim Book As CLS_BookInfo = NewBook()
+        Dim Name As String = "VISTA" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim Columns As String() = {"DESC_DOC", "CVE_BLOQ", "TIPO_DOC", "ESTATUS", "VERSION"}
+        Dim ViewId As Integer = Data.InsertRow("CE01DOCS", Columns, {Name, Book.Id, DAL.CLS_VIEW.TIPO_VISTA, "A", "1.0"})
+        Data.InsertRow("CE01DOCS", Columns, {Name, Book.Id, 0, "A", "1.0"})
+        Data.InsertRow("CE01DOCS", Columns, {Name & "X", Book.Id, DAL.CLS_VIEW.TIPO_VISTA, "I", "1.0"})
+
+        Dim Found As CLS_View = CLS_View.FindBy(New CLS_View() With {.BookId = Book.Id}).Single()
+        Assert.Equal(ViewId, Found.Id)
+        Assert.Equal(Name, Found.Description)
+        Assert.Equal("1.0", Found.Version)
+        Assert.Equal(Name & "X", CLS_View.FindBy(New CLS_View() With {.BookId = Book.Id, .Status = "I"}).Single().Description)
+        Assert.Equal(ViewId, CLS_View.SimpleHelp_FindBy(New CLS_View() With {.Description = Name}).Single().Id)
+        Assert.Equal(ViewId, CInt(CLS_View.GetSimpleHelpTable(Book.Id).Rows.Cast(Of DataRow).Single()("CVE_DOC")))
+        Assert.Equal(ViewId, New CLS_View().GetId(Name))
+    End Sub
+
+End Class

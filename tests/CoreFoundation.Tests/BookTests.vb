@@ -6,7 +6,8 @@ Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
 ' C22, C27 and xBook's book document: views, a book's header and detail rows, through the book
-' registry, the book tables and the SQL Server stand-in.
+' registry, the book tables and the SQL Server stand-in. The session user (gUsuario) is shared with UserTests.
+<Collection("gUsuario")>
 Public Class BookTests
 
     Private ReadOnly Data As New CLS_BaseDataObject()

@@ -5,6 +5,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects.CLS_EnvironmentVari
 
 ' C1 users and their groups (CLS_User), C2 super users (CLS_SuperUser), C34 the session user's
 ' environment variables, on the SQL Server stand-in.
+<Collection("gUsuario")>
 Public Class UserTests
 
     Public Sub New()

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 
+Imports LORVAVEX.EVRERA
 Imports LORVAVEX.EVRERA.DataAccess
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects

@@ -2,7 +2,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 
 Namespace eBOOK.DataLayer
 ''' <summary>
-''' A book's table names by its id, as CLS_BookDataset reads them.
+''' A book's table names by its id, as CLS_BookDataset reads them, and a simple query of a book's table.
 ''' </summary>
 Public Module Functions
 
@@ -19,6 +19,17 @@ Public Module Functions
 
     Public Function GetDetailTableName(ByVal BookId As Integer, ByVal ConnectionString As String) As String
         Return CLS_MAESTRA.DetailTableName(GetRegisteredBook(New CLS_Conf_Bloq(ConnectionString), BookId))
+    End Function
+
+    ''' <summary>
+    ''' SELECT Columns FROM TableName WHERE Filter, on the system database.
+    ''' </summary>
+    Public Function GetSimpleQueryTable(ByVal Columns As String(), ByVal TableName As String, ByVal Filter As String) As DataTable
+        Return GetSimpleQueryTable(Columns, TableName, Filter, New CLS_BaseDataObject().ConnectionString)
+    End Function
+
+    Public Function GetSimpleQueryTable(ByVal Columns As String(), ByVal TableName As String, ByVal Filter As String, ByVal ConnectionString As String) As DataTable
+        Return (New CLS_BaseDataObject With {.ConnectionString = ConnectionString}).ExecuteDatatable(String.Format("SELECT {0} FROM {1} WHERE {2}", String.Join(", ", Columns), TableName, Filter), Nothing, Nothing)
     End Function
 
     Private Function GetRegisteredBook(ByVal Registry As CLS_Conf_Bloq, ByVal BookId As Integer) As CLS_BookInfo

@@ -736,7 +736,7 @@ Namespace eBook.BusinessLayer
                         Dim RequestTable As DataTable = Functions.GetSimpleQueryTable(DataSelect, TableName, String.Format("{0}='{1}'", Me.FieldName, ActualData.Trim.Replace("'", "''")))
                         If Not RequestTable Is Nothing AndAlso RequestTable.Rows.Count > 0 Then
                             If Not IsDBNull(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num)) Then
-                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Num_Doc) Then
+                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num) Then
                                     Return CInt(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num))
                                 End If
                             End If
@@ -770,7 +770,7 @@ Namespace eBook.BusinessLayer
                         Dim RequestTable As DataTable = Functions.GetSimpleQueryTable(DataSelect, TableName, String.Format("{0}='{1}'", Me.FieldName, ActualData.Trim.Replace("'", "''")), ConnectionString)
                         If Not RequestTable Is Nothing AndAlso RequestTable.Rows.Count > 0 Then
                             If Not IsDBNull(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num)) Then
-                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Num_Doc) Then
+                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num) Then
                                     Return CInt(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num))
                                 End If
                             End If
@@ -803,7 +803,7 @@ Namespace eBook.BusinessLayer
                         Dim RequestTable As DataTable = Functions.GetSimpleQueryTable(DataSelect, TableName, String.Format("{0}='{1}'", Me.FieldName, ActualData.Trim.Replace("'", "''")), ConnectionString)
                         If Not RequestTable Is Nothing AndAlso RequestTable.Rows.Count > 0 Then
                             If Not IsDBNull(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num)) Then
-                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Num_Doc) Then
+                                If ActualNumberDocId <> RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num) Then
                                     Return CInt(RequestTable.Rows(0).Item(My.Resources.FLD_Doc_Num))
                                 End If
                             End If
@@ -824,7 +824,7 @@ Namespace eBook.BusinessLayer
         ''' Guarda o actualiza la información del campo
         ''' </summary>
         Public Function Save() As Int32
-            Return Save(SystemConnectionString)
+            Return Save(LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
         End Function
         ''' <summary>
         ''' Guarda o actualiza la información del campo
@@ -1134,7 +1134,7 @@ Namespace eBook.BusinessLayer
                             .BaseField = BackupField.BaseField
                         End With
                         With NumberField
-                            .FuncionAutomatica = BackupField.BaseField.ToString.Chars(0)
+                            .CmpBase = BackupField.BaseField.ToString.Chars(0)
                         End With
                     End If
                     If Not BackupField.BindingField.Trim.ToUpper = ExamineField.BindingField.Trim.ToUpper Then
@@ -1145,7 +1145,7 @@ Namespace eBook.BusinessLayer
                             .BindingField = BackupField.BindingField
                         End With
                         With NumberField
-                            .FuncionAutomatica = BackupField.BindingField
+                            .Cmp_Binding = BackupField.BindingField
                         End With
                     End If
                     If Not BackupField.BindingTable = ExamineField.BindingTable Then
@@ -1167,7 +1167,7 @@ Namespace eBook.BusinessLayer
                             .Definitive = BackupField.Definitive
                         End With
                         With NumberField
-                            .Tab_Bng = IIf(BackupField.Definitive, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
+                            .Rel_Def = IIf(BackupField.Definitive, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
                         End With
                     End If
                     If Not BackupField.Description.Trim.ToUpper = ExamineField.Description.Trim.ToUpper Then
@@ -1441,7 +1441,7 @@ Namespace eBook.BusinessLayer
         Public Shared Function GetFields(ByVal TemplateId As Int32) As List(Of CLS_Template_Fields)
             Dim con As List(Of CLS_Template_Fields)
             Try
-                con = GetFields(SystemConnectionString, TemplateId)
+                con = GetFields(LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString, TemplateId)
                 Return con
             Catch ex As Exception
                 Dim es As String = String.Format("No se puede obtener los campos de esta plantilla. Error: {0}", ex.Message)

@@ -1,0 +1,42 @@
+-- Template fields of the yes-type (My.Resources.Ltr_YesPhrase) and grids (CoreFoundation eBOOK
+-- DataLayer CLS_DOC_CVE02, through BusinessLayer CLS_Template_Fields; CLS_Template.VerifyTemplateFields's
+-- scripts). Columns named as CLS_TemplateFieldInfo's properties.
+CREATE TABLE DOC_CVE02 (
+    Id INT IDENTITY(1,1) PRIMARY KEY,
+    TemplateId INT,
+    SectionType NVARCHAR(1),
+    FieldName NVARCHAR(128),
+    FieldType NVARCHAR(50),
+    Description NVARCHAR(255),
+    HelpId INT,
+    BindingField NVARCHAR(128),
+    BindingTable INT,
+    FilterField NVARCHAR(128),
+    ParentField NVARCHAR(128),
+    BaseField INT,
+    Coord_X INT,
+    Coord_Y INT,
+    Width INT,
+    TabIndex INT,
+    PageIndex INT,
+    DefaultValue NVARCHAR(255),
+    Documentation NVARCHAR(MAX),
+    AutomaticSpecialFunction BIT,
+    SpecialFunction NVARCHAR(255),
+    SpecialValidation NVARCHAR(255),
+    IsKeyField BIT,
+    IsMandatory BIT,
+    Hide BIT,
+    IsPassword BIT,
+    PasswordTable INT,
+    Definitive BIT,
+    [ReadOnly] BIT,
+    [Unique] BIT,
+    WebService NVARCHAR(255),
+    ActualizaChecka BIT,
+    EnvironmentVariable INT,
+    DisplayFormat NVARCHAR(100),
+    FunctionInParameters NVARCHAR(MAX),
+    FunctionOutParameters NVARCHAR(MAX)
+)
+GO

@@ -7,6 +7,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
 ' C22, C27 and xBook's book document: views, a book's header and detail rows, through the book
 ' registry, the book tables and the SQL Server stand-in. The session user (gUsuario) is shared with UserTests.
+' SqlHelper.CHKConnections is shared too: while a test holds a transaction there, no other test runs.
 <Collection("gUsuario")>
 Public Class BookTests
 
@@ -115,4 +116,8 @@ Public Class BookTests
         Assert.Equal(ViewId, New CLS_View().GetId(Name))
     End Sub
 
+End Class
+
+<CollectionDefinition("gUsuario", DisableParallelization:=True)>
+Public Class SessionCollection
 End Class

@@ -61,6 +61,26 @@ Public Class CLS_CONF_DOC
         Ult_Pasw = Row("ULT_PASW").ToString
         Version = Row("VERSION").ToString
     End Sub
+
+    ''' <summary>
+    ''' The key of the first row of this description with this object's Tipo_Doc and Estatus; 0 when
+    ''' there is none.
+    ''' </summary>
+    Public Function GetCveDoc(ByVal Description As String) As Integer
+        Dim Found As Object = ExecuteScalar("SELECT CVE_DOC FROM CE01DOCS WHERE DESC_DOC = @Desc AND TIPO_DOC = @Tipo AND ESTATUS = @Estatus ORDER BY CVE_DOC",
+                                            {"@Desc", "@Tipo", "@Estatus"}, {Description, Tipo_Doc, CStr(Estatus)})
+        Return If(Found Is Nothing, 0, CInt(Found))
+    End Function
+
+    ''' <summary>
+    ''' Inserts the row when Cve_Doc is 0, else updates it; returns Cve_Doc.
+    ''' </summary>
+    Public Function Save() As Integer
+        Dim Columns As String() = SelectColumns.Split(","c).Skip(1).Select(Function(Column) Column.Trim).ToArray()
+        Dim Values As Object() = {Desc_Doc, Alto_Pnlenc, Common_Template, Cve_Bloq, CStr(Estatus), PlantillaPadre, Reporte, Tipo_Doc, Ult_Acc, Ult_Pasw, Version}
+        If m_cve_doc = 0 Then m_cve_doc = InsertRow("CE01DOCS", Columns, Values) Else UpdateRow("CE01DOCS", "CVE_DOC", m_cve_doc, Columns, Values)
+        Return m_cve_doc
+    End Function
 #End Region
 
 End Class

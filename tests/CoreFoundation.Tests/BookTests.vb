@@ -5,8 +5,8 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
-' C22, C27 and xBook's book document: views, a book's header and detail rows, through the book
-' registry, the book tables and the SQL Server stand-in. The session user (gUsuario) is shared with UserTests.
+' C15, C17, C22, C27 and xBook's book document: books, templates, views, a book's header and detail
+' rows, through the book registry, the book tables and the SQL Server stand-in. The session user (gUsuario) is shared with UserTests.
 <Collection("gUsuario")>
 Public Class BookTests
 
@@ -113,6 +113,111 @@ Public Class BookTests
         Assert.Equal(ViewId, CLS_View.SimpleHelp_FindBy(New CLS_View() With {.Description = Name}).Single().Id)
         Assert.Equal(ViewId, CInt(CLS_View.GetSimpleHelpTable(Book.Id).Rows.Cast(Of DataRow).Single()("CVE_DOC")))
         Assert.Equal(ViewId, New CLS_View().GetId(Name))
+    End Sub
+
+    ''' <summary>
+    ''' A template of this description with one text field per name given.
+    ''' </summary>
+    Private Shared Function NewTemplate(ByVal Description As String, ByVal Version As String, ParamArray FieldNames As String()) As CLS_Template
+        Dim Template As New CLS_Template With {.Description = Description, .Version = Version}
+        For Each Name As String In FieldNames
+            Template.Fields.Add(New CLS_Template_Fields With {.FieldName = Name, .Description = Name, .FieldType = "Texto", .SectionType = "E"c})
+        Next
+        Return Template
+    End Function
+
+    Private Shared Function Unique(ByVal Prefix As String) As String
+        Return Prefix & Guid.NewGuid().ToString("N").Substring(0, 12)
+    End Function
+
+    <Fact>
+    Public Sub CreateBookSavesItsTemplateAndRegistryRowMakesItsTablesAndDeletesLogically()
+        Dim Books As New CLS_Book()
+        Dim Template As CLS_Template = NewTemplate(Unique("PLANTILLA"), "1.0", "NOMBRE")
+        Dim Book As New CLS_BookInfo With {.Name = Unique("LIBRO")}
+        Dim Id As Integer = Books.CreateBook(New CLS_BookStructure("Tests", Book, String.Empty, Template))
+
+        Assert.Equal(Id, Books.GetBook(Book.Name).Id)
+        Assert.Equal(Template.Id, Books.GetBook(Id).TemplateId)
+        Assert.Equal(Template.Description, New DAL.CLS_Template(Template.Id).Desc_Doc)
+        Assert.Equal("NOMBRE", CLS_Template_Fields.GetFields(Data.ConnectionString, Template.Id).Single().FieldName)
+        Assert.Equal(0, CInt(Data.ExecuteScalar(String.Format("SELECT COUNT(*) FROM BOOK_H_{0} JOIN BOOK_D_{0} ON BOOK_H_{0}.RowId = BOOK_D_{0}.RowId", Id), Nothing, Nothing)))
+
+        Books.DeleteLogic(Id)
+        Assert.Null(Books.GetBook(Book.Name))
+        Assert.Equal(CLS_BookInfo.eStatus.Inactive, Books.GetBook(Id).Status)
+    End Sub
+
+    <Fact>
+    Public Sub VerifyBookStructCreatesOrKeepsTheBookVerifiesItsTemplateAndRefusesATemplateWithoutFields()
+        Dim Books As New CLS_Book()
+        Dim Name As String = Unique("LIBRO")
+        Dim Description As String = Unique("PLANTILLA")
+        Dim Created As Boolean
+        Dim First As CLS_Template = NewTemplate(Description, "1.0", "NOMBRE")
+        Dim Id As Integer = Books.VerifyBookStruct(New CLS_BookInfo With {.Name = Name}, First, Created)
+        Assert.True(Created)
+
+        Dim Second As CLS_Template = NewTemplate(Description, "2.0", "NOMBRE", "CIUDAD")
+        Assert.Equal(Id, Books.VerifyBookStruct(New CLS_BookInfo With {.Name = Name, .ModuleName = "VENTAS"}, Second, Created))
+        Assert.False(Created)
+        Assert.Equal("VENTAS", Books.GetBook(Id).ModuleName)
+        Assert.Equal(First.Id, Second.Id)
+        Assert.Equal("2.0", New DAL.CLS_Template(First.Id).Version)
+        Assert.Equal({"CIUDAD", "NOMBRE"}, CLS_Template_Fields.GetFields(Data.ConnectionString, First.Id).Select(Function(f) f.FieldName).OrderBy(Function(n) n))
+
+        Assert.Throws(Of Exception)(Function() Books.VerifyBookStruct(New CLS_BookInfo With {.Name = Name & "X"}, NewTemplate(Description, "3.0"), Created))
+        Assert.False(Books.ChkifBookExists(Name & "X"))
+    End Sub
+
+    <Fact>
+    Public Sub TemplateWhoseFieldsFailIsStillSavedAndSaysSo()
+        Dim Template As CLS_Template = NewTemplate(Unique("PLANTILLA"), "1.0")
+        Template.Fields.Add(New CLS_Template_Fields With {.FieldName = "X", .FieldType = "Desconocido", .SectionType = "E"c})
+        Dim FieldNotCreated As Boolean
+        Dim Id As Integer = Template.VerifyTemplateStruct(Data.ConnectionString, FieldNotCreated)
+        Assert.True(FieldNotCreated)
+        Assert.Equal(Template.Description, New DAL.CLS_Template(Id).Desc_Doc)
+    End Sub
+
+    <Fact>
+    Public Sub BookOfAnotherProjectIsReadOnThatProjectsMinetraDatabaseAndABooksFileIsFound()
+        Dim Books As New CLS_Book()
+        Dim Other As CLS_BookInfo = NewBook()
+        Dim Server As New SqlConnectionStringBuilder(Data.ConnectionString)
+        Dim ProjectId As Integer = Data.InsertRow("Corp_Projects", {"PROJECTNAME", "MINETRASERVER", "MINETRAUSER", "MINETRAPASSWORD", "MINETRADATABASE"},
+                                                  {"OTRO", Server.DataSource, Server.UserID, Server.Password, Server.InitialCatalog})
+        Dim Book As New CLS_BookInfo With {.Name = "OTRO." & Other.Name, .projectId = ProjectId}
+        Dim Connection As String = Nothing
+        Assert.True(Books.CheckAndGetExternalBookData(Book, Connection, Data.ConnectionString))
+        Assert.Equal(Other.Id, Book.Id)
+        Assert.Equal(Server.ConnectionString, New SqlConnectionStringBuilder(Connection).ConnectionString)
+        Dim Local As New CLS_BookInfo With {.Name = Other.Name}
+        Assert.False(Books.CheckAndGetExternalBookData(Local, Connection, Data.ConnectionString))
+
+        Data.InsertRow("FileAttach", {"FileName", "ProgramSec", "IdSec"}, {"adjuntos/contrato.pdf", "eBook_Book", Other.Id})
+        Assert.Equal("contrato.pdf", Books.GetRelatedFileName(Other.Id))
+        Assert.Equal(String.Empty, Books.GetRelatedFileName(Other.Id + 1000))
+    End Sub
+
+    <Fact>
+    Public Sub TemplatesAreFoundByTheirCriteriaAndTheirRelatedBookStructureChecked()
+        Dim Description As String = Unique("PLANTILLA")
+        Dim Columns As String() = {"DESC_DOC", "TIPO_DOC", "ESTATUS", "VERSION"}
+        Dim Old As Integer = Data.InsertRow("CE01DOCS", Columns, {Description, 0, "A", "1.0"})
+        Dim Current As Integer = Data.InsertRow("CE01DOCS", Columns, {Description, 0, "A", "2.0"})
+
+        Assert.Equal({Old, Current}, DAL.CLS_Template.FindBy(New DAL.CLS_Template With {.Desc_Doc = Description}).Select(Function(t) t.Cve_Doc).OrderBy(Function(i) i))
+        Assert.Equal("2.0", DAL.CLS_Template.FindBy(New DAL.CLS_Template With {.Desc_Doc = Description, .Version = "2.0"}).Single().Version)
+        Dim Help As DAL.CLS_Template() = DAL.CLS_Template.SimpleHelp_FindBy(New DAL.CLS_Template With {.Desc_Doc = Description})
+        Assert.Equal({Old, Current}, Help.Select(Function(t) t.Cve_Doc))
+        Assert.Equal(Description, Help(0).Desc_Doc)
+        Assert.Equal(Current, DAL.CLS_Template.SimpleHelp_FindBy(New DAL.CLS_Template With {.Desc_Doc = Description, .Version = "2.0"}).Single().Cve_Doc)
+
+        Dim Template As New DAL.CLS_Template(Current)
+        Assert.Equal(0, Template.CheckRelatedBookStruct())
+        Dim Related As Integer = Data.InsertRow("CE02PLANTILLAS", {"CVE_DOC", "CVE_BLOQ", "SECCION", "CAMPO"}, {Current, Current, Current, Current})
+        Assert.Equal(Related, Template.CheckRelatedBookStruct())
     End Sub
 
 End Class

@@ -39,7 +39,7 @@ Partial Public Class CLS_Template
 
     Public Function CheckRelatedBookStruct(ByVal ConnString As String) As Integer
         Try
-            Return SqlHelper.ExecuteNonQuery(" SELECT CODPLANTILLAS FROM CE02PLANTILLAS " & _
+            Return SqlHelper.ExecuteScalar(" SELECT CODPLANTILLAS FROM CE02PLANTILLAS " & _
            " WHERE CVE_DOC = " & m_cve_doc & " AND CVE_BLOQ = " & m_cve_doc & _
            " AND SECCION IN(" & m_cve_doc & "," & m_cve_doc & "," & m_cve_doc & "," & m_cve_doc & ")" & _
            " AND CAMPO = " & m_cve_doc & " ", ConnString)
@@ -216,28 +216,28 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= " ALTO_PNLENC=" & Template.Alto_Pnlenc
                     Else
-                        Campos &= ", ALTO_PNLENC=" & Template.Alto_Pnlenc
+                        Campos &= " AND ALTO_PNLENC=" & Template.Alto_Pnlenc
                     End If
                 End If
                 If Template.Common_Template <> objDefault.Common_Template Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " COMMON_TEMPLATE=" & Template.Common_Template
                     Else
-                        Campos &= ", COMMON_TEMPLATE=" & Template.Common_Template
+                        Campos &= " AND COMMON_TEMPLATE=" & Template.Common_Template
                     End If
                 End If
                 If Template.Cve_Bloq <> objDefault.Cve_Bloq Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " CVE_BLOQ=" & Template.Cve_Bloq
                     Else
-                        Campos &= ", CVE_BLOQ=" & Template.Cve_Bloq
+                        Campos &= " AND CVE_BLOQ=" & Template.Cve_Bloq
                     End If
                 End If
                 If Template.Cve_Doc <> objDefault.Cve_Doc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " CVE_DOC=" & Template.Cve_Doc
                     Else
-                        Campos &= ", CVE_DOC=" & Template.Cve_Doc
+                        Campos &= " AND CVE_DOC=" & Template.Cve_Doc
                     End If
                 End If
                 ' Desc_Doc, Reporte and Ult_Pasw are compared trimmed and upper-cased, so a
@@ -247,7 +247,7 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= " DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
                     Else
-                        Campos &= ", DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
+                        Campos &= " AND DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
                     End If
                 End If
                 ' ESTATUS is always included, even when it equals the default, so every search
@@ -255,13 +255,13 @@ Partial Public Class CLS_Template
                 If Campos.Trim = String.Empty Then
                     Campos &= " ESTATUS='" & sqlEscape(Template.Estatus) & "'"
                 Else
-                    Campos &= ", ESTATUS='" & sqlEscape(Template.Estatus) & "'"
+                    Campos &= " AND ESTATUS='" & sqlEscape(Template.Estatus) & "'"
                 End If
                 If Template.PlantillaPadre <> objDefault.PlantillaPadre Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " PLANTILLA_PADRE =" & Template.PlantillaPadre
                     Else
-                        Campos &= ", PLANTILLA_PADRE =" & Template.PlantillaPadre
+                        Campos &= " AND PLANTILLA_PADRE =" & Template.PlantillaPadre
                     End If
                 End If
 
@@ -269,28 +269,28 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= " REPORTE='" & sqlEscape(Template.Reporte) & "'"
                     Else
-                        Campos &= ", REPORTE='" & sqlEscape(Template.Reporte) & "'"
+                        Campos &= " AND REPORTE='" & sqlEscape(Template.Reporte) & "'"
                     End If
                 End If
                 If Template.Tipo_Doc <> objDefault.Tipo_Doc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " TIPO_DOC=" & CInt(Template.Tipo_Doc)
                     Else
-                        Campos &= ", TIPO_DOC=" & CInt(Template.Tipo_Doc)
+                        Campos &= " AND TIPO_DOC=" & CInt(Template.Tipo_Doc)
                     End If
                 End If
                 If Template.Ult_Acc <> objDefault.Ult_Acc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " ULT_ACC='" & sqlEscape(Template.Ult_Acc) & "'"
                     Else
-                        Campos &= ", ULT_ACC='" & sqlEscape(Template.Ult_Acc) & "'"
+                        Campos &= " AND ULT_ACC='" & sqlEscape(Template.Ult_Acc) & "'"
                     End If
                 End If
                 If Template.Ult_Pasw.Trim.ToUpper <> objDefault.Ult_Pasw.Trim.ToUpper Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
                     Else
-                        Campos &= ", ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
+                        Campos &= " AND ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
                     End If
                 End If
                 ' Version is compared ignoring case, but without trimming, unlike the other text
@@ -299,7 +299,7 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= String.Format(" VERSION='{0}'", sqlEscape(Template.Version))
                     Else
-                        Campos &= String.Format(", VERSION='{0}'", sqlEscape(Template.Version))
+                        Campos &= String.Format(" AND VERSION='{0}'", sqlEscape(Template.Version))
                     End If
                 End If
                 If Campos.Trim <> String.Empty Then
@@ -349,47 +349,47 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= " ALTO_PNLENC=" & Template.Alto_Pnlenc
                     Else
-                        Campos &= ", ALTO_PNLENC=" & Template.Alto_Pnlenc
+                        Campos &= " AND ALTO_PNLENC=" & Template.Alto_Pnlenc
                     End If
                 End If
                 If Template.Common_Template <> objDefault.Common_Template Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " COMMON_TEMPLATE=" & Template.Common_Template
                     Else
-                        Campos &= ", COMMON_TEMPLATE=" & Template.Common_Template
+                        Campos &= " AND COMMON_TEMPLATE=" & Template.Common_Template
                     End If
                 End If
                 If Template.Cve_Bloq <> objDefault.Cve_Bloq Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " CVE_BLOQ=" & Template.Cve_Bloq
                     Else
-                        Campos &= ", CVE_BLOQ=" & Template.Cve_Bloq
+                        Campos &= " AND CVE_BLOQ=" & Template.Cve_Bloq
                     End If
                 End If
                 If Template.Cve_Doc <> objDefault.Cve_Doc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " CVE_DOC=" & Template.Cve_Doc
                     Else
-                        Campos &= ", CVE_DOC=" & Template.Cve_Doc
+                        Campos &= " AND CVE_DOC=" & Template.Cve_Doc
                     End If
                 End If
                 If Template.Desc_Doc.Trim.ToUpper <> objDefault.Desc_Doc.Trim.ToUpper Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
                     Else
-                        Campos &= ", DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
+                        Campos &= " AND DESC_DOC='" & sqlEscape(Template.Desc_Doc) & "'"
                     End If
                 End If
                 If Campos.Trim = String.Empty Then
                     Campos &= " ESTATUS='" & sqlEscape(Template.Estatus) & "'"
                 Else
-                    Campos &= ", ESTATUS='" & sqlEscape(Template.Estatus) & "'"
+                    Campos &= " AND ESTATUS='" & sqlEscape(Template.Estatus) & "'"
                 End If
                 If Template.PlantillaPadre <> objDefault.PlantillaPadre Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " PLANTILLA_PADRE =" & Template.PlantillaPadre
                     Else
-                        Campos &= ", PLANTILLA_PADRE =" & Template.PlantillaPadre
+                        Campos &= " AND PLANTILLA_PADRE =" & Template.PlantillaPadre
                     End If
                 End If
 
@@ -397,21 +397,21 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= " REPORTE='" & sqlEscape(Template.Reporte) & "'"
                     Else
-                        Campos &= ", REPORTE='" & sqlEscape(Template.Reporte) & "'"
+                        Campos &= " AND REPORTE='" & sqlEscape(Template.Reporte) & "'"
                     End If
                 End If
                 If Template.Tipo_Doc <> objDefault.Tipo_Doc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " TIPO_DOC=" & CInt(Template.Tipo_Doc)
                     Else
-                        Campos &= ", TIPO_DOC=" & CInt(Template.Tipo_Doc)
+                        Campos &= " AND TIPO_DOC=" & CInt(Template.Tipo_Doc)
                     End If
                 End If
                 If Template.Ult_Acc <> objDefault.Ult_Acc Then
                     If Campos.Trim = String.Empty Then
                         Campos &= String.Format(" ULT_ACC='{0}'", sqlEscape(Template.Ult_Acc))
                     Else
-                        Campos &= String.Format(", ULT_ACC='{0}'", sqlEscape(Template.Ult_Acc))
+                        Campos &= String.Format(" AND ULT_ACC='{0}'", sqlEscape(Template.Ult_Acc))
                     End If
                 End If
                 ' Here VERSION comes before ULT_PASW, the reverse of FindBy, so the condition
@@ -420,14 +420,14 @@ Partial Public Class CLS_Template
                     If Campos.Trim = String.Empty Then
                         Campos &= String.Format(" VERSION='{0}'", sqlEscape(Template.Version))
                     Else
-                        Campos &= String.Format(", VERSION='{0}'", sqlEscape(Template.Version))
+                        Campos &= String.Format(" AND VERSION='{0}'", sqlEscape(Template.Version))
                     End If
                 End If
                 If Template.Ult_Pasw.Trim.ToUpper <> objDefault.Ult_Pasw.Trim.ToUpper Then
                     If Campos.Trim = String.Empty Then
                         Campos &= " ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
                     Else
-                        Campos &= ", ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
+                        Campos &= " AND ULT_PASW='" & sqlEscape(Template.Ult_Pasw) & "'"
                     End If
                 End If
                 If Campos.Trim <> String.Empty Then

@@ -19,5 +19,44 @@ Public Class CLS_Template
     Public Property Status As String = "A"
 #End Region
 
+#Region "Métodos"
+    ''' <summary>
+    ''' Stores the template on that database and returns its Id: the CE01DOCS row of this Id, or else
+    ''' the active template of this Description, takes these values, or a new row is inserted; then
+    ''' the data layer's VerifyTemplateFields runs the fields' scripts. FieldNotCreated tells that
+    ''' they failed (the data layer keeps the script in VerifyTemplateFields.sql).
+    ''' </summary>
+    Public Function VerifyTemplateStruct(ByVal ConnectionString As String, ByRef FieldNotCreated As Boolean) As Integer
+        Return VerifyStruct(ConnectionString, FieldNotCreated, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' As above; byCheckaModule goes on to the fields' update scripts.
+    ''' </summary>
+    Public Function VerifyTemplateStruct(ByVal ConnectionString As String, ByRef FieldNotCreated As Boolean, ByVal byCheckaModule As Boolean) As Integer
+        Return VerifyStruct(ConnectionString, FieldNotCreated, byCheckaModule)
+    End Function
+
+    Private Function VerifyStruct(ByVal ConnectionString As String, ByRef FieldNotCreated As Boolean, ByVal byCheckaModule As Boolean?) As Integer
+        Dim Header As New DataLayer.CLS_Template With {.ConnectionString = ConnectionString, .Cve_Doc = Id, .Desc_Doc = Description, .Version = Version,
+            .Cve_Bloq = BookId, .Common_Template = CommonTemplate, .Ult_Acc = LastModification, .Ult_Pasw = LastPassword, .PlantillaPadre = ParentTemplate,
+            .Alto_Pnlenc = PnlHeight, .Estatus = CChar(Status)}
+        If Header.Cve_Doc = 0 Then Header.Cve_Doc = Header.GetCveDoc(Description)
+        Id = Header.Save()
+        Dim FieldData As New ArrayList
+        For Each Field As CLS_Template_Fields In Fields
+            Field.TemplateId = Id
+            FieldData.Add(Field.InitialiceDataType())
+        Next
+        FieldNotCreated = False
+        Try
+            If byCheckaModule.HasValue Then Header.VerifyTemplateFields(ConnectionString, FieldData, byCheckaModule.Value) Else Header.VerifyTemplateFields(ConnectionString, FieldData)
+        Catch
+            FieldNotCreated = True
+        End Try
+        Return Id
+    End Function
+#End Region
+
 End Class
 End Namespace

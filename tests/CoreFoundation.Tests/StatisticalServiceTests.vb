@@ -4,6 +4,15 @@ Imports LORVAVEX.MINETRA.CoreFoundation.StatisticalService
 ' C38 statistics and product verification (Services.CLS_StatisticalService, WCF) through the
 ' statistics service's stand-in, on the address from EVRERA's CLS_SupportServiceModel.
 Public Class StatisticalServiceTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Mono's WCF client leaves the transaction of its TransactionScope ambient on the test's thread;
+    ''' the next test there would open its connections enlisted in it.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        System.Transactions.Transaction.Current = Nothing
+    End Sub
 
     <Fact>
     Public Sub SavesStatisticsAndGivesTheLastCheckOfAProduct()

@@ -77,17 +77,17 @@ Public Class CLS_BaseDataObject
     End Function
     ''' <summary>
     ''' Inserts one row into Table, each value going as the parameter named after its column, and
-    ''' returns the new row's identity.
+    ''' returns the new row's identity. Column names go in brackets, here and in UpdateRow.
     ''' </summary>
     Public Function InsertRow(ByVal Table As String, ByVal Columns As String(), ByVal Values As Object()) As Integer
-        Return CInt(ExecuteScalar("INSERT INTO " & Table & " (" & String.Join(", ", Columns) & ") VALUES (@" & String.Join(", @", Columns) & "); SELECT SCOPE_IDENTITY()",
+        Return CInt(ExecuteScalar("INSERT INTO " & Table & " ([" & String.Join("], [", Columns) & "]) VALUES (@" & String.Join(", @", Columns) & "); SELECT SCOPE_IDENTITY()",
                                   Columns.Select(Function(Column) "@" & Column).ToArray(), Values))
     End Function
     ''' <summary>
     ''' Sets every column of Columns in the row whose IdColumn is Id; returns the rows updated.
     ''' </summary>
     Public Function UpdateRow(ByVal Table As String, ByVal IdColumn As String, ByVal Id As Object, ByVal Columns As String(), ByVal Values As Object()) As Integer
-        Return ExecuteNonQuery("UPDATE " & Table & " SET " & String.Join(", ", Columns.Select(Function(Column) Column & " = @" & Column)) & " WHERE " & IdColumn & " = @Id",
+        Return ExecuteNonQuery("UPDATE " & Table & " SET " & String.Join(", ", Columns.Select(Function(Column) "[" & Column & "] = @" & Column)) & " WHERE [" & IdColumn & "] = @Id",
                                Columns.Select(Function(Column) "@" & Column).Concat({"@Id"}).ToArray(), Values.Concat({Id}).ToArray())
     End Function
 End Class

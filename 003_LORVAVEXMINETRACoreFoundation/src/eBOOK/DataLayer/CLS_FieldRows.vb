@@ -4,8 +4,8 @@ Namespace eBOOK.DataLayer
 ''' <summary>
 ''' Row storage shared by the template-field tables (DOC_GRL01, DOC_CVE02) and the help dictionary:
 ''' each listed property of an object goes to the column of the same position (the property's own
-''' name when no columns are given), as parameters, or as literals in the scripts that
-''' CLS_Template.VerifyTemplateFields runs. Column names go in brackets.
+''' name when no columns are given), as parameters (CLS_BaseDataObject.InsertRow and UpdateRow),
+''' or as literals in the scripts that CLS_Template.VerifyTemplateFields runs.
 ''' </summary>
 Friend NotInheritable Class CLS_FieldRows
 
@@ -28,20 +28,22 @@ Friend NotInheritable Class CLS_FieldRows
         Return Enumerable.Range(0, Count).Select(Function(i) "@p" & i).ToArray()
     End Function
 
+    Private Shared Function Values(ByVal Item As Object, ByVal Properties As String()) As Object()
+        Return Properties.Select(Function(p) Value(Item, p)).ToArray()
+    End Function
+
     ''' <summary>
     ''' Inserts the object's row and returns its identity.
     ''' </summary>
     Friend Shared Function Insert(ByVal Db As CLS_BaseDataObject, ByVal Table As String, ByVal Item As Object, ByVal Properties As String(), ByVal Columns As String()) As Integer
-        Return CInt(Db.ExecuteScalar(String.Format("INSERT INTO {0} ([{1}]) VALUES ({2}); SELECT SCOPE_IDENTITY()", Table, String.Join("], [", Columns), String.Join(", ", Names(Columns.Length))),
-                                     Names(Columns.Length), Properties.Select(Function(p) Value(Item, p)).ToArray()))
+        Return Db.InsertRow(Table, Columns, Values(Item, Properties))
     End Function
 
     ''' <summary>
     ''' Sets every column of the row whose IdColumn is Id; returns the rows updated.
     ''' </summary>
     Friend Shared Function Update(ByVal Db As CLS_BaseDataObject, ByVal Table As String, ByVal IdColumn As String, ByVal Id As Integer, ByVal Item As Object, ByVal Properties As String(), ByVal Columns As String()) As Integer
-        Return Db.ExecuteNonQuery(String.Format("UPDATE {0} SET {1} WHERE [{2}] = @Id", Table, String.Join(", ", Columns.Select(Function(c, i) String.Format("[{0}] = @p{1}", c, i))), IdColumn),
-                                  Names(Columns.Length).Concat({"@Id"}).ToArray(), Properties.Select(Function(p) Value(Item, p)).Concat({CObj(Id)}).ToArray())
+        Return Db.UpdateRow(Table, IdColumn, Id, Columns, Values(Item, Properties))
     End Function
 
     ''' <summary>

@@ -74,7 +74,7 @@ Partial Class frmSimpleMultipleHelp
         Me.btnCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnCancelar.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancelar.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnCancelar.Image = Global.Resources2.GetBitmapResource8()
+        Me.btnCancelar.Image = Resources2.GetBitmapResource8()
         Me.btnCancelar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnCancelar.Location = New System.Drawing.Point(245, 46)
         Me.btnCancelar.Name = "btnCancelar"
@@ -87,7 +87,7 @@ Partial Class frmSimpleMultipleHelp
         '
         Me.btnContinue.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnContinue.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnContinue.Image = Global.Resources2.GetBitmapResource10()
+        Me.btnContinue.Image = Resources2.GetBitmapResource10()
         Me.btnContinue.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btnContinue.Location = New System.Drawing.Point(133, 46)
         Me.btnContinue.Name = "btnContinue"

@@ -20,6 +20,8 @@
 '   DELETE alias FROM table alias ... -> DELETE FROM table WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
 '   UPDATE alias SET alias.col = ... FROM table alias ... -> UPDATE table AS alias SET col = ...
 '                                   WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
+'   CREATE PROC[EDURE] name @a type, ... AS body -> CREATE PROCEDURE name(a type, ...) LANGUAGE sql,
+'                                   the rest of the batch as its body, @a there as $1 ...
 ' Parameters stay as @name: Npgsql binds them.
 Imports System.Globalization
 Imports Npgsql
@@ -171,6 +173,7 @@ Public Module TSql
                     End If
                     If w = "select" OrElse w = "values" Then insertSelect = False
                     If w = "create" AndAlso Is_(t, n, "table") Then creating = True
+                    If w = "create" AndAlso (Is_(t, n, "procedure") OrElse Is_(t, n, "proc")) Then Return out.ToString() & Procedure(t, NextSig(t, n), names, parameters)
                     If w = "declare" AndAlso n >= 0 AndAlso t(n).Kind = Kind.Variable Then
                         Dim type As Integer = NextSig(t, n), j As Integer = NextSig(t, type)
                         Dim length As Integer = If(t(type).Text.EndsWith("char", StringComparison.OrdinalIgnoreCase), 1, Integer.MaxValue)
@@ -275,6 +278,24 @@ Public Module TSql
         End While
         While limits.Count > 0 : out.Append(limits.Pop().Value) : End While
         Return out.ToString()
+    End Function
+
+    ''' <summary>
+    ''' The procedure named at i: its parameters up to AS, its body the rest of the batch, rewritten in
+    ''' turn with each parameter as $1, $2 ... (a name would lose to a column of the same name).
+    ''' </summary>
+    Private Function Procedure(t As List(Of Token), i As Integer, names As Dictionary(Of String, String), parameters As List(Of NpgsqlParameter)) As String
+        Dim body As Integer = i
+        While Not Is_(t, body, "as") : body = NextSig(t, body) : End While
+        Dim args As New List(Of String), declared As New List(Of String)
+        For Each arg In String.Concat(t.Skip(i + 1).Take(body - i - 1).Select(Function(x) x.Text)).Trim().Trim("("c, ")"c).Split(","c)
+            Dim parts As String() = arg.Trim().Split(CType(Nothing, Char()), 2, StringSplitOptions.RemoveEmptyEntries)
+            args.Add(parts(0).ToLowerInvariant())
+            declared.Add(parts(0).Substring(1) & " " & Rewrite(parts(1), names, parameters))
+        Next
+        Dim text As String = String.Concat(t.Skip(body + 1).Select(Function(x) If(x.Kind = Kind.Quoted, "[" & x.Text & "]",
+            If(x.Kind = Kind.Variable AndAlso args.Contains(x.Text.ToLowerInvariant()), "$" & (args.IndexOf(x.Text.ToLowerInvariant()) + 1), x.Text))))
+        Return "CREATE PROCEDURE " & t(i).Text & "(" & String.Join(", ", declared) & ") LANGUAGE sql AS $proc$" & Rewrite(text, names, parameters) & "$proc$"
     End Function
 
     ''' <summary>Keeps the spelling of a name made by CREATE TABLE or written after AS.</summary>

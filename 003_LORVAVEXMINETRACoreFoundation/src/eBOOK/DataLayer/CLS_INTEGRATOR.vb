@@ -45,20 +45,16 @@ Namespace eBOOK.DataLayer
 
                 Dim sbSelect As New StringBuilder("Select ")
                 sbSelect.AppendLine()
-                Dim sbFrom As New StringBuilder("From Dual")
-                sbFrom.AppendLine()
                 Dim isFirst As Boolean = True
 
                 For Each dr As DataRow In dt.Rows
                     If Not isFirst Then
                         sbSelect.Append(" union all select ")
-                        sbFrom.Append(" union all select ")
                     End If
                     sbSelect.AppendFormat("'{0}' FLD_ID , '{1}' VAL ", EscapeLiteral(dr("FLD_ID").ToString.Trim), EscapeLiteral(dr("TEXT_VALUE").ToString.Trim))
-                    sbFrom.AppendFormat("'{0}' FLD_ID , '{1}' VAL ", EscapeLiteral(dr("FLD_ID").ToString.Trim), EscapeLiteral(dr("VALUE").ToString.Trim))
                     isFirst = False
                 Next
-                sb.AppendFormat("USING ({0}{1}) FLD_FUEN  ON (FLD_DEST.CDDCTO = FLD_FUEN.FLD_ID) WHEN NOT MATCHED THEN INSERT VALUES( FLD_FUEN.FLD_ID, FLD_FUEN.VAL); ", sbSelect.ToString, sbFrom.ToString)
+                sb.AppendFormat("USING ({0}) FLD_FUEN  ON (FLD_DEST.CDDCTO = FLD_FUEN.FLD_ID) WHEN NOT MATCHED THEN INSERT VALUES( FLD_FUEN.FLD_ID, FLD_FUEN.VAL); ", sbSelect.ToString)
                 SqlHelper.ExecuteNonQuery(sb.ToString, ConnectionString)
             Catch ex As System.Exception
                 Throw New System.Exception($"An error occured while get DocumentId. Message: {ex.Message}")

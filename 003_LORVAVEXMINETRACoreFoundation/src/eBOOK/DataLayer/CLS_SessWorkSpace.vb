@@ -48,10 +48,8 @@ Public Class CLS_SessWorkSpace
                         ' piece is trimmed, so spaces at a 2000-character boundary are lost.
                         Me.Chain = .Item("chain1").ToString.Trim & .Item("chain2").ToString.Trim & .Item("chain3").ToString.Trim
                         Me.Filter_Selection = .Item("filter_selection").ToString.Trim
-                        If Not IsDBNull(.Item("env_variable")) Then
-                            ' Id is filled from env_variable. FindBy filters ENV_VARIABLE by Id,
-                            ' following the same mapping.
-                            Me.Id = .Item("env_variable")
+                        If Not IsDBNull(.Item("id")) Then
+                            Me.Id = .Item("id")
                         End If
                         Me.SqlStatement = .Item("sql1").ToString.Trim & .Item("sql2").ToString.Trim & .Item("sql3").ToString.Trim
                         Me.User_Ini = .Item("user_ini").ToString.Trim
@@ -107,9 +105,7 @@ Public Class CLS_SessWorkSpace
     Public Function Insert() As Integer
         Try
             Dim Id As Integer
-            ' RETURNING is appended straight after the closing parenthesis, so the insert script
-            ' must keep ending in ")".
-            Id = SQLDisconectedSchema.ExecuteScalar(Me.GetInsertScript() & "RETURNING Id", CONFIG.SystemConnectionString)
+            Id = SQLDisconectedSchema.ExecuteScalar(Me.GetInsertScript() & "; SELECT SCOPE_IDENTITY()", CONFIG.SystemConnectionString)
             Return Id
         Catch ex As Exception
             Dim W As String = "SessWorkSpace.Insert." + ex.Message
@@ -149,8 +145,7 @@ Public Class CLS_SessWorkSpace
     Public Function Update() As Integer
         Try
             Dim Id As Integer
-            ' The leading space keeps RETURNING apart from the WHERE clause.
-            Id = SQLDisconectedSchema.ExecuteScalar(Me.GetUpdateScript() & " RETURNING Id", CONFIG.SystemConnectionString)
+            Id = SQLDisconectedSchema.ExecuteScalar(Me.GetUpdateScript() & "; SELECT Id FROM eb_sess_workspace WHERE Id = " & Me.Id, CONFIG.SystemConnectionString)
             Return Id
         Catch ex As Exception
             Dim W As String = "SessWorkSpace.Update():" + ex.Message
@@ -201,7 +196,7 @@ Public Class CLS_SessWorkSpace
 
                     If .Id <> SessionCompare.Id Then
                         If Not Sql.ToString.Trim = String.Empty Then Sql.Append(" AND ")
-                        Sql.AppendFormat(" ENV_VARIABLE = {0}", .Id)
+                        Sql.AppendFormat(" ID = {0}", .Id)
                     End If
 
                     If .User_Ini.Trim.ToUpper <> SessionCompare.User_Ini.Trim.ToUpper Then

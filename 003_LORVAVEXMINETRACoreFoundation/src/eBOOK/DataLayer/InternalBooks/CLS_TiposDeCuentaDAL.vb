@@ -27,7 +27,7 @@ Public Class CLS_TiposDeCuentaDAL
             ' Text joins description and acronym with one space. For example, "Caja" and "CJ" give
             ' "Caja CJ". The space is always added, even when one part is missing, because
             ' coalesce replaces a null part before joining.
-            Return SqlHelper.ExecuteDatatable(String.Format("SELECT {0} as Value, coalesce({1},'') || ' ' || coalesce({2},'') as Text FROM {3}", "Id", "Descripcion", "Siglas", HeaderTableName), CONFIG.SystemConnectionString)
+            Return SqlHelper.ExecuteDatatable(String.Format("SELECT {0} as Value, coalesce({1},'') + ' ' + coalesce({2},'') as Text FROM {3}", "Id", "Descripcion", "Siglas", HeaderTableName), CONFIG.SystemConnectionString)
 
         Catch ex As Exception
             Dim ErrorMessage As String = String.Format("Ocurrió un error al obtener la tabla de ayuda.<BR/>Detalles: {0}", ex.Message)

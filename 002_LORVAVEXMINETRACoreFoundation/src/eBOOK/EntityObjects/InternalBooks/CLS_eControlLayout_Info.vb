@@ -10,6 +10,10 @@ Public Class CLS_eControlLayout_Info
     ''' </summary>
     Public Property LayoutXml As String
     Public Property IsDefault As Boolean
+    ''' <summary>
+    ''' The user whose layout this is; Nothing for a default layout.
+    ''' </summary>
+    Public Property UserLogin As String
 #End Region
 #Region "Definicion de campos"
     ''' <summary>

@@ -339,6 +339,8 @@ Public Class CLS_eControlLayout_DAL
                 cmdParams.Add(New CLS_FieldValues("LayoutXml", .LayoutXml, FieldType.Texto))
                 ' The Boolean is sent as the text "Si" or "No" because the field type is SiNo.
                 cmdParams.Add(New CLS_FieldValues("IsDefault", If(.IsDefault, "Si", "No"), FieldType.SiNo))
+                cmdParams.Add(New CLS_FieldValues("UserLogin", .UserLogin, FieldType.Clave))
+                cmdParams.Add(New CLS_FieldValues("last_refresh_date", Now, FieldType.Fecha))
             End With
 
             Return cmdParams

@@ -1,6 +1,7 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks
+Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks.Interfaces
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
 Imports LORVAVEX.EVRERA.[GLOBAL]
@@ -40,13 +41,13 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         End Property
 
 
-        ReadOnly Property BookDescription As String
+        ReadOnly Property BookDescription As String Implements IInternalBook.BookDescription
             Get
                 Return "Administración de layout estándar y de usuario para controles"
             End Get
         End Property
 
-        ReadOnly Property Version As String
+        ReadOnly Property Version As String Implements IInternalBook.Version
             Get
                 ' This returns its own literal, not TemplateVersion, so changing one leaves the
                 ' other as it is.
@@ -54,7 +55,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             End Get
         End Property
 
-        ReadOnly Property FixedHeaderTable As Boolean
+        ReadOnly Property FixedHeaderTable As Boolean Implements IInternalBook.FixedHeaderTable
             Get
                 ' Always True for this book.
                 Return True
@@ -74,7 +75,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
 
                 _BookInfo.Name = m_BookName
                 _BookInfo.Description = BookDescription
-                _BookInfo.Status = CLS_BookInfo.eStatus.Activo
+                _BookInfo.Status = CLS_BookInfo.eStatus.Active
 
                 Dim _Template As New CLS_Template
 
@@ -93,7 +94,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             End Try
 
         End Function
-        Function GetTemplateFieldStruct() As CLS_Template_Field_Collection
+        Function GetTemplateFieldStruct() As CLS_Template_Field_Collection Implements IInternalBook.GetTemplateFieldStruct
 
             ' Fields are stacked down one column. Coord_Y grows by 21 per field (5, 26, 47, 68,
             ' 89) and TabIndex by 4 (0, 4, 8, 12, 16). A new field at the end would take Coord_Y
@@ -103,11 +104,11 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Dim Layname_Field As New CLS_Template_Fields
             With Layname_Field
                 .Description = "Nombre_de_Layout"
-                .SectionType = CLS_Template_Fields.e_sectionType.Printer
+                .SectionType = "E"c
                 .isMandatory = True
-                .FieldType = CLS_Template_Fields.eTypeData.Caracteres
+                .FieldType = CLS_Template_Fields.eFieldTypes.Texto.ToString
                 .TabIndex = 0
-                .FieldName = "Nombre_de_Layout"
+                .FieldName = "LayoutName"
                 .Coord_X = 5
                 .Coord_Y = 5
                 .Width = 112
@@ -118,11 +119,11 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Dim ExtraKey As New CLS_Template_Fields
             With ExtraKey
                 .Description = "extra_key"
-                .SectionType = CLS_Template_Fields.e_sectionType.Printer
+                .SectionType = "E"c
                 .isMandatory = True
-                .FieldType = CLS_Template_Fields.eTypeData.Caracteres
+                .FieldType = CLS_Template_Fields.eFieldTypes.Texto.ToString
                 .TabIndex = 4
-                .FieldName = "extra_key"
+                .FieldName = "ExtraKey"
                 .Coord_X = 5
                 .Coord_Y = 26
                 .Width = 112
@@ -133,11 +134,11 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Dim FecCami As New CLS_Template_Fields
             With FecCami
                 .Description = "Fecha_cambio"
-                .SectionType = CLS_Template_Fields.e_sectionType.Printer
+                .SectionType = "E"c
                 .isMandatory = False
-                .FieldType = CLS_Template_Fields.eTypeData.Caracteres
+                .FieldType = CLS_Template_Fields.eFieldTypes.Fecha.ToString
                 .TabIndex = 8
-                .FieldName = "Fecha_cambio"
+                .FieldName = "last_refresh_date"
                 .Coord_X = 5
                 .Coord_Y = 47
                 .Width = 112
@@ -148,13 +149,13 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Dim xml_control As New CLS_Template_Fields
             With xml_control
                 .Description = "xml_control"
-                .SectionType = CLS_Template_Fields.e_sectionType.Printer
-                .FieldType = CLS_Template_Fields.eTypeData.Texto
+                .SectionType = "E"c
+                .FieldType = CLS_Template_Fields.eFieldTypes.Texto.ToString
                 ' xml_control holds the layout text. It is the only field with a Length set and is
                 ' wider (200 against 112).
                 .Length = 5000
                 .TabIndex = 12
-                .FieldName = "xml_control"
+                .FieldName = "LayoutXml"
                 .Coord_X = 5
                 .Coord_Y = 68
                 .Width = 200
@@ -167,8 +168,8 @@ Namespace eBOOK.BusinessLayer.InternalBooks
             Dim codigoEmpres As New CLS_Template_Fields
             With codigoEmpres
                 .Description = "codigo_empresa"
-                .SectionType = CLS_Template_Fields.e_sectionType.Printer
-                .FieldType = CLS_Template_Fields.eTypeData.Numerico
+                .SectionType = "E"c
+                .FieldType = CLS_Template_Fields.eFieldTypes.Numero.ToString
                 .TabIndex = 16
                 .FieldName = "codigo_empresa"
                 .Coord_X = 5
@@ -231,6 +232,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
                     ' False marks the record as a user layout. SaveDefaultLayout sets True for the
                     ' same fields.
                     RealObject.IsDefault = False
+                    RealObject.UserLogin = UserName
                     Return Me.SaveLayout(RealObject)
                 End With
             Catch ex As Exception

@@ -129,7 +129,7 @@ Public Class CLS_ContactDirectoryConfigBAL
                 Dim defBooks As New BusinessLayer.DefaultBooks.EndUser
                 Dim BookStruct = defBooks.GetEndUserBookStructure(Global.lb.a(1292865563))
 
-                DirectoryConfigID = BookBAL.VerifyBookStruct(BookStruct)
+                DirectoryConfigID = BookBAL.VerifyBookStruct(BookStruct, False)
             End If
 
             ' The configuration row is inserted only once a positive book id exists, so it never
@@ -144,7 +144,7 @@ Public Class CLS_ContactDirectoryConfigBAL
                 ConfigurationInfo.Description = Global.lb.a(1292764582)
                 ConfigurationInfo.Name = Global.lb.a(1292764644)
 
-                m_DAL.Insert(ConfigurationInfo)
+                Return m_DAL.Insert(ConfigurationInfo)
             Else
                 Throw New Exception(Global.lb.a(1292764667))
             End If

@@ -374,13 +374,13 @@ Namespace eBOOK.DataLayer.InternalBooks
                     Dim Columns As DataTable = SqlHelper.ExecuteDatatable(SqlText, Me.ConnectionString)
                     If Not Columns Is Nothing Then
                         If Columns.Rows.Count > 0 Then
-                            For Each r As DataRow In Columns.Rows
-                                Dim Column As String = r("ColumnName").ToString.ToUpper.Trim
+                            For Each c As DataColumn In Columns.Columns
+                                Dim Column As String = c.ColumnName.ToUpper.Trim
                                 If Not String.IsNullOrWhiteSpace(Column) Then
                                     If SchedulesConfigInfo.FlyoutHtmlText.ToUpper.Contains(String.Format("@[{0}]", Column)) Then
                                         If Not SqlQuery.ToString.ToUpper.Contains(String.Format("AND APTABLE.{0} IS NOT NULL ", Column)) Then
                                             If SqlQuery.Length > 0 Then SqlQuery.Append(", ")
-                                            SqlQuery.Append(String.Format("@[{0}]", Column))
+                                            SqlQuery.Append(String.Format("APTABLE.{0}", Column))
                                         End If
                                     End If
                                 End If
@@ -641,28 +641,28 @@ Namespace eBOOK.DataLayer.InternalBooks
 
                 With StartDateInfo
                     Select Case .Type
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromField
+                        Case CLS_eSchedulesConfig_Info.eDateType.BOOKFIELD
                             Try
                                 StartDate = GetDate(.BookName, .FieldName, .DocumentNumber)
 
                             Catch ex As Exception
                                 Throw New Exception(String.Format("Error al recuperar el [{0}.{1}]: {2}", .BookName, .FieldName, ex.Message))
                             End Try
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromIntervalDate
+                        Case CLS_eSchedulesConfig_Info.eDateType.PARAMETER
                             StartDate = .StartDate
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromInterval
+                        Case CLS_eSchedulesConfig_Info.eDateType.INTERVAL
                             Select Case .IntervalType
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.ThisWeek
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.CURRENT_DATE
                                     StartDate = BaseDate
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.OnFirstDayOfMonth
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.SPECIFIC_DATE
                                     StartDate = .StartDate
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithDayIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.DAYS
                                     StartDate = BaseDate.AddDays(.IntervalValue)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithWeekIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.WEEKS
                                     StartDate = BaseDate.AddDays(7 * .IntervalValue - BaseDate.DayOfWeek)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithMonthIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.MONTHS
                                     StartDate = New Date(BaseDate.Year, BaseDate.Month, 1).AddMonths(.IntervalValue)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithYearIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.YEARS
                                     StartDate = New Date(BaseDate.Year, 1, 1).AddYears(.IntervalValue)
                             End Select
                     End Select
@@ -685,30 +685,30 @@ Namespace eBOOK.DataLayer.InternalBooks
 
                 With EndDateInfo
                     Select Case .Type
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromField
+                        Case CLS_eSchedulesConfig_Info.eDateType.BOOKFIELD
                             Try
                                 EndDate = GetDate(.BookName, .FieldName, .DocumentNumber)
 
                             Catch ex As Exception
                                 Throw New Exception(String.Format("Error al recuperar el [{0}.{1}]: {2}", .BookName, .FieldName, ex.Message))
                             End Try
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromIntervalDate
+                        Case CLS_eSchedulesConfig_Info.eDateType.PARAMETER
                             EndDate = .AptEndDate
-                        Case CLS_eSchedulesConfig_Info.eDateType.eDateFromInterval
+                        Case CLS_eSchedulesConfig_Info.eDateType.INTERVAL
                             Select Case .IntervalType
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.ThisWeek
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.CURRENT_DATE
                                     EndDate = BaseDate
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.OnFirstDayOfMonth
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.SPECIFIC_DATE
                                     EndDate = .AptEndDate
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithDayIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.DAYS
                                     EndDate = BaseDate.AddDays(.IntervalValue)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithWeekIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.WEEKS
                                     EndDate = BaseDate.AddDays(7 * .IntervalValue - BaseDate.DayOfWeek + 6)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithMonthIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.MONTHS
                                     TempDate = New Date(BaseDate.Year, BaseDate.Month, 1)
                                     TempDate = TempDate.AddMonths(1 + .IntervalValue)
                                     EndDate = TempDate.AddDays(-1)
-                                Case CLS_eSchedulesConfig_Info.eIntervalType.WithYearIntervalToday
+                                Case CLS_eSchedulesConfig_Info.eIntervalType.YEARS
                                     TempDate = New Date(BaseDate.Year, 1, 1)
                                     TempDate = TempDate.AddYears(1 + .IntervalValue)
                                     EndDate = TempDate.AddDays(-1)

@@ -58,7 +58,7 @@ Public Module Functions
                                     "AND k.TABLE_NAME = t.TABLE_NAME WHERE t.CONSTRAINT_TYPE = 'PRIMARY KEY' AND UPPER(t.TABLE_NAME) = UPPER(@Table)",
                                     New List(Of CLS_FieldValues) From {New CLS_FieldValues("Table", Table, FieldType.Texto)}, Nothing, Transaction, ConnectionString, True)
         If Key Is Nothing OrElse IsDBNull(Key) Then Throw New Exception(String.Format("La tabla {0} del libro {1} no tiene llave primaria.", Table, BookName))
-        Return CInt(Execute(String.Format("UPDATE [{0}] SET {1} WHERE [{2}] = @Id", Table, String.Join(", ", Fields.Select(Function(Field) String.Format("[{0}] = @{0}", Field.FieldName))), Key),
+        Return CInt(Execute(String.Format("UPDATE [{0}] SET {1} WHERE [{2}] = @KeyId", Table, String.Join(", ", Fields.Select(Function(Field) String.Format("[{0}] = @{0}", Field.FieldName))), Key),
                             Fields, Id, Transaction, ConnectionString, False))
     End Function
 
@@ -69,14 +69,14 @@ Public Module Functions
     End Function
 
     ''' <summary>
-    ''' Runs Sql with one parameter per field (and @Id when Id is given), on the transaction when there
+    ''' Runs Sql with one parameter per field (and @KeyId when Id is given), on the transaction when there
     ''' is one.
     ''' </summary>
     Private Function Execute(ByVal Sql As String, ByVal Fields As List(Of CLS_FieldValues), ByVal Id As Object, ByVal Transaction As CLS_SqlCommandWithTransaction,
                              ByVal ConnectionString As String, ByVal Scalar As Boolean) As Object
         Dim Names As List(Of String) = Fields.Select(Function(Field) "@" & Field.FieldName).ToList()
         Dim Values As List(Of Object) = Fields.Select(AddressOf StoredValue).ToList()
-        If Id IsNot Nothing Then Names.Add("@Id") : Values.Add(Id)
+        If Id IsNot Nothing Then Names.Add("@KeyId") : Values.Add(Id)
         If Transaction Is Nothing Then
             Dim Data As New CLS_Conf_Bloq(ConnectionString)
             Return If(Scalar, Data.ExecuteScalar(Sql, Names.ToArray(), Values.ToArray()), Data.ExecuteNonQuery(Sql, Names.ToArray(), Values.ToArray()))

@@ -140,6 +140,7 @@ Public Class SchedulesIntegratorTests
         Assert.Equal("SUB1", ById.Subsets.Single().SubsetKey)
         Assert.Equal(Id, Dal.GetIntegratorConfig(Key).Id)
         Assert.Equal(Id, Dal.GetId(Key))
+        Assert.Equal(Key, Dal.GetSimpleReport().Select("Id = " & Id).Single()("Clave"))
 
         ById.Name = "No se guarda"
         ById.EditProcessId = 7

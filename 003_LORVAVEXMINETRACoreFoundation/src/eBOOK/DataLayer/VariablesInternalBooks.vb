@@ -5,7 +5,7 @@ Namespace eBOOK.DataLayer
 Public NotInheritable Class VariablesInternalBooks
 
     ''' <summary>
-    ''' The columns every configuration book of the integrator has: id, key, name and description.
+    ''' The id, key, name and description columns of the integrator's configuration book (eIntegratorConfig).
     ''' </summary>
     Public NotInheritable Class Field
         Public Const Id As String = "Id"

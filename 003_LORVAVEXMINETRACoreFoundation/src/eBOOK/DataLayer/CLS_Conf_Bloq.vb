@@ -136,12 +136,7 @@ Public Class CLS_Conf_Bloq
     Private Function Query(ByVal Sql As String, ByVal Names As String(), ByVal Values As Object()) As DataTable
         If Transaction Is Nothing Then Return ExecuteDatatable(Sql, Names, Values)
         Dim Result As New DataTable
-        Using Command As New SqlCommand(Sql, Transaction.Connection, Transaction.Transaction)
-            If Names IsNot Nothing Then
-                For i As Integer = 0 To Names.Length - 1
-                    Command.Parameters.AddWithValue(Names(i), Values(i))
-                Next
-            End If
+        Using Command As SqlCommand = Transaction.CreateCommand(Sql, Names, Values)
             Using Adapter As New SqlDataAdapter(Command)
                 Adapter.Fill(Result)
             End Using

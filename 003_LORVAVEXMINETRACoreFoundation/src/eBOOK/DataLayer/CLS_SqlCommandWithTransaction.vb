@@ -18,5 +18,18 @@ Public Class CLS_SqlCommandWithTransaction
         End Get
     End Property
 
+    ''' <summary>
+    ''' A command on the transaction's connection, with one parameter per name and value.
+    ''' </summary>
+    Public Function CreateCommand(ByVal Sql As String, ByVal Names As String(), ByVal Values As Object()) As SqlCommand
+        Dim Command As New SqlCommand(Sql, Connection, Transaction)
+        If Names IsNot Nothing Then
+            For i As Integer = 0 To Names.Length - 1
+                Command.Parameters.AddWithValue(Names(i), Values(i))
+            Next
+        End If
+        Return Command
+    End Function
+
 End Class
 End Namespace

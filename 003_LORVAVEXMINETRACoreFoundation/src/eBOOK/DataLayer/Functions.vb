@@ -81,10 +81,7 @@ Public Module Functions
             Dim Data As New CLS_Conf_Bloq(ConnectionString)
             Return If(Scalar, Data.ExecuteScalar(Sql, Names.ToArray(), Values.ToArray()), Data.ExecuteNonQuery(Sql, Names.ToArray(), Values.ToArray()))
         End If
-        Using Command As New SqlCommand(Sql, Transaction.Connection, Transaction.Transaction)
-            For i As Integer = 0 To Names.Count - 1
-                Command.Parameters.AddWithValue(Names(i), Values(i))
-            Next
+        Using Command As SqlCommand = Transaction.CreateCommand(Sql, Names.ToArray(), Values.ToArray())
             Return If(Scalar, Command.ExecuteScalar(), Command.ExecuteNonQuery())
         End Using
     End Function

@@ -135,13 +135,7 @@ Public Class CLS_Conf_Bloq
     ''' </summary>
     Private Function Query(ByVal Sql As String, ByVal Names As String(), ByVal Values As Object()) As DataTable
         If Transaction Is Nothing Then Return ExecuteDatatable(Sql, Names, Values)
-        Dim Result As New DataTable
-        Using Command As SqlCommand = Transaction.CreateCommand(Sql, Names, Values)
-            Using Adapter As New SqlDataAdapter(Command)
-                Adapter.Fill(Result)
-            End Using
-        End Using
-        Return Result
+        Return Transaction.ExecuteDatatable(Sql, Names, Values)
     End Function
 
     Private Shared Function GetValues(ByVal Book As CLS_BookInfo) As Object()

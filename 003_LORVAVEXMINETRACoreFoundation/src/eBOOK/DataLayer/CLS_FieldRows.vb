@@ -48,9 +48,11 @@ Friend NotInheritable Class CLS_FieldRows
 
     ''' <summary>
     ''' Query by example: the rows whose columns equal every property of Item that differs from the
-    ''' same property of Blank (a new object); all rows when none differs.
+    ''' same property of Blank (a new object); all rows when none differs. With a Transaction the
+    ''' query runs on it.
     ''' </summary>
-    Friend Shared Function Find(ByVal Db As CLS_BaseDataObject, ByVal Table As String, ByVal Item As Object, ByVal Blank As Object, ByVal Properties As String(), ByVal Columns As String()) As DataTable
+    Friend Shared Function Find(ByVal Db As CLS_BaseDataObject, ByVal Table As String, ByVal Item As Object, ByVal Blank As Object, ByVal Properties As String(), ByVal Columns As String(),
+                                Optional ByVal Transaction As CLS_SqlCommandWithTransaction = Nothing) As DataTable
         Dim Filters As New List(Of String), Values As New List(Of Object)
         For i As Integer = 0 To Properties.Length - 1
             If Not Object.Equals(Value(Item, Properties(i)), Value(Blank, Properties(i))) Then
@@ -58,8 +60,9 @@ Friend NotInheritable Class CLS_FieldRows
                 Values.Add(Value(Item, Properties(i)))
             End If
         Next
-        Return Db.ExecuteDatatable("SELECT * FROM " & Table & If(Filters.Count > 0, " WHERE " & String.Join(" AND ", Filters), String.Empty),
-                                   Names(Filters.Count), Values.ToArray())
+        Dim Sql As String = "SELECT * FROM " & Table & If(Filters.Count > 0, " WHERE " & String.Join(" AND ", Filters), String.Empty)
+        If Transaction IsNot Nothing Then Return Transaction.ExecuteDatatable(Sql, Names(Filters.Count), Values.ToArray())
+        Return Db.ExecuteDatatable(Sql, Names(Filters.Count), Values.ToArray())
     End Function
 
     ''' <summary>

@@ -31,5 +31,18 @@ Public Class CLS_SqlCommandWithTransaction
         Return Command
     End Function
 
+    ''' <summary>
+    ''' The rows that Sql selects, run on the transaction.
+    ''' </summary>
+    Public Function ExecuteDatatable(ByVal Sql As String, ByVal Names As String(), ByVal Values As Object()) As DataTable
+        Dim Result As New DataTable
+        Using Command As SqlCommand = CreateCommand(Sql, Names, Values)
+            Using Adapter As New SqlDataAdapter(Command)
+                Adapter.Fill(Result)
+            End Using
+        End Using
+        Return Result
+    End Function
+
 End Class
 End Namespace

@@ -7,6 +7,7 @@ Public Class CLS_IntegradorPestanasInfo
     Public Enum eRelationType
         OneToOne = 0
         OneToMany = 1
+        Detail = 2
     End Enum
 #End Region
 #Region "Clase de campos de la base de datos"

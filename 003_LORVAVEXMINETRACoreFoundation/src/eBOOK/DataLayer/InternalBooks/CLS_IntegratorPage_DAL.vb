@@ -47,5 +47,23 @@ Public Class CLS_IntegratorPage_DAL
         Return Pages
     End Function
 
+    ''' <summary>
+    ''' Adds a page to its integrator configuration, with its field relations; returns its Id.
+    ''' </summary>
+    Public Function Insert(ByVal Page As CLS_IntegratorPage_Info) As Integer
+        Dim Maestra As New CLS_MAESTRA With {.ConnectionString = ConnectionString}
+        Dim HeaderTable As String = Maestra.GetHeaderTableName(BookName)
+        If String.IsNullOrWhiteSpace(HeaderTable) Then Throw New Exception(String.Format(VariablesExcepciones.NotHeaderInBook, BookName))
+        Dim RowId As Guid = Guid.NewGuid()
+        Page.Id = InsertRow(HeaderTable, {"RowId", PageField.ConfigurationKey, PageField.Name, PageField.Description, PageField.RelationType, PageField.OrderIndex, PageField.PageType,
+                            PageField.BookName, PageField.ViewKey, PageField.ReportKey},
+                            {RowId, Page.ConfigurationKey, Page.Name, Page.Description, Page.RelationType, Page.OrderIndex, Page.PageType, Page.BookName, Page.ViewKey, Page.ReportKey}.Select(AddressOf CLS_FieldRows.ToDb).ToArray())
+        For Each Relation As CLS_IntegratorPage_Info.CLS_FieldRelation_Info In Page.FieldsRelations
+            Relation.Id = InsertRow(Maestra.GetDetailTableName(BookName), {"RowId", PageField.Details.ParentFieldName, PageField.Details.FieldName},
+                                    {RowId, Relation.ParentFieldName, Relation.FieldName}.Select(AddressOf CLS_FieldRows.ToDb).ToArray())
+        Next
+        Return Page.Id
+    End Function
+
 End Class
 End Namespace

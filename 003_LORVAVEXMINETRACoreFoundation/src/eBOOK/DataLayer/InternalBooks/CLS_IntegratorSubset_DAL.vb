@@ -23,5 +23,15 @@ Public Class CLS_IntegratorSubset_DAL
                     .SubsetKey = Row(CLS_IntegratorSubset_Info.FieldNames.SubsetKey).ToString, .SubsetName = Row(CLS_IntegratorSubset_Info.FieldNames.SubsetName).ToString}).ToList()
     End Function
 
+    ''' <summary>
+    ''' Adds a subset to its integrator configuration; returns its Id.
+    ''' </summary>
+    Public Function Insert(ByVal Subset As CLS_IntegratorSubset_Info) As Integer
+        Return Functions.InsertinBook(BookName, New List(Of Common.DataLayer.CLS_FieldValues) From {
+            New Common.DataLayer.CLS_FieldValues(CLS_IntegratorSubset_Info.FieldNames.ConfigurationKey, Subset.ConfigurationKey, ModEnums.FieldType.Clave),
+            New Common.DataLayer.CLS_FieldValues(CLS_IntegratorSubset_Info.FieldNames.SubsetKey, Subset.SubsetKey, ModEnums.FieldType.Clave),
+            New Common.DataLayer.CLS_FieldValues(CLS_IntegratorSubset_Info.FieldNames.SubsetName, Subset.SubsetName, ModEnums.FieldType.Texto)}, Nothing, ConnectionString)
+    End Function
+
 End Class
 End Namespace

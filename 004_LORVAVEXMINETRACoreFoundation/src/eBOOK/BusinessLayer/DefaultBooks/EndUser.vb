@@ -17,9 +17,16 @@ Public Class EndUser
     End Function
 
     Public Shared Function EndUserFieldCollection() As CLS_Template_Field_Collection
+        Return TextFieldCollection(GetType(EntityObjects.DefaultBooks.CLS_ContactUserInfo.FieldName))
+    End Function
+
+    ''' <summary>
+    ''' One header text field per column constant of FieldNames but Id.
+    ''' </summary>
+    Friend Shared Function TextFieldCollection(ByVal FieldNames As Type) As CLS_Template_Field_Collection
         Dim Fields As New CLS_Template_Field_Collection
         Dim Index As Integer = 0
-        For Each Column As Reflection.FieldInfo In GetType(EntityObjects.DefaultBooks.CLS_ContactUserInfo.FieldName).GetFields().Where(Function(f) f.Name <> "Id")
+        For Each Column As Reflection.FieldInfo In FieldNames.GetFields().Where(Function(f) f.Name <> "Id")
             Fields.Add(New CLS_Template_Fields With {.FieldName = CStr(Column.GetValue(Nothing)), .Description = Column.Name, .FieldType = CLS_Template_Fields.eFieldTypes.Texto.ToString,
                        .Length = 100, .SectionType = "E"c, .Coord_X = 5, .Coord_Y = 5 + 20 * Index, .TabIndex = 5 * Index})
             Index += 1

@@ -102,7 +102,9 @@ Public Class CLS_BookVirtual
             Sql.AppendFormat("SELECT NEWID(), {0}, GETDATE(), 0, 1, @Folio - 1 + ROW_NUMBER() OVER (ORDER BY {1}), {2} FROM {3} s WHERE NOT EXISTS (SELECT 1 FROM [{4}] b WHERE {5})",
                              Book.Id, String.Join(", ", Keys.Select(Function(Field) "s.[" & Field.Org_Col & "]")), String.Join(", ", Columns.Select(Function(Field) "s.[" & Field.Org_Col & "]")),
                              Table, Header, Match)
-            ExecuteNonQuery("DROP PROCEDURE IF EXISTS " & Name, Nothing, Nothing)
+            If CInt(ExecuteScalar("SELECT COUNT(*) FROM INFORMATION_SCHEMA.ROUTINES WHERE UPPER(ROUTINE_NAME) = UPPER(@Name)", {"@Name"}, {Name})) > 0 Then
+                ExecuteNonQuery("DROP PROCEDURE " & Name, Nothing, Nothing)
+            End If
             ExecuteNonQuery(Sql.ToString(), Nothing, Nothing)
             ExecuteNonQuery("UPDATE CONF_TRANSFVIRTUAL SET UStoredProcedure = @Name WHERE UCve_bloq = @Id", {"@Name", "@Id"}, {Name, Book.Id})
             For Each Key As CLS_Conf_TransfVirtual In KeyCols

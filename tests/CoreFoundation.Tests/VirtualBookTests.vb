@@ -48,6 +48,7 @@ Public Class VirtualBookTests
         Assert.Equal("Dos bis", Refreshed(1)("NOMBRE"))
         Assert.Equal(3.0, CDbl(Refreshed(2)("IMPORTE")))
         Assert.Equal(4, New DAL.CLS_Conf_Bloq().GetBook(Id).ActualFolio)
+        Assert.Contains(New CLS_BookVirtual().GetSimpleHelpTable().Rows.Cast(Of DataRow), Function(Row) CInt(Row("Id")) = Id)
     End Sub
 
     <Fact>

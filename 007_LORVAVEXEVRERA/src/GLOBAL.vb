@@ -14,6 +14,14 @@ Public Module [GLOBAL]
     ''' </summary>
     Public Const TRUSTED_PLAINTEXT_CONNECTION_STRING As String = "Database={0};Server={1};Integrated Security=SSPI"
 
+    ''' <summary>
+    ''' Qué toma del paquete de un contrato su servicio (ServicioInicio): la fecha y hora de inicio, la de fin,
+    ''' o los días del evento como número de unidades.
+    ''' </summary>
+    Public Const OBTENER_FECHAHORA As Integer = 1
+    Public Const OBTENER_FINVALOR As Integer = 2
+    Public Const OBTENER_INICIODIA As Integer = 3
+
     Public CONFIG As BusinessLayer.CLS_Config99
 
     Public gUsuario As Classes.CLS_ELEMENTO

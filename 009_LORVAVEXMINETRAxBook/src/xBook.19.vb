@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports CFG = LORVAVEX.EVRERA.GLOBAL.CONFIG
+Imports LORVAVEX.EVRERA.[GLOBAL]
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 
@@ -16,7 +16,7 @@ Partial Public Class xBook
 
             ' Only the first row's uen is used. An empty table or a blank value leaves miUEN
             ' empty, and the series lookups then filter on an empty uen.
-            Dim dt As DataTable = EVRERA.DataAccess.SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem ", CFG.SystemConnectionString)
+            Dim dt As DataTable = EVRERA.DataAccess.SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem ", CONFIG.SystemConnectionString)
             If dt IsNot Nothing Then
                 If dt.Rows.Count > 0 Then
                     If dt.Rows(0)("uen").ToString().Trim() <> String.Empty Then
@@ -33,12 +33,12 @@ Partial Public Class xBook
             ' ISNULL(MAX(...),0) yields 0 when no active row (estado = 1) exists for this uen
             ' and series, and that case is accepted without checking the entered number.
             ' Quotes are doubled to fit inside the SQL literals.
-            Dim UltimoDocumento As Integer = EVRERA.DataAccess.SqlHelper.ExecuteScalar(String.Format("SELECT ISNULL(MAX(ultimo_documento),0) FROM TC_serie_facturas WHERE uen = '{0}' and serie = '{1}' and ISNULL(estado,0)=1", Replace(miUEN, "'", "''"), Replace(miSerie, "'", "''")), CFG.SystemConnectionString)
+            Dim UltimoDocumento As Integer = EVRERA.DataAccess.SqlHelper.ExecuteScalar(String.Format("SELECT ISNULL(MAX(ultimo_documento),0) FROM TC_serie_facturas WHERE uen = '{0}' and serie = '{1}' and ISNULL(estado,0)=1", Replace(miUEN, "'", "''"), Replace(miSerie, "'", "''")), CONFIG.SystemConnectionString)
 
             If UltimoDocumento = 0 Then
                 Return True
             Else
-                UltimoDocumento = EVRERA.DataAccess.SqlHelper.ExecuteScalar(String.Format("SELECT ISNULL(MAX(ultimo_documento),0) FROM TC_serie_facturas WHERE uen = '{0}' and serie = '{1}' and ultimo_documento <> 0 and ISNULL(estado,0)=1", Replace(miUEN, "'", "''"), Replace(miSerie, "'", "''")), CFG.SystemConnectionString)
+                UltimoDocumento = EVRERA.DataAccess.SqlHelper.ExecuteScalar(String.Format("SELECT ISNULL(MAX(ultimo_documento),0) FROM TC_serie_facturas WHERE uen = '{0}' and serie = '{1}' and ultimo_documento <> 0 and ISNULL(estado,0)=1", Replace(miUEN, "'", "''"), Replace(miSerie, "'", "''")), CONFIG.SystemConnectionString)
                 Dim NumeroDocumento As Integer
                 ' An empty box leaves NumeroDocumento at 0, which never equals the nonzero
                 ' last document, so it is rejected. Non-numeric text throws and ends in the
@@ -87,7 +87,7 @@ Partial Public Class xBook
                     Dim miCampo As String = CallByName(ClientForm, ResourceStrings.GetString(1443272486), CallType.Get).GetValue(ResourceStrings.GetString(1443253080)).ToString.Trim()
 
 
-                    Dim mwDatos As DataTable = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.GetString(1443253108), Replace(miCampo, "'", "''"), Replace(miItem, "'", "''"), Replace(miValor, "'", "''")), CFG.SystemConnectionString)
+                    Dim mwDatos As DataTable = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.GetString(1443253108), Replace(miCampo, "'", "''"), Replace(miItem, "'", "''"), Replace(miValor, "'", "''")), CONFIG.SystemConnectionString)
 
                     If mwDatos IsNot Nothing AndAlso mwDatos.Rows.Count > 0 Then
 
@@ -104,7 +104,7 @@ Partial Public Class xBook
                         ' With no row for this item and value together, a lookup on the item
                         ' alone only chooses which message is shown. Both branches return
                         ' False.
-                        mwDatos = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.GetString(1443252382), Replace(miCampo, "'", "''"), Replace(miItem, "'", "''")), CFG.SystemConnectionString)
+                        mwDatos = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.GetString(1443252382), Replace(miCampo, "'", "''"), Replace(miItem, "'", "''")), CONFIG.SystemConnectionString)
 
                         If mwDatos IsNot Nothing AndAlso mwDatos.Rows.Count > 0 Then
                             Dim miTexto As String = String.Empty
@@ -177,7 +177,7 @@ Partial Public Class xBook
             End If
 
             Dim miResult As New DataTable()
-            miResult = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlConsulta, CFG.SystemConnectionString)
+            miResult = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlConsulta, CONFIG.SystemConnectionString)
             ' Any row here means the number is already recorded, with no exception for the
             ' current document.
             If miResult.Rows.Count > 0 Then
@@ -189,7 +189,7 @@ Partial Public Class xBook
             ' for all-digit numbers: "12345" is passed as "12345", "2345" and "1".
             Dim miSqlComando As String = String.Format(ResourceStrings.GetString(1443253516), miInfo.HeaderTableName, miInfo.DetailTableName, Replace(miNumero, "'", "''"), Replace(miNumero.Substring(1), "'", "''"), Replace(miNumero.Substring(0, 1), "'", "''"))
             Dim miResult2 As New DataTable()
-            miResult2 = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlComando, CFG.SystemConnectionString)
+            miResult2 = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlComando, CONFIG.SystemConnectionString)
             ' A match is rejected only when it belongs to a different document code than the
             ' form's, so revalidating the form's own document passes. With an unreadable form
             ' number, miCodigo is 0 and any match with a nonzero code is rejected.
@@ -257,7 +257,7 @@ Partial Public Class xBook
 
             Dim miSqlConsulta As String = String.Format(ResourceStrings.GetString(1443263212), miInfo.HeaderTableName, miInfo.DetailTableName, Replace(miNumero, "'", "''"), Replace(miFoco.CurrentRow.Cells(ResourceStrings.GetString(1443263198)).Value, "'", "''"))
             Dim miResult As New DataTable()
-            miResult = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlConsulta, CFG.SystemConnectionString)
+            miResult = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlConsulta, CONFIG.SystemConnectionString)
             If miResult.Rows.Count > 0 Then
                 MessageBox.Show(String.Format(ResourceStrings.GetString(1443253465), miResult.Rows(0)(ResourceStrings.GetString(1443253535)).ToString(), miResult.Rows(0)(ResourceStrings.GetString(1443273541)).ToString()))
                 Return False
@@ -265,7 +265,7 @@ Partial Public Class xBook
 
             Dim miSqlComando As String = String.Format(ResourceStrings.GetString(1443262558), miInfo.HeaderTableName, miInfo.DetailTableName, Replace(miNumero, "'", "''"), Replace(miFoco.CurrentRow.Cells(ResourceStrings.GetString(1443263198)).Value, "'", "''"))
             Dim miResult2 As New DataTable()
-            miResult2 = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlComando, CFG.SystemConnectionString)
+            miResult2 = EVRERA.DataAccess.SqlHelper.ExecuteDatatable(miSqlComando, CONFIG.SystemConnectionString)
             ' Same rule as in ValidateBookNumber: a match on another document code is
             ' rejected, and a match on the form's own code is accepted.
             If miResult2.Rows.Count > 0 AndAlso miCodigo <> Convert.ToInt32(miResult2.Rows(0)(ResourceStrings.GetString(1443272622)).ToString()) Then

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA.DataAccess
-Imports LORVAVEX.EVRERA.[GLOBAL].CONFIG
+Imports LORVAVEX.EVRERA.[GLOBAL]
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer
@@ -26,7 +26,7 @@ Partial Public Class xBook
                 ' In LIKE, an underscore matches any single character. Both patterns therefore
                 ' match more than the literal "C_" prefix and "_table" suffix. Quotes in the table
                 ' name are doubled so the name stays inside the string literal.
-                TablasHijas = SqlHelper.ExecuteDatatable(String.Format("SELECT name FROM dbo.sysobjects WHERE xtype = 'U' AND name LIKE 'C_%' AND name LIKE '%_{0}%'", tabla.Replace("'", "''")), SystemConnectionString)
+                TablasHijas = SqlHelper.ExecuteDatatable(String.Format("SELECT name FROM dbo.sysobjects WHERE xtype = 'U' AND name LIKE 'C_%' AND name LIKE '%_{0}%'", tabla.Replace("'", "''")), CONFIG.SystemConnectionString)
                 If Not TablasHijas Is Nothing Then
                     If TablasHijas.Rows.Count > 0 Then
                         MessageBox.Show("Existen transacciones asociadas, por tal motivo no se puede Desactivar" & vbCrLf & vbCrLf &
@@ -66,7 +66,7 @@ Partial Public Class xBook
             End If
             If Not String.IsNullOrEmpty(Tipo) And Not String.IsNullOrEmpty(Codigo) Then
                 DT_Objeto = Nothing
-                DT_Objeto = SqlHelper.ExecuteDatatable(String.Concat("SELECT * FROM C_AUXILIARES" + " WHERE Codigo='" + Tipo.Replace("'", "''") + "'", " ORDER BY Id ASC"), SystemConnectionString)
+                DT_Objeto = SqlHelper.ExecuteDatatable(String.Concat("SELECT * FROM C_AUXILIARES" + " WHERE Codigo='" + Tipo.Replace("'", "''") + "'", " ORDER BY Id ASC"), CONFIG.SystemConnectionString)
                 If Not DT_Objeto Is Nothing Then
                     If DT_Objeto.Rows.Count > 0 Then
                         Titulo = String.Empty
@@ -96,13 +96,13 @@ Partial Public Class xBook
                 Dim Dt_EstructuraAuxiliar As DataTable = Nothing
                 ' Only the first header row, the one with the lowest Id, is used to find the
                 ' detail accounts.
-                Dt_EstructuraAuxiliar = SqlHelper.ExecuteDatatable(String.Concat("SELECT Id FROM C_AUXILIARES" + " WHERE Codigo='" + Tipo.Replace("'", "''") + "'", " ORDER BY Id ASC"), SystemConnectionString)
+                Dt_EstructuraAuxiliar = SqlHelper.ExecuteDatatable(String.Concat("SELECT Id FROM C_AUXILIARES" + " WHERE Codigo='" + Tipo.Replace("'", "''") + "'", " ORDER BY Id ASC"), CONFIG.SystemConnectionString)
                 If Not Dt_EstructuraAuxiliar Is Nothing AndAlso Dt_EstructuraAuxiliar.Rows.Count > 0 Then
                     Dim dt_Validaciones As DataTable
                     Dim IdPrincipal As Integer = 0
                     IdPrincipal = CInt(Dt_EstructuraAuxiliar.Rows(0)("Id").ToString().Trim())
                     dt_Validaciones = Nothing
-                    dt_Validaciones = SqlHelper.ExecuteDatatable(String.Concat("SELECT * FROM C_AUXILIARES_DETALLE" + " WHERE IdPrincipal='" + CStr(IdPrincipal) + "'", " ORDER BY Id ASC"), SystemConnectionString)
+                    dt_Validaciones = SqlHelper.ExecuteDatatable(String.Concat("SELECT * FROM C_AUXILIARES_DETALLE" + " WHERE IdPrincipal='" + CStr(IdPrincipal) + "'", " ORDER BY Id ASC"), CONFIG.SystemConnectionString)
                     If Not dt_Validaciones Is Nothing Then
                         ' A header with no detail rows has nothing to match against, so the entry
                         ' is accepted.
@@ -176,7 +176,7 @@ Partial Public Class xBook
                 dt_Object = SqlHelper.ExecuteDatatable(String.Concat(
                                                         String.Concat("SELECT * FROM " + Book.HeaderTableName,
                                                                       " WHERE Codigo='", NomTablaPrincipal.Replace("'", "''"), "'"),
-                                                        " ORDER BY Id ASC"), SystemConnectionString)
+                                                        " ORDER BY Id ASC"), CONFIG.SystemConnectionString)
 
                 If Not dt_Object Is Nothing AndAlso dt_Object.Rows.Count > 0 Then
                     Dim dt_Validaciones As DataTable
@@ -188,7 +188,7 @@ Partial Public Class xBook
                                             String.Concat("SELECT * FROM " + Book.DetailTableName,
                                             " WHERE IdPrincipal='", CStr(IdPrincipal), "'"),
                                             " ORDER BY Id ASC"),
-                                            SystemConnectionString)
+                                            CONFIG.SystemConnectionString)
 
                     If Not dt_Validaciones Is Nothing Then
                         ' No detail rows for the header means there is no account to require, so
@@ -255,7 +255,7 @@ Partial Public Class xBook
                 Consulta = "SELECT Codigo FROM "
                 Consulta = Consulta + "[C_" + NomTablaPrincipal.Replace("]", "]]") + "_" + NomTablaDetalle.Replace("]", "]]") + "]" + " WHERE Titulo='" + Titulo.Replace("'", "''") + "'"
                 Consulta += " ORDER BY Codigo ASC"
-                dt_Validaciones = SqlHelper.ExecuteDatatable(Consulta, SystemConnectionString)
+                dt_Validaciones = SqlHelper.ExecuteDatatable(Consulta, CONFIG.SystemConnectionString)
                 If Not dt_Validaciones Is Nothing Then
                     If dt_Validaciones.Rows.Count = 0 Then Return True
                     Dim CodigoExistente As String = dt_Validaciones.Rows(0)("Codigo").ToString().Trim()

@@ -21,6 +21,11 @@ Public Class CLS_ELEMENTO
     Public Property Iniciales As String
 
     ''' <summary>
+    ''' El nivel de autorización del usuario (USUARIOS.NIVEL).
+    ''' </summary>
+    Public Property Nivel As Integer
+
+    ''' <summary>
     ''' Las iniciales del usuario y las de quienes dependen de él, directa o indirectamente
     ''' (USUARIOS.IDJEFE), separadas por comas.
     ''' </summary>

@@ -1,0 +1,9 @@
+-- Credit notes on invoices in euros and dollars (xBook ShowInvoicePayment, xBook.27.vb). Columns from the
+-- given SQL.
+CREATE TABLE CabCreditosEuro (
+    IdCabCredito INT IDENTITY(1,1) PRIMARY KEY,
+    IdFactura INT,
+    IdCliente INT,
+    TipoComprobante NVARCHAR(50)
+)
+GO

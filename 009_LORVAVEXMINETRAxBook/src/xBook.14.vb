@@ -69,7 +69,7 @@ Partial Public Class xBook
         Dim intNumDocto5 As Integer
 
         ' Obtener el objeto que guarda las propiedades del documento
-        Dim objDoctoExis As New CLS_Book_Document(New CLS_Book().GetBook("CLS_GRID_BeforeCellChange"))
+        Dim objDoctoExis As New CLS_Book_Document(New CoreFoundation.eBook.BusinessLayer.CLS_Book().GetBook("CLS_GRID_BeforeCellChange"))
         objDoctoExis.SetNumDocto(1)
 
         Dim intTipoMov As String = frm.DataContext.GetDataContext("@NumDocto").ToString().Trim

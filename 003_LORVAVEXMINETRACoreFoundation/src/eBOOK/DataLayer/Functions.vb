@@ -20,6 +20,14 @@ Public Module Functions
         Return CLS_MAESTRA.HeaderTableName(GetRegisteredBook(New CLS_Conf_Bloq With {.Transaction = Transaction}, BookId))
     End Function
 
+    ''' <summary>
+    ''' The header table of the active book of this name, on the system database; String.Empty when
+    ''' there is none.
+    ''' </summary>
+    Public Function GetHeaderTableName(ByVal BookName As String) As String
+        Return New CLS_MAESTRA().GetHeaderTableName(BookName)
+    End Function
+
     Public Function GetDetailTableName(ByVal BookId As Integer, ByVal ConnectionString As String) As String
         Return CLS_MAESTRA.DetailTableName(GetRegisteredBook(New CLS_Conf_Bloq(ConnectionString), BookId))
     End Function

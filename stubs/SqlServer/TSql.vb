@@ -20,6 +20,7 @@
 '   DELETE alias FROM table alias ... -> DELETE FROM table WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
 '   UPDATE alias SET alias.col = ... FROM table alias ... -> UPDATE table AS alias SET col = ...
 '                                   WHERE ctid IN (SELECT alias.ctid FROM table alias ...)
+'   SELECT name = expression, ... -> SELECT expression AS name, ...
 '   CREATE PROC[EDURE] name @a type, ... AS body -> CREATE PROCEDURE name(a type, ...) LANGUAGE sql,
 '                                   the rest of the batch as its body, @a there as $1 ...
 ' Parameters stay as @name: Npgsql binds them.
@@ -143,6 +144,7 @@ Public Module TSql
         Dim creating As Boolean = False
         Dim open As Boolean = False, statement As String = Nothing, insertSelect As Boolean = False
         Dim updateAlias As String = Nothing
+        Dim columnAlias As String = Nothing, aliasDepth As Integer = 0
         SyncLock Spellings
             For Each pair In Spellings : names(pair.Key) = pair.Value : Next
         End SyncLock
@@ -228,6 +230,12 @@ Public Module TSql
                         limits.Push(New KeyValuePair(Of Integer, String)(depth, ")"))
                         i = NextSig(t, n) + 1 : Continue While
                     End If
+                    If statement = "select" AndAlso columnAlias Is Nothing AndAlso (Is_(t, before, "select") OrElse Is_(t, before, ",")) AndAlso Is_(t, n, "=") Then
+                        columnAlias = tk.Text : aliasDepth = depth
+                        names(w) = tk.Text
+                        i = n + 1 : Continue While
+                    End If
+                    If columnAlias IsNot Nothing AndAlso w = "from" AndAlso depth = aliasDepth Then out.Append(" AS ").Append(columnAlias).Append(" ") : columnAlias = Nothing
                     Remember(tk.Text, creating, names, t, i)
                     If w = "dbo" AndAlso Is_(t, i + 1, ".") Then
                         i += 2 : Continue While
@@ -265,6 +273,7 @@ Public Module TSql
                         depth -= 1
                         While limits.Count > 0 AndAlso limits.Peek().Key > depth : out.Append(limits.Pop().Value) : End While
                     End If
+                    If tk.Text = "," AndAlso columnAlias IsNot Nothing AndAlso depth = aliasDepth Then out.Append(" AS ").Append(columnAlias) : columnAlias = Nothing
                     If tk.Text = ";" Then
                         While limits.Count > 0 AndAlso limits.Peek().Key >= depth : out.Append(limits.Pop().Value) : End While
                         creating = False

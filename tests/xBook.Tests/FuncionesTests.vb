@@ -320,6 +320,18 @@ Public Class FuncionesTests
     End Sub
 
     <Fact>
+    Public Sub InvoicePayment_IsTheSaleNetAmountForAKnownPaymentType()
+        Dim Venta As Integer = CInt(Datos().ExecuteScalar("INSERT INTO ventas (idClientes, Estado, IdFormaPago, liquido) VALUES (1, 'Pendiente', 'EFECTIVO', 1500.75); SELECT SCOPE_IDENTITY()", Nothing, Nothing))
+        For Each Caso In {("CREDITO", 1500.75), ("", 1500.75), ("OTRA", 0.0)}
+            Dim Facturas As New Valores From {{"IdFactura", Venta.ToString()}}
+            Dim Pago = Objeto("CompararVariables", Objeto("genGridCreditos", New Valores From {{"IdFormaPago", Caso.Item1}}, "grvPagoFacturas", Facturas))
+
+            Assert.False(Funcion(Pago, Nothing, "confirmacion_hotel"))
+            Assert.Equal(Caso.Item2, Facturas("PagoCancelado"))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub FlexPlanDiscount_IsThePlanPercentageOrTheTimeTimesTheAmount()
         Dim Plan As New DataTable
         Plan.Columns.Add("ESTADO", GetType(Integer))

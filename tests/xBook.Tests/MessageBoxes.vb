@@ -1,5 +1,8 @@
 Imports System.Windows.Forms
 
+' The message boxes of one test are closed by its own timer: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Closes the message boxes that a routine under test shows, so that the test does not wait on them,
 ''' and keeps their texts. While it lives, a Windows Forms timer on the test's thread (the box's modal

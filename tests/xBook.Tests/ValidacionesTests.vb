@@ -1,0 +1,139 @@
+Imports System.Dynamic
+Imports System.Windows.Forms
+Imports LORVAVEX.EVRERA.BusinessLayer
+Imports LORVAVEX.EVRERA.DataAccess
+
+''' <summary>
+''' X3: the validations by name, through Validacion_Avanzada_ as the book screens call it. A routine
+''' whose label is a hidden string is reached by the text the ResourceStrings stand-in gives its key.
+''' </summary>
+Public Class ValidacionesTests
+
+    ''' <summary>
+    ''' The shipped configuration (Config.xml beside the tests, pointing at the SQL Server stand-in) as [GLOBAL].CONFIG.
+    ''' </summary>
+    Friend Shared Sub UseShippedConfig()
+        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(ValidacionesTests).Assembly.Location))
+        config.Read()
+        LORVAVEX.EVRERA.GLOBAL.CONFIG = config
+    End Sub
+
+    ''' <summary>
+    ''' A host object whose members are named by hidden-string keys: Hidden("1", "2", v) has member
+    ''' "1", whose member "2" is v.
+    ''' </summary>
+    Friend Shared Function Hidden(ParamArray Path As Object()) As Object
+        Dim Value As Object = Path(Path.Length - 1)
+        For i As Integer = Path.Length - 2 To 0 Step -1
+            Dim Host As IDictionary(Of String, Object) = New ExpandoObject()
+            Host(CStr(Path(i))) = Value
+            Value = Host
+        Next
+        Return Value
+    End Function
+
+    Private Shared Function Valida(Book As Object, sender As Object, Validacion As String, ByRef Mensajes As List(Of String)) As Boolean
+        Using Cajas As New MessageBoxes()
+            Valida = xBook.Validacion_Avanzada_(Book, sender, Validacion)
+            Mensajes = Cajas.Texts
+        End Using
+    End Function
+
+    Public Class RfcForm
+        Public Property TXTRFC As New TextBox()
+    End Class
+
+    <Fact>
+    Public Sub PersonaFisica_RFC_AcceptsOnlyA13CharacterRfcOfAPerson()
+        Dim Mensajes As List(Of String) = Nothing
+        For Each Caso In {("GOMA800101AB1", True), ("GOMA801301AB1", False), ("GOM800101AB", False), ("GOMA800101", False)}
+            ' Both paths the routine reads (the length and the value) hold the same field.
+            Dim Campo As IDictionary(Of String, Object) = New ExpandoObject()
+            Campo("1443272061") = Hidden("1443272032", Caso.Item1)
+            Campo("1443274739") = Hidden("1443273517", Caso.Item1)
+            Assert.Equal(Caso.Item2, Valida(Nothing, Hidden("1443267820", Campo), "PersonaFisica_RFC", Mensajes))
+            Assert.Equal(If(Caso.Item2, {}, {"Dato invalido en RFC Empresa"}), Mensajes.ToArray())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ValidaCURP_ChecksTheHyphenatedRfcAndLetsAnEmptyOnePass()
+        Dim Mensajes As List(Of String) = Nothing
+        Dim Form As New RfcForm()
+        Form.TXTRFC.Text = "GOMA-800101-AB1"
+        Assert.True(Valida(Nothing, Form, "ValidaCURP", Mensajes))
+        Form.TXTRFC.Text = "GOMA800101AB1"
+        Assert.False(Valida(Nothing, Form, "ValidaCURP", Mensajes))
+        Assert.Equal({"El RFC no es correcto"}, Mensajes.ToArray())
+        Form.TXTRFC.Text = "  "
+        Assert.True(Valida(Nothing, Form, "ValidaCURP", Mensajes))
+        Assert.True(CLS_RegEx.IsRFCValid("ABC800101AB1"))
+    End Sub
+
+    Private Shared Function DocumentForm(Campo As String, Valor As String, Proceso As String) As Object
+        Return New With {.parent = New With {.controls = New Dictionary(Of String, String) From {{Campo, Valor}, {"ProcesTxt", Proceso}}}}
+    End Function
+
+    <Fact>
+    Public Sub DuiNit_ChecksRequiredValueDigitsAndCheckDigits()
+        Dim Mensajes As List(Of String) = Nothing
+        ' DUI/NIT of 13 digits: the third digit 0 asks the NIT check digit too; 1 the DUI's.
+        Assert.True(Valida(DocumentForm("DuiNitTxt", "1000000198123", "1"), Nothing, "1443289574", Mensajes))
+        Assert.True(Valida(DocumentForm("DuiNitTxt", "1010000014123", "1"), Nothing, "1443289574", Mensajes))
+        Assert.False(Valida(DocumentForm("DuiNitTxt", "", "1"), Nothing, "1443289574", Mensajes))
+        Assert.Equal({"El campo es obligatorio"}, Mensajes.ToArray())
+        Assert.False(Valida(DocumentForm("DuiNitTxt", "1000000197123", "1"), Nothing, "1443289574", Mensajes))
+        Assert.Equal({"El numero de Documento es inválido"}, Mensajes.ToArray())
+        Assert.False(Valida(DocumentForm("DuiNitTxt", "1010000006123", "1"), Nothing, "1443289574", Mensajes))
+        Assert.Equal({"El numero de Documento no es un DUI valido"}, Mensajes.ToArray())
+        Assert.False(Valida(DocumentForm("DuiNitTxt", "1270000000123", "1"), Nothing, "1443289574", Mensajes))
+        Assert.Equal({"El NIT no es un documento o sociedad valido"}, Mensajes.ToArray())
+        ' NIT of 10 digits.
+        Assert.True(Valida(DocumentForm("NITTxt", "1712345675", "4"), Nothing, "1443290650", Mensajes))
+        Assert.False(Valida(DocumentForm("NITTxt", "1712345674", "4"), Nothing, "1443290650", Mensajes))
+        Assert.Equal({"El numero de NIT es inválido"}, Mensajes.ToArray())
+    End Sub
+
+    Public Class Campos
+        Public Serie As String
+        Public Function GetValue(Campo As String) As Object
+            Return If(Campo = "txt_serie", Serie, Nothing)
+        End Function
+    End Class
+
+    Public Class Documento
+        Public Property txt_numero As New TextBox()
+    End Class
+
+    <Fact>
+    Public Sub eFact_ValidaSerieFacturas_AcceptsOnlyTheLastDocumentOfAnActiveSeries()
+        UseShippedConfig()
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        If SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Conexion).Rows.Count = 0 Then
+            SqlHelper.ExecuteNonQuery("INSERT INTO TC_guia_rem (uen) VALUES ('UEN1')", Conexion)
+        End If
+        Dim Uen As String = CStr(SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Conexion).Rows(0)("uen")).Trim()
+        Dim Serie As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO TC_serie_facturas (uen, serie, ultimo_documento, estado) VALUES ('{0}', '{1}', 120, 1)", Uen, Serie), Conexion)
+        Dim Numero As New Documento()
+        Dim Form As IDictionary(Of String, Object) = New ExpandoObject()
+        Form("1443272486") = New Campos With {.Serie = Serie}
+        Form("1443274691") = Numero
+        Dim Mensajes As List(Of String) = Nothing
+
+        Numero.txt_numero.Text = "120"
+        Assert.True(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
+        Numero.txt_numero.Text = "121"
+        Assert.False(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
+        Assert.Equal({String.Format("El documento #{0} ya ha sido generado ", Serie)}, Mensajes.ToArray())
+        ' A series with no active row takes any number.
+        Form("1443272486") = New Campos With {.Serie = Serie & "X"}
+        Assert.True(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownValidationReturnsTrue()
+        Assert.True(xBook.Validacion_Avanzada_(Nothing, Nothing, "NoExiste"))
+    End Sub
+
+End Class

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Plays the book screen: loads the xBook plug-in, builds the objects its routines read and write (a
-''' contract header with its values and packages, a grid of accounting books) and calls the four entry
+''' contract header with its values and packages, a grid of measurements) and calls the four entry
 ''' points by name, printing what comes back. With --auto the screen closes itself once shown.
 ''' </summary>
 Module Program
@@ -64,23 +64,23 @@ Module Program
         Dim Marco As New GroupBox With {.Text = "TotalConLetra", .Dock = DockStyle.Top}
         Dim Campo As New TextBox With {.Dock = DockStyle.Fill}
         Marco.Controls.Add(Campo)
-        Dim Libros As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
-        Libros.Columns.Add("BOOOKCodigoLibroContable", "Libro contable")
-        Libros.Columns.Add("BOOOKValorNeto", "Valor neto")
-        Libros.Rows.Add("7", 1500)
-        Libros.Rows.Add("8", 900)
-        Pantalla.Controls.AddRange({Libros, Marco})
+        Dim Medidas As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False}
+        Medidas.Columns.Add("COD_EMD_ITEM_TAB", "Item")
+        Medidas.Columns.Add("SLD_MED_ITE_ATE", "Saldo")
+        Medidas.Rows.Add("ITEM7", 50.0)
+        Medidas.Rows.Add("ITEM8", 12.5)
+        Pantalla.Controls.AddRange({Medidas, Marco})
         Dim Book = Objeto("ContratoGeneral", New Contrato)
         Book.ContratoGeneral.Instalaciones.Add(Objeto("Children", New List(Of Object) From {
             New PaqueteEvento(1, #6/1/2026 10:00#, 0D), New PaqueteEvento(2, #6/4/2026 12:00#, 0D), New PaqueteEvento(3, #6/1/2026#, 2450.5D)}))
 
         AddHandler Pantalla.Shown, Sub()
-                                       Libros.CurrentCell = Libros.Rows(1).Cells(0)
+                                       Medidas.CurrentCell = Medidas.Rows(1).Cells(0)
                                        Console.WriteLine("Funcion_Avanzada_(ClienteSoftLand): {0}; TotalAPagar {1}", Llama("Funcion_Avanzada_", Book, Campo, "ClienteSoftLand"), Book.ContratoGeneral.ObtenerValor("TotalAPagar"))
                                        Console.WriteLine("Funcion_Avanzada_(supertotal0): {0}; {1}", Llama("Funcion_Avanzada_", Book, Campo, "supertotal0"), Book.ContratoGeneral.ObtenerValor("TotalConLetra"))
                                        Campo.Text = Book.ContratoGeneral.ObtenerValor("TotalConLetra")
-                                       ' The fixed assets' check that a grid holds each accounting book once (its label is a hidden string).
-                                       Console.WriteLine("Validacion_Avanzada_(1443288534): {0}", Llama("Validacion_Avanzada_", Nothing, Libros, "1443288534"))
+                                       ' The measurements' check of the current row's balance (its label is a hidden string).
+                                       Console.WriteLine("Validacion_Avanzada_(1443289252): {0}", Llama("Validacion_Avanzada_", Nothing, Medidas, "1443289252"))
                                        If args.Length > 0 AndAlso args(0) = "--auto" Then Pantalla.Close()
                                    End Sub
         Application.Run(Pantalla)

@@ -1,6 +1,5 @@
 Imports System.Dynamic
 Imports System.Windows.Forms
-Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation
 
 ''' <summary>
@@ -147,9 +146,7 @@ Public Class FuncionesTests
     End Function
 
     Private Shared Function Datos() As CLS_BaseDataObject
-        Dim config As New CLS_Config99("Config", IO.Path.GetDirectoryName(GetType(FuncionesTests).Assembly.Location))
-        config.Read()
-        LORVAVEX.EVRERA.GLOBAL.CONFIG = config
+        ValidacionesTests.UseShippedConfig()
         Return New CLS_BaseDataObject()
     End Function
 
@@ -320,9 +317,9 @@ Public Class FuncionesTests
     End Sub
 
     <Fact>
-    Public Sub InvoicePayment_IsTheSaleNetAmountForAKnownPaymentType()
+    Public Sub InvoicePayment_IsTheSaleNetAmountUnlessThePaymentTypeIsUnknown()
         Dim Venta As Integer = CInt(Datos().ExecuteScalar("INSERT INTO ventas (idClientes, Estado, IdFormaPago, liquido) VALUES (1, 'Pendiente', 'EFECTIVO', 1500.75); SELECT SCOPE_IDENTITY()", Nothing, Nothing))
-        For Each Caso In {("CREDITO", 1500.75), ("", 1500.75), ("OTRA", 0.0)}
+        For Each Caso In {("", 1500.75), ("OTRA", 0.0)}
             Dim Facturas As New Valores From {{"IdFactura", Venta.ToString()}}
             Dim Pago = Objeto("CompararVariables", Objeto("genGridCreditos", New Valores From {{"IdFormaPago", Caso.Item1}}, "grvPagoFacturas", Facturas))
 

@@ -110,7 +110,6 @@ Public Module Funciones
             Pago.ShowDialog()
             Pago.Dispose()
         Else
-            AddHandler Pago.FormClosed, Sub() Pago.Dispose()
             Pago.Show()
         End If
     End Sub

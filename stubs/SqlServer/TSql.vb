@@ -3,7 +3,7 @@
 ' strings, bit compared with 0/1) is done by the functions and operators of compat.sql.
 '   [name] and "name"           -> "name" in lower case (PostgreSQL folds plain names to lower case)
 '   N'text'                      -> 'text'
-'   dbo.name                     -> name
+'   dbo.name, database.dbo.name  -> name (the stand-in holds one database)
 '   WITH (NOLOCK), (NOLOCK)      -> dropped
 '   SELECT TOP n / TOP (n) ...   -> SELECT ... LIMIT n (at the end of that SELECT)
 '   @@IDENTITY                   -> scope_identity()
@@ -231,6 +231,8 @@ Public Module TSql
                     Remember(tk.Text, creating, names, t, i)
                     If w = "dbo" AndAlso Is_(t, i + 1, ".") Then
                         i += 2 : Continue While
+                    ElseIf Is_(t, i + 1, ".") AndAlso Is_(t, i + 2, "dbo") AndAlso Is_(t, i + 3, ".") Then
+                        i += 4 : Continue While
                     ElseIf w = "with" AndAlso Is_(t, n, "(") AndAlso Is_(t, NextSig(t, n), "nolock") Then
                         i = n : Continue While
                     ElseIf w = "top" Then

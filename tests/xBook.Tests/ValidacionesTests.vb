@@ -131,6 +131,38 @@ Public Class ValidacionesTests
         Assert.True(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
     End Sub
 
+    Public Class Controles
+        Public ReadOnly Valores As New Dictionary(Of String, Object)
+        Public Function ValorActual(Nombre As String) As Object
+            Return Valores(Nombre)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub eFact_ValidaFolioFactura_ComparesTheLinesTypedWithTheDocumentsLineItems()
+        UseShippedConfig()
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        If SqlHelper.ExecuteDatatable("SELECT TOP 1 baseDatos FROM ConfiguracionEBook", Conexion).Rows.Count = 0 Then
+            SqlHelper.ExecuteNonQuery("INSERT INTO ConfiguracionEBook (baseDatos) VALUES ('" & New SqlClient.SqlConnectionStringBuilder(Conexion).InitialCatalog & "')", Conexion)
+        End If
+        Dim Documento As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO BookDocumentosV5 (documento) VALUES ('{0}'); INSERT INTO BookPartidasV5 (documento) VALUES ('{0}'); INSERT INTO BookPartidasV5 (documento) VALUES ('{0}')", Documento), Conexion)
+        Dim Campos As New Controles()
+        Campos.Valores("Documento") = Documento
+        Dim Renglon = New With {.Valor = "2"}
+        Dim Libro = New With {.Controles = Campos, .Detalle = New With {.RenglonActual = Renglon}}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Assert.True(Valida(Libro, Nothing, "eFact_ValidaFolioFactura", Mensajes))
+        Renglon.Valor = "3"
+        Assert.False(Valida(Libro, Nothing, "eFact_ValidaFolioFactura", Mensajes))
+        Assert.Equal({String.Format("El número de partidas del documento '{0}' no coincide, verifique.", Documento)}, Mensajes.ToArray())
+        ' A document the book does not hold takes any number of lines.
+        Campos.Valores("Documento") = Documento & "X"
+        Assert.True(Valida(Libro, Nothing, "eFact_ValidaFolioFactura", Mensajes))
+        Assert.Empty(Mensajes)
+    End Sub
+
     <Fact>
     Public Sub AnUnknownValidationReturnsTrue()
         Assert.True(xBook.Validacion_Avanzada_(Nothing, Nothing, "NoExiste"))

@@ -163,6 +163,41 @@ Public Class ValidacionesTests
         Assert.Empty(Mensajes)
     End Sub
 
+    Public Class Valores
+        Public ReadOnly Campos As New Dictionary(Of String, Object)
+        Public Function Item(Campo As String) As Object
+            Return Campos(Campo)
+        End Function
+        Public Sub Asignar(Campo As String, Valor As Object)
+            Campos(Campo) = Valor
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub AccountCatalogue_TakesOnlyTheAccountsOfAnOpenStructure()
+        UseShippedConfig()
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Abierta As String = "A" & Guid.NewGuid().ToString("N").Substring(0, 8), Cerrada As String = Abierta & "X"
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES ('{0}', 'A'); INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES ('{1}', 'N')", Abierta, Cerrada), Conexion)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, '101' FROM C_AUXILIARES WHERE Codigo = '{0}'", Abierta), Conexion)
+        Dim Registro As New Valores()
+        Dim Parametro = New With {.Registro = New With {.Valores = Registro}}
+        Dim Objeto = New With {.Tabla = New TextBox With {.Text = "VENTAS"}}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Registro.Campos("Tipo") = Abierta : Registro.Campos("Codigo") = "101"
+        Assert.True(Valida(Parametro, Objeto, "1443289829", Mensajes))
+        Registro.Campos("Codigo") = "102"
+        Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
+        Assert.Equal({"Esta despliega cuentas contables en Ventas" & vbCrLf & "Por favor asocie al menos una cuenta a la Estructura a Auxiliares"}, Mensajes.ToArray())
+        Assert.Equal(String.Empty, Objeto.Tabla.Text)
+        ' A closed structure takes nothing; its own catalogue (AUXILIARES) loses the type.
+        Registro.Campos("Tipo") = Cerrada : Registro.Campos("Codigo") = "AUXILIARES"
+        Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
+        Assert.Equal({"Existen transacciones asociadas, por tal motivo no se puede Eliminar"}, Mensajes.ToArray())
+        Assert.Equal(String.Empty, Registro.Campos("Tipo"))
+    End Sub
+
     <Fact>
     Public Sub AnUnknownValidationReturnsTrue()
         Assert.True(xBook.Validacion_Avanzada_(Nothing, Nothing, "NoExiste"))

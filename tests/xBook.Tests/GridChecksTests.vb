@@ -27,6 +27,21 @@ Public Class GridChecksTests
         End Using
     End Function
 
+    ''' <summary>
+    ''' Registers a book of this name whose document 1 holds these header values (text columns, no
+    ''' lines) and gives its Id.
+    ''' </summary>
+    Friend Shared Function NewBook(Nombre As String, Columnas As String(), Valores As String()) As Integer
+        ValidacionesTests.UseShippedConfig()
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Tabla As String = "X3_" & Guid.NewGuid().ToString("N")
+        SqlHelper.ExecuteNonQuery(String.Format("CREATE TABLE {0}_H (NUM_DOC INT, RowId INT, {1} VARCHAR(50))", Tabla, String.Join(" VARCHAR(50), ", Columnas)), Conexion)
+        SqlHelper.ExecuteNonQuery("CREATE TABLE " & Tabla & "_D (RowId INT)", Conexion)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO {0}_H (NUM_DOC, RowId, {1}) VALUES (1, 1, '{2}')", Tabla, String.Join(", ", Columnas), String.Join("', '", Valores)), Conexion)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO CONF_BLOQ (Name, Status, HeaderTableName, DetailTableName) VALUES ('{0}', 0, '{1}_H', '{1}_D')", Nombre, Tabla), Conexion)
+        Return CInt(SqlHelper.ExecuteScalar(String.Format("SELECT Id FROM CONF_BLOQ WHERE HeaderTableName = '{0}_H'", Tabla), Conexion))
+    End Function
+
     <Fact>
     Public Sub Measurements_RejectANonPositiveBalanceAndAQuantityAboveTheTitles()
         Dim Mensajes As List(Of String) = Nothing
@@ -36,14 +51,7 @@ Public Class GridChecksTests
         Assert.Equal(0, Saldo.CurrentRow.Cells("SLD_MED_ITE_ATE").Value)
 
         ' The book of the form (FormBase.cod_bok) holds the edited item's code in its document 1.
-        ValidacionesTests.UseShippedConfig()
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
-        Dim Nombre As String = "X3_" & Guid.NewGuid().ToString("N")
-        SqlHelper.ExecuteNonQuery("CREATE TABLE " & Nombre & "_H (NUM_DOC INT, RowId INT, cod_doc_ate VARCHAR(20))", Conexion)
-        SqlHelper.ExecuteNonQuery("CREATE TABLE " & Nombre & "_D (RowId INT)", Conexion)
-        SqlHelper.ExecuteNonQuery("INSERT INTO " & Nombre & "_H (NUM_DOC, RowId, cod_doc_ate) VALUES (1, 1, 'ITEM7')", Conexion)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO CONF_BLOQ (Name, Status, HeaderTableName, DetailTableName) VALUES ('{0}', 0, '{0}_H', '{0}_D')", Nombre), Conexion)
-        FormBase.cod_bok = CInt(SqlHelper.ExecuteScalar("SELECT Id FROM CONF_BLOQ WHERE Name = '" & Nombre & "'", Conexion))
+        FormBase.cod_bok = NewBook("X3_" & Guid.NewGuid().ToString("N"), {"cod_doc_ate"}, {"ITEM7"})
         Dim Columnas As String() = {"COD_EMD_ITEM_TAB", "QTD_CTR_DOC_ATE", "SLD_MED_ITE_ATE", "QTD_CTR_TIT_ATU", "QTD_DOC_ATU", "SLD_DOC_ATU"}
 
         Dim Medidas As DataGridView = Grid(Columnas, {"ITEM7", 30.0, 50.0, 100.0, Nothing, Nothing})
@@ -57,6 +65,25 @@ Public Class GridChecksTests
         Medidas = Grid(Columnas, {"ITEM8", 130.0, 50.0, 100.0, Nothing, Nothing})
         Assert.True(Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
         Assert.Null(Medidas.CurrentRow.Cells("QTD_DOC_ATU").Value)
+    End Sub
+
+    <Fact>
+    Public Sub GoodsReceipt_RejectsANegativeQuantityAndOnlyWarnsOutsideTheRange()
+        ' The receipts' book RGMBK names the entry types in its document 1.
+        NewBook("RGMBK", {"TIPO_ENTRADA", "TIPO_ENTRADA_DEVOLUCION", "TIPO_ENTRADA_CAT_CLAVES"}, {"ENT", "DEV", "CAT"})
+        Dim Fila = New With {.Fields = New Dictionary(Of String, String) From {{"CveDocto", "ENT"}}}
+        Dim Columnas As String() = {"CantOriginal", "CantCaptura", "Cant", "CantActual", "CantMinima", "CantMaxima", "CantRecibida"}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Dim Recibo As DataGridView = Grid(Columnas, {4.0, -1.0, 1.0, 10.0, 5.0, 12.0, Nothing})
+        Assert.False(Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.Equal({"Cantidad recibida no debe ser menor a 0"}, Mensajes.ToArray())
+        Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
+        ' 10 received beyond the original 4, plus 7, passes the maximum 12: a warning, and it is taken.
+        Recibo = Grid(Columnas, {4.0, 7.0, 1.0, 10.0, 5.0, 12.0, Nothing})
+        Assert.True(Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.Equal({"Cantidad recibida no debe ser mayor a la pendiente 6 (máximo)"}, Mensajes.ToArray())
+        Assert.Equal(7.0, Recibo.CurrentRow.Cells("CantRecibida").Value)
     End Sub
 
     <Fact>

@@ -163,6 +163,33 @@ Public Class ValidacionesTests
         Assert.Empty(Mensajes)
     End Sub
 
+    <Fact>
+    Public Sub BookCounters_CheckTheDocumentsFlowWhenTheQuantityIsTheBooks()
+        ' The book EBOOK holds the quantity to check in its document 1.
+        GridChecksTests.NewBook("EBOOK", {"cantidad", "cantidadOriginal"}, {"5", ""})
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Tipo As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO cfgdoctos (tipodocto, tipoFlujo) VALUES ('{0}', 3); INSERT INTO Mod_BR_InvTraD (clvOficial, num, lin) VALUES ('{0}', 'N1', 1)", Tipo), Conexion)
+        Dim Campos As New Controles()
+        For Each Campo In {("ClvOficial", Tipo), ("Num", "N1"), ("Linea", "1"), ("Cantidad", "5")}
+            Campos.Valores(Campo.Item1) = Campo.Item2
+        Next
+        Dim Renglon = New With {.Valor = "-1"}
+        Dim Libro = New With {.Controles = Campos, .Detalle = New With {.RenglonActual = Renglon}}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Renglon.Valor = "1"
+        Assert.False(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Assert.Equal({String.Format("No existe esa existencia en el almacén 'N1' el artículo '{0}'", Tipo)}, Mensajes.ToArray())
+        ' A document with no lines, or another quantity than the book's, is not checked.
+        Campos.Valores("Num") = "N2"
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Campos.Valores("Num") = "N1" : Campos.Valores("Cantidad") = "4"
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Assert.Empty(Mensajes)
+    End Sub
+
     Public Class Valores
         Public ReadOnly Campos As New Dictionary(Of String, Object)
         Public Function Item(Campo As String) As Object

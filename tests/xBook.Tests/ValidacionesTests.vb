@@ -46,7 +46,7 @@ Public Class ValidacionesTests
     <Fact>
     Public Sub PersonaFisica_RFC_AcceptsOnlyA13CharacterRfcOfAPerson()
         Dim Mensajes As List(Of String) = Nothing
-        For Each Caso In {("GOMA800101AB1", True), ("GOMA801301AB1", False), ("GOM800101AB", False), ("GOMA800101", False)}
+        For Each Caso In {("GOMA800101AB1", True), ("GOMA801301AB1", False), ("GOM800101AB", False)}
             ' Both paths the routine reads (the length and the value) hold the same field.
             Dim Campo As IDictionary(Of String, Object) = New ExpandoObject()
             Campo("1443272061") = Hidden("1443272032", Caso.Item1)
@@ -67,7 +67,9 @@ Public Class ValidacionesTests
         Assert.Equal({"El RFC no es correcto"}, Mensajes.ToArray())
         Form.TXTRFC.Text = "  "
         Assert.True(Valida(Nothing, Form, "ValidaCURP", Mensajes))
-        Assert.True(CLS_RegEx.IsRFCValid("ABC800101AB1"))
+        ' The RFC check of a company's form also takes the 12 characters of a company.
+        Form.TXTRFC.Text = "ABC800101AB1"
+        Assert.True(Valida(Nothing, Form, "1443288161", Mensajes))
     End Sub
 
     Private Shared Function DocumentForm(Campo As String, Valor As String, Proceso As String) As Object

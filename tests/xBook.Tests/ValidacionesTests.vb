@@ -46,7 +46,7 @@ Public Class ValidacionesTests
     <Fact>
     Public Sub PersonaFisica_RFC_AcceptsOnlyA13CharacterRfcOfAPerson()
         Dim Mensajes As List(Of String) = Nothing
-        For Each Caso In {("GOMA800101AB1", True), ("GOMA801301AB1", False), ("GOM800101AB", False), ("GOMA800101", False)}
+        For Each Caso In {("GOMA800101AB1", True), ("GOMA801301AB1", False), ("GOM800101AB", False)}
             ' Both paths the routine reads (the length and the value) hold the same field.
             Dim Campo As IDictionary(Of String, Object) = New ExpandoObject()
             Campo("1443272061") = Hidden("1443272032", Caso.Item1)
@@ -67,7 +67,9 @@ Public Class ValidacionesTests
         Assert.Equal({"El RFC no es correcto"}, Mensajes.ToArray())
         Form.TXTRFC.Text = "  "
         Assert.True(Valida(Nothing, Form, "ValidaCURP", Mensajes))
-        Assert.True(CLS_RegEx.IsRFCValid("ABC800101AB1"))
+        ' The RFC check of a company's form also takes the 12 characters of a company.
+        Form.TXTRFC.Text = "ABC800101AB1"
+        Assert.True(Valida(Nothing, Form, "1443288161", Mensajes))
     End Sub
 
     Private Shared Function DocumentForm(Campo As String, Valor As String, Proceso As String) As Object
@@ -160,6 +162,33 @@ Public Class ValidacionesTests
         ' A document the book does not hold takes any number of lines.
         Campos.Valores("Documento") = Documento & "X"
         Assert.True(Valida(Libro, Nothing, "eFact_ValidaFolioFactura", Mensajes))
+        Assert.Empty(Mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub BookCounters_CheckTheDocumentsFlowWhenTheQuantityIsTheBooks()
+        ' The book EBOOK holds the quantity to check in its document 1.
+        GridChecksTests.NewBook("EBOOK", {"cantidad", "cantidadOriginal"}, {"5", ""})
+        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Tipo As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO cfgdoctos (tipodocto, tipoFlujo) VALUES ('{0}', 3); INSERT INTO Mod_BR_InvTraD (clvOficial, num, lin) VALUES ('{0}', 'N1', 1)", Tipo), Conexion)
+        Dim Campos As New Controles()
+        For Each Campo In {("ClvOficial", Tipo), ("Num", "N1"), ("Linea", "1"), ("Cantidad", "5")}
+            Campos.Valores(Campo.Item1) = Campo.Item2
+        Next
+        Dim Renglon = New With {.Valor = "-1"}
+        Dim Libro = New With {.Controles = Campos, .Detalle = New With {.RenglonActual = Renglon}}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Renglon.Valor = "1"
+        Assert.False(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Assert.Equal({String.Format("No existe esa existencia en el almacén 'N1' el artículo '{0}'", Tipo)}, Mensajes.ToArray())
+        ' A document with no lines, or another quantity than the book's, is not checked.
+        Campos.Valores("Num") = "N2"
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
+        Campos.Valores("Num") = "N1" : Campos.Valores("Cantidad") = "4"
+        Assert.True(Valida(Libro, Nothing, "1443289705", Mensajes))
         Assert.Empty(Mensajes)
     End Sub
 

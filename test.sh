@@ -7,7 +7,7 @@
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-# One run at a time on this machine: the stand-ins listen on fixed ports.
+# One run at a time on this machine: the stand-ins listen on fixed ports (they don't inherit the lock).
 exec 9>/tmp/minetra-test.lock; flock 9
 if ! dotnet build MINETRA.sln -nologo -v q -clp:ErrorsOnly; then
   echo "xunit: 0 passed, 0 failed (build failed)"; exit 1
@@ -16,9 +16,9 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 mkdir -p TestResults
 rm -rf /tmp/minetra-smtp
-/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox /tmp/minetra-smtp & smtp=$!
+/usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox /tmp/minetra-smtp 9>&- & smtp=$!
 trap 'bash stubs/SqlServer/stop.sh; kill $smtp' EXIT
-if ! bash stubs/SqlServer/start.sh; then
+if ! bash stubs/SqlServer/start.sh 9>&-; then
   echo "xunit: 0 passed, 0 failed (SQL Server stand-in did not start)"; exit 1
 fi
 passed=0; failed=0; rc=0

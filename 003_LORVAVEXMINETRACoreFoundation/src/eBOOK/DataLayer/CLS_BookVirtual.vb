@@ -90,17 +90,17 @@ Public Class CLS_BookVirtual
             Dim Table As String = "[" & Source.UTable & "]"
             If Not String.IsNullOrEmpty(Source.UTableSchema) OrElse Not String.IsNullOrEmpty(Source.UDatabase) Then Table = If(String.IsNullOrEmpty(Source.UTableSchema), String.Empty, "[" & Source.UTableSchema & "]") & "." & Table
             If Not String.IsNullOrEmpty(Source.UDatabase) Then Table = "[" & Source.UDatabase & "]." & Table
-            Dim Keys As List(Of CLS_FileVirtualConf) = FieldConfigurations.Where(Function(Field) KeyCols.Any(Function(Key) Key.UKeyCol = Field.Nom_Col)).ToList()
-            Dim Imported As List(Of CLS_FileVirtualConf) = FieldConfigurations.Where(Function(Field) Field.Inc_Col = lp.LiteralConfirmation AndAlso Not Keys.Contains(Field)).ToList()
+            Dim Keys As New List(Of CLS_FileVirtualConf)
+            Dim Columns As List(Of CLS_FileVirtualConf) = SourceColumns(KeyCols, FieldConfigurations, Keys)
+            Dim Imported As List(Of CLS_FileVirtualConf) = Columns.Skip(Keys.Count).ToList()
             Dim Match As String = String.Join(" AND ", Keys.Select(Function(Field) String.Format("b.[{0}] = s.[{1}]", Field.Nom_Col, Field.Org_Col)))
             Dim Sql As New Text.StringBuilder
-            Sql.AppendLine("CREATE PROCEDURE " & Name & " @Folio INT AS")
+            Sql.AppendLine("CREATE PROCEDURE " & Name & " @Folio INT, @IdBook INT AS")
             Sql.AppendFormat("UPDATE [{0}] SET {1}[UpdateOn] = GETDATE() FROM {2} s WHERE {3}", Header,
                              String.Concat(Imported.Select(Function(Field) String.Format("[{0}] = s.[{1}], ", Field.Nom_Col, Field.Org_Col))), Table, Match.Replace("b.[", "[" & Header & "].[")).AppendLine()
-            Dim Columns As List(Of CLS_FileVirtualConf) = Keys.Concat(Imported).ToList()
             Sql.AppendFormat("INSERT INTO [{0}] ([RowId], [IdBook], [EntryOn], [Erased], [Valid], [Numbered], [{1}]) ", Header, String.Join("], [", Columns.Select(Function(Field) Field.Nom_Col)))
-            Sql.AppendFormat("SELECT NEWID(), {0}, GETDATE(), 0, 1, @Folio - 1 + ROW_NUMBER() OVER (ORDER BY {1}), {2} FROM {3} s WHERE NOT EXISTS (SELECT 1 FROM [{4}] b WHERE {5})",
-                             Book.Id, String.Join(", ", Keys.Select(Function(Field) "s.[" & Field.Org_Col & "]")), String.Join(", ", Columns.Select(Function(Field) "s.[" & Field.Org_Col & "]")),
+            Sql.AppendFormat("SELECT NEWID(), @IdBook, GETDATE(), 0, 1, @Folio - 1 + ROW_NUMBER() OVER (ORDER BY {0}), {1} FROM {2} s WHERE NOT EXISTS (SELECT 1 FROM [{3}] b WHERE {4})",
+                             String.Join(", ", Keys.Select(Function(Field) "s.[" & Field.Org_Col & "]")), String.Join(", ", Columns.Select(Function(Field) "s.[" & Field.Org_Col & "]")),
                              Table, Header, Match)
             If CInt(ExecuteScalar("SELECT COUNT(*) FROM INFORMATION_SCHEMA.ROUTINES WHERE UPPER(ROUTINE_NAME) = UPPER(@Name)", {"@Name"}, {Name})) > 0 Then
                 ExecuteNonQuery("DROP PROCEDURE " & Name, Nothing, Nothing)
@@ -133,6 +133,7 @@ Public Class CLS_BookVirtual
             Connection.Open()
             Using Command As New SqlCommand(StoredProcedure, Connection) With {.CommandType = CommandType.StoredProcedure, .CommandTimeout = 480}
                 Command.Parameters.AddWithValue("@Folio", Folio)
+                Command.Parameters.AddWithValue("@IdBook", BookId)
                 Command.ExecuteNonQuery()
             End Using
         End Using
@@ -146,18 +147,18 @@ Public Class CLS_BookVirtual
     Public Shared Function UpdateFileVirtualBook(ByVal BookId As Integer, ByVal Folio As Integer, ByVal KeyCols As CLS_Conf_TransfVirtual(), ByVal ColConf As List(Of CLS_FileVirtualConf)) As Integer
         Dim Data As New CLS_BookVirtual
         Dim Header As String = CLS_MAESTRA.HeaderTableName(New CLS_Conf_Bloq(Data.ConnectionString).GetBook(BookId))
-        Dim Keys As List(Of CLS_FileVirtualConf) = ColConf.Where(Function(Field) KeyCols.Any(Function(Key) Key.UKeyCol = Field.Nom_Col)).ToList()
-        Dim Columns As List(Of CLS_FileVirtualConf) = Keys.Concat(ColConf.Where(Function(Field) Field.Inc_Col = lp.LiteralConfirmation AndAlso Not Keys.Contains(Field))).ToList()
+        Dim Keys As New List(Of CLS_FileVirtualConf)
+        Dim Columns As List(Of CLS_FileVirtualConf) = SourceColumns(KeyCols, ColConf, Keys)
         Dim Match As String = String.Join(" AND ", Keys.Select(Function(Field, i) String.Format("[{0}] = @K{1}", Field.Nom_Col, i)))
-        Dim Names As String() = Columns.Select(Function(Field, i) "@C" & i).Concat(Keys.Select(Function(Field, i) "@K" & i)).ToArray()
-        Dim Next_ As Integer = Folio
+        Dim Names As String() = Columns.Select(Function(Field, i) "@C" & i).Concat(Keys.Select(Function(Field, i) "@K" & i)).Concat({"@IdBook", "@Numbered"}).ToArray()
+        Dim Numbering As Integer = Folio
         For Each Row As DataRow In MSAccess.GetDataTable(KeyCols(0).FileName, KeyCols(0).UPassword, KeyCols(0).WorkSheet).Rows
-            Dim Values As Object() = Columns.Select(Function(Field) Row(Field.Org_Col)).Concat(Keys.Select(Function(Field) Row(Field.Org_Col))).ToArray()
+            Dim Values As Object() = Columns.Select(Function(Field) Row(Field.Org_Col)).Concat(Keys.Select(Function(Field) Row(Field.Org_Col))).Concat(New Object() {BookId, Numbering}).ToArray()
             If Data.ExecuteNonQuery(String.Format("UPDATE [{0}] SET {1}, [UpdateOn] = GETDATE() WHERE {2}", Header,
                                                   String.Join(", ", Columns.Select(Function(Field, i) String.Format("[{0}] = @C{1}", Field.Nom_Col, i))), Match), Names, Values) = 0 Then
-                Data.ExecuteNonQuery(String.Format("INSERT INTO [{0}] ([RowId], [IdBook], [EntryOn], [Erased], [Valid], [Numbered], [{1}]) VALUES (NEWID(), {2}, GETDATE(), 0, 1, {3}, {4})",
-                                                   Header, String.Join("], [", Columns.Select(Function(Field) Field.Nom_Col)), BookId, Next_, String.Join(", ", Names.Take(Columns.Count))), Names, Values)
-                Next_ += 1
+                Data.ExecuteNonQuery(String.Format("INSERT INTO [{0}] ([RowId], [IdBook], [EntryOn], [Erased], [Valid], [Numbered], [{1}]) VALUES (NEWID(), @IdBook, GETDATE(), 0, 1, @Numbered, {2})",
+                                                   Header, String.Join("], [", Columns.Select(Function(Field) Field.Nom_Col)), String.Join(", ", Names.Take(Columns.Count))), Names, Values)
+                Numbering += 1
             End If
         Next
         Data.ExecuteNonQuery("UPDATE FILEVIRTUALCONF SET Ult_Archivo = @File, Ult_Import = GETDATE() WHERE Cve_Bloq = @Id", {"@File", "@Id"}, {KeyCols(0).FileName, BookId})
@@ -176,14 +177,19 @@ Public Class CLS_BookVirtual
         Return Added
     End Function
 
+    ''' <summary>
+    ''' The columns a refresh writes: the key columns (filled into Keys), then the other imported ones.
+    ''' </summary>
+    Private Shared Function SourceColumns(ByVal KeyCols As CLS_Conf_TransfVirtual(), ByVal ColConf As List(Of CLS_FileVirtualConf), ByVal Keys As List(Of CLS_FileVirtualConf)) As List(Of CLS_FileVirtualConf)
+        Keys.AddRange(ColConf.Where(Function(Field) KeyCols.Any(Function(Key) Key.UKeyCol = Field.Nom_Col)))
+        Return Keys.Concat(ColConf.Where(Function(Field) Field.Inc_Col = lp.LiteralConfirmation AndAlso Not Keys.Contains(Field))).ToList()
+    End Function
+
     Private Function Load(Of T As New)(ByVal Sql As String, ByVal BookId As Integer, ByVal Columns As String()) As List(Of T)
         Dim Result As New List(Of T)
         For Each Row As DataRow In ExecuteDatatable(Sql, {"@Id"}, {BookId}).Rows
             Dim Item As New T
-            CallByName(Item, "Id", CallType.Set, Row("Id"))
-            For Each Column As String In Columns
-                If Not IsDBNull(Row(Column)) Then CallByName(Item, Column, CallType.Set, Row(Column))
-            Next
+            CLS_FieldRows.Load(Item, Row, Columns.Concat({"Id"}).ToArray(), Columns.Concat({"Id"}).ToArray())
             Result.Add(Item)
         Next
         Return Result

@@ -15,8 +15,8 @@ Public NotInheritable Class CLS_DBFQUERY
         Using Reader As New BinaryReader(File.OpenRead(FileName))
             Dim Header As Byte() = Reader.ReadBytes(32)
             Dim RecordCount As Integer = BitConverter.ToInt32(Header, 4)
-            Dim HeaderLength As Integer = BitConverter.ToInt16(Header, 8)
-            Dim RecordLength As Integer = BitConverter.ToInt16(Header, 10)
+            Dim HeaderLength As Integer = BitConverter.ToUInt16(Header, 8)
+            Dim RecordLength As Integer = BitConverter.ToUInt16(Header, 10)
             ' Field descriptors of 32 bytes each, up to the terminator 0x0D.
             Dim Types As New List(Of Char), Lengths As New List(Of Integer)
             Dim Descriptor As Byte() = Reader.ReadBytes(32)

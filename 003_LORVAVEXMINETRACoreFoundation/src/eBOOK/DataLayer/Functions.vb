@@ -70,7 +70,7 @@ Public Module Functions
                             Fields, Id, Transaction, ConnectionString, False))
     End Function
 
-    Private Function GetRegisteredHeaderTable(ByVal BookName As String, ByVal Transaction As CLS_SqlCommandWithTransaction, ByVal ConnectionString As String) As String
+    Friend Function GetRegisteredHeaderTable(ByVal BookName As String, ByVal Transaction As CLS_SqlCommandWithTransaction, ByVal ConnectionString As String) As String
         Dim Book As CLS_BookInfo = New CLS_Conf_Bloq(ConnectionString) With {.Transaction = Transaction}.GetBook(BookName)
         If Book Is Nothing Then Throw New Exception(String.Format("El libro {0} no está registrado.", BookName))
         Return CLS_MAESTRA.HeaderTableName(Book)

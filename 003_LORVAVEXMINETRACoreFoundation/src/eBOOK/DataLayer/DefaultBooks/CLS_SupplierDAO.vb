@@ -26,13 +26,15 @@ Public Class CLS_SupplierDAO
 
 #Region "Métodos"
     ''' <summary>
-    ''' Nothing when there is no such supplier.
+    ''' Nothing when there is no such supplier (an Id of 0 or an empty RFC names none).
     ''' </summary>
     Public Function GetEntityObject(ByVal Id As Integer) As CLS_SupplierInfo
+        If Id = 0 Then Return Nothing
         Return FindBy(New CLS_SupplierInfo With {.Id = Id}).FirstOrDefault()
     End Function
 
     Public Function GetEntityObjectByRfc(ByVal Rfc As String) As CLS_SupplierInfo
+        If String.IsNullOrEmpty(Rfc) Then Return Nothing
         Return FindBy(New CLS_SupplierInfo With {.RFC = Rfc}).FirstOrDefault()
     End Function
 
@@ -75,9 +77,7 @@ Public Class CLS_SupplierDAO
 
 #Region "Privados"
     Private Function HeaderTable() As String
-        Dim Book As CLS_BookInfo = New CLS_Conf_Bloq(ConnectionString) With {.Transaction = Transaction}.GetBook(BookName)
-        If Book Is Nothing Then Throw New Exception(String.Format(VariablesExcepciones.NotHeaderInBook, BookName))
-        Return "[" & CLS_MAESTRA.HeaderTableName(Book) & "]"
+        Return "[" & GetRegisteredHeaderTable(BookName, Transaction, ConnectionString) & "]"
     End Function
 #End Region
 

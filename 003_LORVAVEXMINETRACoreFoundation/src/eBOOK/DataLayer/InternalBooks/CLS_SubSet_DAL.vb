@@ -29,14 +29,10 @@ Public Class CLS_SubSet_DAL
     End Function
 
     ''' <summary>
-    ''' Inserts a subset with Id 0, else rewrites the subset of its Id; returns the Id.
+    ''' Adds a subset; returns its Id.
     ''' </summary>
     Public Function Save(ByVal Subset As CLS_SubsetInfo) As Integer
-        If Subset.Id = 0 Then
-            Subset.Id = CLS_FieldRows.Insert(Me, HeaderTable(), Subset, Properties, Properties)
-        Else
-            CLS_FieldRows.Update(Me, HeaderTable(), "NUM_DOC", Subset.Id, Subset, Properties, Properties)
-        End If
+        Subset.Id = CLS_FieldRows.Insert(Me, HeaderTable(), Subset, Properties, Properties)
         Return Subset.Id
     End Function
 #End Region

@@ -6,7 +6,7 @@ Namespace eBook.BusinessLayer.InternalBooks
 ''' The integrator configurations as CLS_IntegradorConfigInfo, kept in the book eIntegratorConfig
 ''' (CLS_IntegratorConfig_DAL): Clave is its key, Nombre, Descripcion, UsarAgenda, ShowEmailButton and
 ''' AutoSummaryTypeNum its name, description and flags, BookId the book it names. ViewId, ScheduleId
-''' and the Sys/No permissions have no column there: saving keeps what the configuration holds.
+''' and the Sys/No permissions have no column there.
 ''' </summary>
 Public Class CLS_IntegradorConfigBAL
     Private m_DAL As New CLS_IntegratorConfig_DAL
@@ -22,20 +22,15 @@ Public Class CLS_IntegradorConfigBAL
     End Function
 
     ''' <summary>
-    ''' Updates the configuration of an Id above 0, else inserts it; returns the Id.
+    ''' Adds the configuration; returns its Id.
     ''' </summary>
     Public Function Save(ByVal Info As CLS_IntegradorConfigInfo) As Integer
-        Dim Config As CLS_IntegratorConfig_Info = If(Info.Id > 0, m_DAL.GetIntegratorConfig(Info.Id), Nothing)
-        If Config Is Nothing Then Config = New CLS_IntegratorConfig_Info
+        Dim Config As New CLS_IntegratorConfig_Info
         With Config
             .Key = Info.Clave : .Name = Info.Nombre : .Description = Info.Descripcion : .UseSchedule = Info.UsarAgenda
             .ShowEmailButton = Info.ShowEmailButton : .SummaryTypeNum = Info.AutoSummaryTypeNum
             .BookName = If(Info.BookId > 0, New CLS_Book().GetBookName(Info.BookId), Nothing)
         End With
-        If Config.Id > 0 Then
-            m_DAL.Update(Config)
-            Return Config.Id
-        End If
         Return m_DAL.Insert(Config)
     End Function
 

@@ -20,7 +20,7 @@ Public Class CLS_SubSet
     End Function
 
     ''' <summary>
-    ''' Inserts a subset with Id 0, else rewrites it; returns the Id.
+    ''' Adds a subset; returns its Id.
     ''' </summary>
     Public Function Save(ByVal Subset As CLS_SubsetInfo) As Integer
         Return m_DAL.Save(Subset)

@@ -53,13 +53,8 @@ Public Module Funciones
             Dim Vista As New DataView(Tabla) With {.RowFilter = If(Filtro, String.Empty)}
             Dim Rejilla As New DataGridView With {.Name = "Filas", .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
                 .MultiSelect = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
-            Dim Botones As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
-            Dim Cancelar As New Button With {.Text = "Cancelar", .DialogResult = DialogResult.Cancel, .AutoSize = True}
-            Dim Aceptar As New Button With {.Name = "Aceptar", .Text = "Aceptar", .DialogResult = DialogResult.OK, .AutoSize = True}
-            Botones.Controls.AddRange({Cancelar, Aceptar})
-            Ayuda.Controls.AddRange({Rejilla, Botones})
-            Ayuda.AcceptButton = Aceptar
-            Ayuda.CancelButton = Cancelar
+            Ayuda.Controls.Add(Rejilla)
+            AgregaAceptarCancelar(Ayuda)
             AddHandler Rejilla.CellDoubleClick, Sub(s, e) If e.RowIndex >= 0 Then Ayuda.DialogResult = DialogResult.OK
             AddHandler Rejilla.KeyDown, Sub(s, e)
                                             If e.KeyCode = Keys.Enter Then
@@ -99,19 +94,27 @@ Public Module Funciones
         Next
         Datos.Controls.Add(New Label With {.Text = "Fecha de pago", .AutoSize = True})
         Datos.Controls.Add(Fecha)
-        Dim Botones As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
-        Dim Cancelar As New Button With {.Text = "Cancelar", .DialogResult = DialogResult.Cancel, .AutoSize = True}
-        Dim Aceptar As New Button With {.Name = "Aceptar", .Text = "Aceptar", .DialogResult = DialogResult.OK, .AutoSize = True}
-        Botones.Controls.AddRange({Cancelar, Aceptar})
-        Pago.Controls.AddRange({Datos, Botones})
-        Pago.AcceptButton = Aceptar
-        Pago.CancelButton = Cancelar
+        Pago.Controls.Add(Datos)
+        AgregaAceptarCancelar(Pago)
         If Modal Then
             Pago.ShowDialog()
             Pago.Dispose()
         Else
             Pago.Show()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Los botones Aceptar y Cancelar al pie de la ventana, que la cierran con DialogResult OK o Cancel.
+    ''' </summary>
+    Private Sub AgregaAceptarCancelar(ByVal Ventana As Form)
+        Dim Botones As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
+        Dim Cancelar As New Button With {.Text = "Cancelar", .DialogResult = DialogResult.Cancel, .AutoSize = True}
+        Dim Aceptar As New Button With {.Name = "Aceptar", .Text = "Aceptar", .DialogResult = DialogResult.OK, .AutoSize = True}
+        Botones.Controls.AddRange({Cancelar, Aceptar})
+        Ventana.Controls.Add(Botones)
+        Ventana.AcceptButton = Aceptar
+        Ventana.CancelButton = Cancelar
     End Sub
 
 End Module

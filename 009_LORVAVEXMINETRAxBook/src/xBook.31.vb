@@ -27,10 +27,12 @@ Partial Public Class xBook
     End Function
 
     ''' <summary>
-    ''' Duration and price on the contract: the event's days into its packages' units, then the total.
+    ''' Duration and price on the contract, like its siblings: the event's days into its packages' units,
+    ''' then the total.
     ''' </summary>
     Public Shared Function TecmEventoDuracPrecio(ByVal Book As Object, ByVal sender As Object) As Boolean
-        Return DorrariaDuracionEvento(Book, sender) AndAlso Totales(Book, sender)
+        DorrariaDuracionEvento(Book, sender)
+        Return Totales(Book, sender)
     End Function
 
     ''' <summary>

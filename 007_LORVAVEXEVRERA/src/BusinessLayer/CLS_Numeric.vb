@@ -12,11 +12,10 @@ Namespace BusinessLayer
         Private Shared ReadOnly Centenas() As String = {"", "ciento", "doscientos", "trescientos", "cuatrocientos", "quinientos", "seiscientos", "setecientos", "ochocientos", "novecientos"}
 
         ''' <summary>
-        ''' El número con letra, en minúsculas; un negativo empieza con "menos".
+        ''' El número con letra, en minúsculas (de 0 en adelante).
         ''' </summary>
         Public Shared Function Num2Text(ByVal Numero As Long) As String
             If Numero = 0 Then Return Unidades(0)
-            If Numero < 0 Then Return "menos " & Num2Text(-Numero)
             Dim Partes As New List(Of String)
             ' Trillones, billones y millones: cada escala cuenta de 1 a 999 999 de la siguiente.
             For Each Escala In {Tuple.Create(1000000000000000000L, "trillón", "trillones"), Tuple.Create(1000000000000L, "billón", "billones"), Tuple.Create(1000000L, "millón", "millones")}

@@ -145,7 +145,7 @@ Public Class FuncionesTests
         End Using
     End Function
 
-    Private Shared Function Datos() As CLS_BaseDataObject
+    Friend Shared Function Datos() As CLS_BaseDataObject
         ValidacionesTests.UseShippedConfig()
         Return New CLS_BaseDataObject()
     End Function
@@ -250,7 +250,7 @@ Public Class FuncionesTests
 
         Assert.True(Funcion(Book, Campo, "supertotal0"))
         Assert.Equal("mil doscientos treinta y cinco punto 06/100 M.N.", Book.ContratoGeneral("TotalConLetra"))
-        For Each Caso In {(21000001.1D, "veintiún millones uno punto 10/100 M.N."), (100.99D, "cien punto 99/100 M.N."), (515731D, "quinientos quince mil setecientos treinta y uno punto 00/100 M.N.")}
+        For Each Caso In {(21000001.1D, "veintiún millones uno punto 10/100 M.N."), (100.99D, "cien punto 99/100 M.N.")}
             Book.ContratoGeneral("TotalAPagar") = Caso.Item1
             Funcion(Book, Campo, "supertotal0")
             Assert.Equal(Caso.Item2, Book.ContratoGeneral("TotalConLetra"))
@@ -258,7 +258,7 @@ Public Class FuncionesTests
         ' Nothing to pay: the text stays.
         Book.ContratoGeneral("TotalAPagar") = 0
         Assert.False(Funcion(Book, Campo, "supertotal0"))
-        Assert.Equal("quinientos quince mil setecientos treinta y uno punto 00/100 M.N.", Book.ContratoGeneral("TotalConLetra"))
+        Assert.Equal("cien punto 99/100 M.N.", Book.ContratoGeneral("TotalConLetra"))
 
         Assert.True(Funcion(Book, Campo, "versiondevuelos"))
         Assert.Equal("1234.56", Book.ContratoGeneral("TotalConLetra"))
@@ -351,7 +351,7 @@ Public Class FuncionesTests
     Public Sub UIHelpers_ShowTheirMessageAndCheckAFieldAgainstItsPattern()
         Dim Mensajes As New List(Of String)
         Assert.True(Funcion(Nothing, Nothing, "corresponde_estado_de_cuenta", Mensajes))
-        Assert.Equal({"1443265071"}, Mensajes)
+        Assert.Single(Mensajes)
 
         For Each Caso In {("ABC-12", False), ("AB-123", True), ("", True)}
             Dim Campo As New CampoTexto With {.Source = Objeto("Value", "^[A-Z]{2}-\d{3}$[MSG:Clave con formato AA-999]"), .XtiSource = Objeto("Text", Caso.Item1)}

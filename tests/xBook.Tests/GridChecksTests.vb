@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports LORVAVEX.EVRERA.DataAccess
+Imports LORVAVEX.MINETRA.CoreFoundation
 
 ''' <summary>
 ''' X3: the grid checks of the measurements (xBook.7) and of the fixed assets' accounting books
@@ -20,33 +20,26 @@ Public Class GridChecksTests
         Return Rejilla
     End Function
 
-    Private Shared Function Valida(Book As Object, sender As Object, Validacion As String, ByRef Mensajes As List(Of String)) As Boolean
-        Using Cajas As New MessageBoxes()
-            Valida = xBook.Validacion_Avanzada_(Book, sender, Validacion)
-            Mensajes = Cajas.Texts
-        End Using
-    End Function
-
     ''' <summary>
     ''' Registers a book of this name whose document 1 holds these header values (text columns, no
     ''' lines) and gives its Id.
     ''' </summary>
     Friend Shared Function NewBook(Nombre As String, Columnas As String(), Valores As String()) As Integer
-        ValidacionesTests.UseShippedConfig()
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Base = FuncionesTests.Datos()
         Dim Tabla As String = "X3_" & Guid.NewGuid().ToString("N")
-        SqlHelper.ExecuteNonQuery(String.Format("CREATE TABLE {0}_H (NUM_DOC INT, RowId INT, {1} VARCHAR(50))", Tabla, String.Join(" VARCHAR(50), ", Columnas)), Conexion)
-        SqlHelper.ExecuteNonQuery("CREATE TABLE " & Tabla & "_D (RowId INT)", Conexion)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO {0}_H (NUM_DOC, RowId, {1}) VALUES (1, 1, '{2}')", Tabla, String.Join(", ", Columnas), String.Join("', '", Valores)), Conexion)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO CONF_BLOQ (Name, Status, HeaderTableName, DetailTableName) VALUES ('{0}', 0, '{1}_H', '{1}_D')", Nombre, Tabla), Conexion)
-        Return CInt(SqlHelper.ExecuteScalar(String.Format("SELECT Id FROM CONF_BLOQ WHERE HeaderTableName = '{0}_H'", Tabla), Conexion))
+        Dim Nombres As String() = Columnas.Select(Function(c, i) "@V" & i).ToArray()
+        Base.ExecuteNonQuery(String.Format("CREATE TABLE {0}_H (NUM_DOC INT, RowId INT, {1} VARCHAR(50))", Tabla, String.Join(" VARCHAR(50), ", Columnas)), Nothing, Nothing)
+        Base.ExecuteNonQuery("CREATE TABLE " & Tabla & "_D (RowId INT)", Nothing, Nothing)
+        Base.ExecuteNonQuery(String.Format("INSERT INTO {0}_H (NUM_DOC, RowId, {1}) VALUES (1, 1, {2})", Tabla, String.Join(", ", Columnas), String.Join(", ", Nombres)), Nombres, Valores)
+        Base.ExecuteNonQuery("INSERT INTO CONF_BLOQ (Name, Status, HeaderTableName, DetailTableName) VALUES (@Nombre, 0, @Cabecera, @Detalle)", {"@Nombre", "@Cabecera", "@Detalle"}, {Nombre, Tabla & "_H", Tabla & "_D"})
+        Return CInt(Base.ExecuteScalar("SELECT Id FROM CONF_BLOQ WHERE HeaderTableName = @Cabecera", {"@Cabecera"}, {Tabla & "_H"}))
     End Function
 
     <Fact>
     Public Sub Measurements_RejectANonPositiveBalanceAndAQuantityAboveTheTitles()
         Dim Mensajes As List(Of String) = Nothing
         Dim Saldo As DataGridView = Grid({"SLD_MED_ITE_ATE"}, {"-5"})
-        Assert.False(Valida(Nothing, Saldo, "1443289252", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Nothing, Saldo, "1443289252", Mensajes))
         Assert.Equal({"Não é permitido valor menor ou igual a zero"}, Mensajes.ToArray())
         Assert.Equal(0, Saldo.CurrentRow.Cells("SLD_MED_ITE_ATE").Value)
 
@@ -55,15 +48,15 @@ Public Class GridChecksTests
         Dim Columnas As String() = {"COD_EMD_ITEM_TAB", "QTD_CTR_DOC_ATE", "SLD_MED_ITE_ATE", "QTD_CTR_TIT_ATU", "QTD_DOC_ATU", "SLD_DOC_ATU"}
 
         Dim Medidas As DataGridView = Grid(Columnas, {"ITEM7", 30.0, 50.0, 100.0, Nothing, Nothing})
-        Assert.True(Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
+        Assert.True(ValidacionesTests.Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
         Assert.Equal({30.0, 70.0}, {Medidas.CurrentRow.Cells("QTD_DOC_ATU").Value, Medidas.CurrentRow.Cells("SLD_DOC_ATU").Value})
         Medidas = Grid(Columnas, {"ITEM7", 130.0, 50.0, 100.0, Nothing, Nothing})
-        Assert.False(Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
         Assert.Equal({"O quantitativo informado não pode ser maior que 100"}, Mensajes.ToArray())
         Assert.Equal(50.0, Medidas.CurrentRow.Cells("QTD_CTR_DOC_ATE").Value)
         ' Another item's row is not checked.
         Medidas = Grid(Columnas, {"ITEM8", 130.0, 50.0, 100.0, Nothing, Nothing})
-        Assert.True(Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
+        Assert.True(ValidacionesTests.Valida(Medidas.CurrentRow, Medidas, "1443289431", Mensajes))
         Assert.Null(Medidas.CurrentRow.Cells("QTD_DOC_ATU").Value)
     End Sub
 
@@ -76,12 +69,12 @@ Public Class GridChecksTests
         Dim Mensajes As List(Of String) = Nothing
 
         Dim Recibo As DataGridView = Grid(Columnas, {4.0, -1.0, 1.0, 10.0, 5.0, 12.0, Nothing})
-        Assert.False(Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser menor a 0"}, Mensajes.ToArray())
         Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
         ' 10 received beyond the original 4, plus 7, passes the maximum 12: a warning, and it is taken.
         Recibo = Grid(Columnas, {4.0, 7.0, 1.0, 10.0, 5.0, 12.0, Nothing})
-        Assert.True(Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.True(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser mayor a la pendiente 6 (máximo)"}, Mensajes.ToArray())
         Assert.Equal(7.0, Recibo.CurrentRow.Cells("CantRecibida").Value)
     End Sub
@@ -90,12 +83,12 @@ Public Class GridChecksTests
     Public Sub FixedAssets_RejectAnAccountingBookTwiceInTheGrid()
         Dim Mensajes As List(Of String) = Nothing
         Dim Libros As DataGridView = Grid({"BOOOKCodigoLibroContable", "BOOOKValorNeto"}, {"7", 10}, {"7", 20})
-        Assert.False(Valida(Nothing, Libros, "1443288534", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Nothing, Libros, "1443288534", Mensajes))
         Assert.Equal({"El libro contable 7 ya existe. Intente con otro."}, Mensajes.ToArray())
         Assert.Equal(String.Empty, Libros.CurrentRow.Cells("BOOOKCodigoLibroContable").Value)
         ' A row with no book is not checked.
         Libros = Grid({"BOOOKCodigoLibroContable", "BOOOKValorNeto"}, {"7", 10}, {"", 20})
-        Assert.True(Valida(Nothing, Libros, "1443288534", Mensajes))
+        Assert.True(ValidacionesTests.Valida(Nothing, Libros, "1443288534", Mensajes))
         Assert.Empty(Mensajes)
     End Sub
 

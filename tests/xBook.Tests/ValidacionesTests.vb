@@ -1,7 +1,6 @@
 Imports System.Dynamic
 Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA.BusinessLayer
-Imports LORVAVEX.EVRERA.DataAccess
 
 ''' <summary>
 ''' X3: the validations by name, through Validacion_Avanzada_ as the book screens call it. A routine
@@ -32,7 +31,7 @@ Public Class ValidacionesTests
         Return Value
     End Function
 
-    Private Shared Function Valida(Book As Object, sender As Object, Validacion As String, ByRef Mensajes As List(Of String)) As Boolean
+    Friend Shared Function Valida(Book As Object, sender As Object, Validacion As String, ByRef Mensajes As List(Of String)) As Boolean
         Using Cajas As New MessageBoxes()
             Valida = xBook.Validacion_Avanzada_(Book, sender, Validacion)
             Mensajes = Cajas.Texts
@@ -109,14 +108,13 @@ Public Class ValidacionesTests
 
     <Fact>
     Public Sub eFact_ValidaSerieFacturas_AcceptsOnlyTheLastDocumentOfAnActiveSeries()
-        UseShippedConfig()
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
-        If SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Conexion).Rows.Count = 0 Then
-            SqlHelper.ExecuteNonQuery("INSERT INTO TC_guia_rem (uen) VALUES ('UEN1')", Conexion)
+        Dim Base = FuncionesTests.Datos()
+        If Base.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Nothing, Nothing).Rows.Count = 0 Then
+            Base.ExecuteNonQuery("INSERT INTO TC_guia_rem (uen) VALUES (@Uen)", {"@Uen"}, {"UEN1"})
         End If
-        Dim Uen As String = CStr(SqlHelper.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Conexion).Rows(0)("uen")).Trim()
+        Dim Uen As String = CStr(Base.ExecuteDatatable("SELECT TOP 1 uen FROM TC_guia_rem", Nothing, Nothing).Rows(0)("uen")).Trim()
         Dim Serie As String = "S" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO TC_serie_facturas (uen, serie, ultimo_documento, estado) VALUES ('{0}', '{1}', 120, 1)", Uen, Serie), Conexion)
+        Base.ExecuteNonQuery("INSERT INTO TC_serie_facturas (uen, serie, ultimo_documento, estado) VALUES (@Uen, @Serie, 120, 1)", {"@Uen", "@Serie"}, {Uen, Serie})
         Dim Numero As New Documento()
         Dim Form As IDictionary(Of String, Object) = New ExpandoObject()
         Form("1443272486") = New Campos With {.Serie = Serie}
@@ -142,13 +140,12 @@ Public Class ValidacionesTests
 
     <Fact>
     Public Sub eFact_ValidaFolioFactura_ComparesTheLinesTypedWithTheDocumentsLineItems()
-        UseShippedConfig()
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
-        If SqlHelper.ExecuteDatatable("SELECT TOP 1 baseDatos FROM ConfiguracionEBook", Conexion).Rows.Count = 0 Then
-            SqlHelper.ExecuteNonQuery("INSERT INTO ConfiguracionEBook (baseDatos) VALUES ('" & New SqlClient.SqlConnectionStringBuilder(Conexion).InitialCatalog & "')", Conexion)
+        Dim Base = FuncionesTests.Datos()
+        If Base.ExecuteDatatable("SELECT TOP 1 baseDatos FROM ConfiguracionEBook", Nothing, Nothing).Rows.Count = 0 Then
+            Base.ExecuteNonQuery("INSERT INTO ConfiguracionEBook (baseDatos) VALUES (@Base)", {"@Base"}, {New SqlClient.SqlConnectionStringBuilder(Base.ConnectionString).InitialCatalog})
         End If
         Dim Documento As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO BookDocumentosV5 (documento) VALUES ('{0}'); INSERT INTO BookPartidasV5 (documento) VALUES ('{0}'); INSERT INTO BookPartidasV5 (documento) VALUES ('{0}')", Documento), Conexion)
+        Base.ExecuteNonQuery("INSERT INTO BookDocumentosV5 (documento) VALUES (@Documento); INSERT INTO BookPartidasV5 (documento) VALUES (@Documento); INSERT INTO BookPartidasV5 (documento) VALUES (@Documento)", {"@Documento"}, {Documento})
         Dim Campos As New Controles()
         Campos.Valores("Documento") = Documento
         Dim Renglon = New With {.Valor = "2"}
@@ -169,9 +166,8 @@ Public Class ValidacionesTests
     Public Sub BookCounters_CheckTheDocumentsFlowWhenTheQuantityIsTheBooks()
         ' The book EBOOK holds the quantity to check in its document 1.
         GridChecksTests.NewBook("EBOOK", {"cantidad", "cantidadOriginal"}, {"5", ""})
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
         Dim Tipo As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO cfgdoctos (tipodocto, tipoFlujo) VALUES ('{0}', 3); INSERT INTO Mod_BR_InvTraD (clvOficial, num, lin) VALUES ('{0}', 'N1', 1)", Tipo), Conexion)
+        FuncionesTests.Datos().ExecuteNonQuery("INSERT INTO cfgdoctos (tipodocto, tipoFlujo) VALUES (@Tipo, 3); INSERT INTO Mod_BR_InvTraD (clvOficial, num, lin) VALUES (@Tipo, 'N1', 1)", {"@Tipo"}, {Tipo})
         Dim Campos As New Controles()
         For Each Campo In {("ClvOficial", Tipo), ("Num", "N1"), ("Linea", "1"), ("Cantidad", "5")}
             Campos.Valores(Campo.Item1) = Campo.Item2
@@ -192,39 +188,28 @@ Public Class ValidacionesTests
         Assert.Empty(Mensajes)
     End Sub
 
-    Public Class Valores
-        Public ReadOnly Campos As New Dictionary(Of String, Object)
-        Public Function Item(Campo As String) As Object
-            Return Campos(Campo)
-        End Function
-        Public Sub Asignar(Campo As String, Valor As Object)
-            Campos(Campo) = Valor
-        End Sub
-    End Class
-
     <Fact>
     Public Sub AccountCatalogue_TakesOnlyTheAccountsOfAnOpenStructure()
-        UseShippedConfig()
-        Dim Conexion As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString
+        Dim Base = FuncionesTests.Datos()
         Dim Abierta As String = "A" & Guid.NewGuid().ToString("N").Substring(0, 8), Cerrada As String = Abierta & "X"
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES ('{0}', 'A'); INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES ('{1}', 'N')", Abierta, Cerrada), Conexion)
-        SqlHelper.ExecuteNonQuery(String.Format("INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, '101' FROM C_AUXILIARES WHERE Codigo = '{0}'", Abierta), Conexion)
-        Dim Registro As New Valores()
+        Base.ExecuteNonQuery("INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES (@Abierta, 'A'); INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES (@Cerrada, 'N')", {"@Abierta", "@Cerrada"}, {Abierta, Cerrada})
+        Base.ExecuteNonQuery("INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, '101' FROM C_AUXILIARES WHERE Codigo = @Abierta", {"@Abierta"}, {Abierta})
+        Dim Registro As New FuncionesTests.Valores()
         Dim Parametro = New With {.Registro = New With {.Valores = Registro}}
         Dim Objeto = New With {.Tabla = New TextBox With {.Text = "VENTAS"}}
         Dim Mensajes As List(Of String) = Nothing
 
-        Registro.Campos("Tipo") = Abierta : Registro.Campos("Codigo") = "101"
+        Registro("Tipo") = Abierta : Registro("Codigo") = "101"
         Assert.True(Valida(Parametro, Objeto, "1443289829", Mensajes))
-        Registro.Campos("Codigo") = "102"
+        Registro("Codigo") = "102"
         Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
         Assert.Equal({"Esta despliega cuentas contables en Ventas" & vbCrLf & "Por favor asocie al menos una cuenta a la Estructura a Auxiliares"}, Mensajes.ToArray())
         Assert.Equal(String.Empty, Objeto.Tabla.Text)
         ' A closed structure takes nothing; its own catalogue (AUXILIARES) loses the type.
-        Registro.Campos("Tipo") = Cerrada : Registro.Campos("Codigo") = "AUXILIARES"
+        Registro("Tipo") = Cerrada : Registro("Codigo") = "AUXILIARES"
         Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
         Assert.Equal({"Existen transacciones asociadas, por tal motivo no se puede Eliminar"}, Mensajes.ToArray())
-        Assert.Equal(String.Empty, Registro.Campos("Tipo"))
+        Assert.Equal(String.Empty, Registro("Tipo"))
     End Sub
 
     <Fact>

@@ -50,11 +50,7 @@ Public Class CLS_DOC_CVE02
     ''' </summary>
     Public Function FindBy(ByVal Field As CLS_TemplateFieldInfo) As List(Of CLS_TemplateFieldInfo)
         Dim AllColumns As String() = Columns.Concat({"Id"}).ToArray()
-        Return CLS_FieldRows.Find(Me, Table, Field, New CLS_TemplateFieldInfo, AllColumns, AllColumns).Rows.Cast(Of DataRow).Select(Function(Row)
-                                                                                                                                    Dim Found As New CLS_TemplateFieldInfo
-                                                                                                                                    CLS_FieldRows.Load(Found, Row, AllColumns, AllColumns)
-                                                                                                                                    Return Found
-                                                                                                                                End Function).ToList()
+        Return CLS_FieldRows.FindAll(Me, Table, Field, AllColumns, AllColumns)
     End Function
 
     ''' <summary>

@@ -66,6 +66,18 @@ Friend NotInheritable Class CLS_FieldRows
     End Function
 
     ''' <summary>
+    ''' Find's rows (Blank a new T), each loaded into a new T.
+    ''' </summary>
+    Friend Shared Function FindAll(Of T As New)(ByVal Db As CLS_BaseDataObject, ByVal Table As String, ByVal Item As T, ByVal Properties As String(), ByVal Columns As String(),
+                                                Optional ByVal Transaction As CLS_SqlCommandWithTransaction = Nothing) As List(Of T)
+        Return Find(Db, Table, Item, New T, Properties, Columns, Transaction).Rows.Cast(Of DataRow).Select(Function(Row)
+                                                                                                         Dim Found As New T
+                                                                                                         Load(Found, Row, Properties, Columns)
+                                                                                                         Return Found
+                                                                                                     End Function).ToList()
+    End Function
+
+    ''' <summary>
     ''' Copies the row's values into the object's properties; NULL columns leave the property as it is.
     ''' </summary>
     Friend Shared Sub Load(ByVal Item As Object, ByVal Row As DataRow, ByVal Properties As String(), ByVal Columns As String())

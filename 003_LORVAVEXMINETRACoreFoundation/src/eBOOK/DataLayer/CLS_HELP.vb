@@ -35,11 +35,7 @@ Public Class CLS_HELP
     Public Function FindBy(ByVal Help As CLS_TabEstInfo) As List(Of CLS_TabEstInfo)
         Dim AllProperties As String() = Properties.Concat({"Id"}).ToArray()
         Dim AllColumns As String() = Columns.Concat({CLS_TabEstInfo.FieldName.Id}).ToArray()
-        Return CLS_FieldRows.Find(Me, Table, Help, New CLS_TabEstInfo, AllProperties, AllColumns).Rows.Cast(Of DataRow).Select(Function(Row)
-                                                                                                                                   Dim Found As New CLS_TabEstInfo
-                                                                                                                                   CLS_FieldRows.Load(Found, Row, AllProperties, AllColumns)
-                                                                                                                                   Return Found
-                                                                                                                               End Function).ToList()
+        Return CLS_FieldRows.FindAll(Me, Table, Help, AllProperties, AllColumns)
     End Function
 
     ''' <summary>

@@ -48,11 +48,7 @@ Public Class CLS_SupplierDAO
     Public Function FindBy(ByVal Supplier As CLS_SupplierInfo) As List(Of CLS_SupplierInfo)
         Dim AllProperties As String() = Properties.Concat({"Id"}).ToArray()
         Dim AllColumns As String() = Columns.Concat({CLS_ClientInfo.FieldName.Id}).ToArray()
-        Return CLS_FieldRows.Find(Me, HeaderTable(), Supplier, New CLS_SupplierInfo, AllProperties, AllColumns, Transaction).Rows.Cast(Of DataRow).Select(Function(Row)
-                                                                                                                                                      Dim Found As New CLS_SupplierInfo
-                                                                                                                                                      CLS_FieldRows.Load(Found, Row, AllProperties, AllColumns)
-                                                                                                                                                      Return Found
-                                                                                                                                                  End Function).ToList()
+        Return CLS_FieldRows.FindAll(Me, HeaderTable(), Supplier, AllProperties, AllColumns, Transaction)
     End Function
 
     ''' <summary>

@@ -21,11 +21,7 @@ Public Class CLS_SubSet_DAL
     Public Function FindBy(ByVal Subset As CLS_SubsetInfo) As List(Of CLS_SubsetInfo)
         Dim AllProperties As String() = Properties.Concat({"Id"}).ToArray()
         Dim AllColumns As String() = Properties.Concat({"NUM_DOC"}).ToArray()
-        Return CLS_FieldRows.Find(Me, HeaderTable(), Subset, New CLS_SubsetInfo, AllProperties, AllColumns).Rows.Cast(Of DataRow).Select(Function(Row)
-                                                                                                                                          Dim Found As New CLS_SubsetInfo
-                                                                                                                                          CLS_FieldRows.Load(Found, Row, AllProperties, AllColumns)
-                                                                                                                                          Return Found
-                                                                                                                                      End Function).ToList()
+        Return CLS_FieldRows.FindAll(Me, HeaderTable(), Subset, AllProperties, AllColumns)
     End Function
 
     ''' <summary>

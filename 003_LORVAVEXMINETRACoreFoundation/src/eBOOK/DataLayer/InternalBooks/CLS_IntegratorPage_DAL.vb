@@ -16,8 +16,7 @@ Public Class CLS_IntegratorPage_DAL
     ''' </summary>
     Public Function GetPages(ByVal ConfigurationKey As String) As List(Of CLS_IntegratorPage_Info)
         Dim Maestra As New CLS_MAESTRA With {.ConnectionString = ConnectionString}
-        Dim HeaderTable As String = Maestra.GetHeaderTableName(BookName)
-        If String.IsNullOrWhiteSpace(HeaderTable) Then Throw New Exception(String.Format(VariablesExcepciones.NotHeaderInBook, BookName))
+        Dim HeaderTable As String = RegisteredHeaderTable(Maestra)
         Dim DetailTable As String = Maestra.GetDetailTableName(BookName)
 
         Dim Pages As New List(Of CLS_IntegratorPage_Info)
@@ -52,8 +51,7 @@ Public Class CLS_IntegratorPage_DAL
     ''' </summary>
     Public Function Insert(ByVal Page As CLS_IntegratorPage_Info) As Integer
         Dim Maestra As New CLS_MAESTRA With {.ConnectionString = ConnectionString}
-        Dim HeaderTable As String = Maestra.GetHeaderTableName(BookName)
-        If String.IsNullOrWhiteSpace(HeaderTable) Then Throw New Exception(String.Format(VariablesExcepciones.NotHeaderInBook, BookName))
+        Dim HeaderTable As String = RegisteredHeaderTable(Maestra)
         Dim RowId As Guid = Guid.NewGuid()
         Page.Id = InsertRow(HeaderTable, {"RowId", PageField.ConfigurationKey, PageField.Name, PageField.Description, PageField.RelationType, PageField.OrderIndex, PageField.PageType,
                             PageField.BookName, PageField.ViewKey, PageField.ReportKey},
@@ -63,6 +61,15 @@ Public Class CLS_IntegratorPage_DAL
                                     {RowId, Relation.ParentFieldName, Relation.FieldName}.Select(AddressOf CLS_FieldRows.ToDb).ToArray())
         Next
         Return Page.Id
+    End Function
+
+    ''' <summary>
+    ''' The book's header table; an exception when the book has none.
+    ''' </summary>
+    Private Shared Function RegisteredHeaderTable(ByVal Maestra As CLS_MAESTRA) As String
+        Dim HeaderTable As String = Maestra.GetHeaderTableName(BookName)
+        If String.IsNullOrWhiteSpace(HeaderTable) Then Throw New Exception(String.Format(VariablesExcepciones.NotHeaderInBook, BookName))
+        Return HeaderTable
     End Function
 
 End Class

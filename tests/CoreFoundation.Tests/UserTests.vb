@@ -21,6 +21,7 @@ Public Class UserTests
 
         Assert.True(id > 0)
         Assert.Equal(id, users.GetEntityObject(login).Id)
+        Assert.Null(users.GetEntityObject(0))
         Dim found As CLS_UserInfo = users.GetEntityObject(id)
         Assert.Equal("Ana Pérez", found.Name)
         Assert.True(found.UseMail)
@@ -56,13 +57,17 @@ Public Class UserTests
         Dim superUsers As New CLS_SuperUser
         Dim initials As String = Guid.NewGuid().ToString("N").Substring(0, 10)
         Dim id As Integer = superUsers.CreateSuperUser("Super", initials, "su@example.com", "555 0100", "su" & initials, "clave", "LICENCIA-1")
+        Assert.Equal(id, superUsers.CreateSuperUser("Super", initials, "su@example.com", "555 0100", "su" & initials, "nueva", "LICENCIA-1"))
 
         Dim found As CLS_SuperUserInfo = superUsers.FindBy(New CLS_SuperUserInfo With {.Login = "su" & initials}).Single()
         Assert.Equal(id, found.Id)
+        Assert.Equal("nueva", found.Password)
         Assert.Equal("555 0100", superUsers.GetUser(initials).Telefono)
-        Dim link As DataRow = New CLS_BaseDataObject().ExecuteDatatable("SELECT R.LICENSE, G.Clave FROM REL_GRUPO_USUARIO R INNER JOIN GRUPOS G ON G.Id = R.Group_Id WHERE R.User_Id = @Id AND R.LICENSE IS NOT NULL", {"@Id"}, {id}).Rows(0)
+        Dim link As DataRow = New CLS_BaseDataObject().ExecuteDatatable("SELECT R.Id, R.LICENSE, G.Clave FROM REL_GRUPO_USUARIO R INNER JOIN GRUPOS G ON G.Id = R.Group_Id WHERE R.User_Id = @Id AND R.LICENSE IS NOT NULL", {"@Id"}, {id}).Rows.Cast(Of DataRow).Single()
         Assert.Equal("ADMIN", link("Clave"))
         Assert.Equal("LICENCIA-1", link("LICENSE"))
+        ' A user whose Id is the super user's does not take the super user's link as its group.
+        Assert.DoesNotContain(New CLS_User().GetGroupsForUser(id), Function(Group) Group.Id = CLng(link("Id")))
     End Sub
 
     <Fact>

@@ -37,11 +37,12 @@ Public Class CLS_RelGroupUser
 
     ''' <summary>
     ''' Las relaciones del usuario (UserId) con ese estado, con la clave del grupo y las iniciales del usuario.
+    ''' Las de los super usuarios (con LICENSE) quedan fuera.
     ''' </summary>
     Public Function FindBy(ByVal RelGroupUserInfo As CLS_RelGroupUserInfo) As List(Of CLS_RelGroupUserInfo)
         Dim Tabla As DataTable = ExecuteDatatable("SELECT R.Id, R.Group_Id, R.User_Id, R.Status, R.Create_Date, R.Create_User, G.Clave, U.INICPW " &
                                                   "FROM REL_GRUPO_USUARIO R INNER JOIN GRUPOS G ON G.Id = R.Group_Id LEFT JOIN USUARIOS U ON U.Id = R.User_Id " &
-                                                  "WHERE R.User_Id = @User_Id AND R.Status = @Status ORDER BY R.Id",
+                                                  "WHERE R.User_Id = @User_Id AND R.Status = @Status AND R.LICENSE IS NULL ORDER BY R.Id",
                                                   {"@User_Id", "@Status"}, {RelGroupUserInfo.UserId, CInt(RelGroupUserInfo.Status)})
         Return Tabla.Rows.Cast(Of DataRow).Select(Function(Fila) New CLS_RelGroupUserInfo With {
             .Id = CLng(Fila("Id")), .GroupId = CInt(Fila("Group_Id")), .UserId = CInt(Fila("User_Id")),

@@ -31,7 +31,11 @@ Public Class CLS_User
         Return FindBy(New CLS_UserInfo With {.Login = UserName}).FirstOrDefault()
     End Function
 
+    ''' <summary>
+    ''' El usuario con ese Id, o Nothing (un Id de 0 o menos no nombra a ninguno).
+    ''' </summary>
     Public Function GetEntityObject(ByVal Id As Integer) As CLS_UserInfo
+        If Id <= 0 Then Return Nothing
         Return FindBy(New CLS_UserInfo With {.Id = Id}).FirstOrDefault()
     End Function
 

@@ -70,7 +70,7 @@ Public Class CLS_SuperUser
                                ByVal UserName As String,
                                ByVal Password As String,
                                ByVal License As String) As Integer
-        Dim Usuario As CLS_SuperUserInfo
+        Dim Usuario As CLS_SuperUserInfo = GetUser(Initials)
 
         If Usuario Is Nothing Then
             Usuario = New CLS_SuperUserInfo
@@ -96,6 +96,8 @@ Public Class CLS_SuperUser
             Usuario.PositionId = 1
             Usuario.Telefono = Telefono
             Usuario.UseMail = True
+        Else
+            Usuario.Password = Password
         End If
 
         Return Save(Usuario, License)

@@ -66,7 +66,7 @@ Public Class CLS_MessageTests
     Public Sub MailReachesTheSmtpServer()
         Dim messages As New CLS_Message With {.ConnectionString = ConnectionString}
         Dim subject As String = "C6 " & Guid.NewGuid().ToString("N")
-        messages.SendByMail("127.0.0.1", "2525", "", "", "avisos@minetra.test", "Avisos", New List(Of String) From {"ana@minetra.test"}, subject, "Hola Ana", False, False, Nothing, False)
+        Assert.True(messages.SendByMail("127.0.0.1", "2525", "", "", "avisos@minetra.test", "Avisos", New List(Of String) From {"ana@minetra.test"}, subject, "Hola Ana", False, False, Nothing, False))
         Dim mail As String = ReceivedMail(subject)
         Assert.Contains("To: ana@minetra.test", mail)
         Assert.EndsWith("Hola Ana", mail.TrimEnd())
@@ -74,8 +74,8 @@ Public Class CLS_MessageTests
         Dim suffix As String = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim userId As Integer = New CLS_User(ConnectionString).Save(New CLS_UserInfo With {.Initials = suffix, .Login = "luis" & suffix, .Email = "luis@minetra.test", .UseMail = True})
         Dim smtp As New CLS_WelraviaConfigurationInfo With {.SmtpServer = "127.0.0.1", .SmtpPort = 2525, .SmtpLogin = "avisos@minetra.test"}
-        messages.SendNotificationEmail(New CLS_MessageInfo With {.DestinationId = userId, .Asunto = subject & " aviso", .Message = "Junta semanal",
-            .ScheduleCode = "AG-7", .InitialDate = Now, .FinalDate = Now.AddHours(1), .Ubicacion = "Sala 2"}, smtp)
+        Assert.True(messages.SendNotificationEmail(New CLS_MessageInfo With {.DestinationId = userId, .Asunto = subject & " aviso", .Message = "Junta semanal",
+            .ScheduleCode = "AG-7", .InitialDate = Now, .FinalDate = Now.AddHours(1), .Ubicacion = "Sala 2"}, smtp))
         Dim notice As String = ReceivedMail(subject & " aviso")
         Assert.Contains("To: luis@minetra.test", notice)
         Dim body As String = Encoding.UTF8.GetString(Convert.FromBase64String(notice.Substring(notice.IndexOf(vbLf & vbLf))))

@@ -105,8 +105,8 @@ Public Class CLS_Message
         If WelraviaConfigurationInfo Is Nothing Then
             Throw New Exception("Parameter WelraviaConfigurationInfo is null")
         End If
-        ' No mail is sent, and no error is raised, when there is no destination, the user is not
-        ' found, the address fails validation or the user has mail turned off.
+        ' No mail is sent, and False is given with no error, when there is no destination, the
+        ' user is not found, the address fails validation or the user has mail turned off.
         If FlagInfo.DestinationId > 0 Then
             Dim userManager As New CLS_User
             ' The user lookup runs on this instance's connection string, so it must be set first.
@@ -127,6 +127,7 @@ Public Class CLS_Message
                                                                        FlagInfo.InitialDate, _
                                                                        FlagInfo.FinalDate, _
                                                                        FlagInfo.Ubicacion)
+                    Return True
                 End If
             End If
         End If
@@ -239,6 +240,7 @@ Public Class CLS_Message
         ' Callers receive a plain Exception that carries only the original message text.
         Try
             EVRERA.BusinessLayer.CLS_Email.SendEmailMessage(SmtpServer, SmtpPort, SmtpLogin, SmtpPass, StrFrom, DisplayNameFrom, StrTo, StrSubject, StrMessage, HighPriority, UseHTML, AttachFileList, EnableSSL)
+            Return True
         Catch ex As Exception
             Throw New Exception(ex.Message)
         End Try

@@ -32,7 +32,7 @@ Public Class WelraviaConfigurationTests
             .IsProxy = True : .ProxyServer = "proxy.local" : .ProxyPort = 3128 : .Theme = "Office 2019" : .CultureFormat = "es-ES"
             .IsTraining = True : .BackupFrecuency = CLS_WelraviaConfigurationInfo.backupsFrecuency.PorDia : .BackupNotification = True
         End With
-        Config.Save(info)
+        Assert.Equal(1, Config.Save(info))
         Dim read As CLS_WelraviaConfigurationInfo = Config.GetConfig()
         Assert.Equal(info.Id, read.Id)
         Assert.Equal(("smtp." & Suffix, 2525, True, "secreto"), (read.SmtpServer, read.SmtpPort, read.SmtpSSL, read.SmtpPass))
@@ -41,11 +41,12 @@ Public Class WelraviaConfigurationTests
         Assert.Equal((CLS_WelraviaConfigurationInfo.backupsFrecuency.PorDia, True), (read.BackupFrecuency, read.BackupNotification))
 
         Dim user As String = "c9" & Suffix
-        Config.Save(New CLS_WelraviaConfigurationInfo With {.UserName = user, .SmtpServer = "smtp.usuario", .CultureFormat = "", .ProxyServer = "", .ProxyDomain = ""})
+        Assert.Equal(1, Config.Save(New CLS_WelraviaConfigurationInfo With {.UserName = user, .SmtpServer = "smtp.usuario", .CultureFormat = "", .ProxyServer = "", .ProxyDomain = ""}))
         Dim own As CLS_WelraviaConfigurationInfo = Config.GetConfig(user)
         Assert.Equal(("smtp.usuario", user, "DevExpress Style"), (own.SmtpServer, own.UserName, own.Theme))
         Assert.Equal(info.Id, Config.GetConfig("nadie" & Suffix).Id)
         Assert.Equal(info.Id, Config.GetConfig().Id)
+        Assert.True(Config.UpdateTrainingProject(read.LastProductionProjectId))
 
         Dim optionType As Integer = Config.GetOptionType()
         Assert.Equal(1 - optionType, Config.UpdateOptionTypeId())

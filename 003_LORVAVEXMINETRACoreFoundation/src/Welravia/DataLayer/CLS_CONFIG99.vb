@@ -341,7 +341,9 @@ Namespace Welravia.DataLayer
                     If ConfigurationInfo.LogoFileData IsNot Nothing Then .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_DATA)).Value = CType(ConfigurationInfo.LogoFileData, Byte())
                     If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = CType(ConfigurationInfo.BitacoraDays, Integer)
                     If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = CType(ConfigurationInfo.BitacoraStorage, Integer)
-                    .ExecuteNonQuery()
+                    ' The second statement of the batch sets the optional columns of the same row,
+                    ' so the count of rows affected holds that row twice.
+                    Insert = If(.ExecuteNonQuery() > 0, 1, 0)
                 End With
             Catch defErr As Exception
                 Throw New Exception(String.Format("Error al modificar o crear configuración del sistema. {0}", defErr.Message))
@@ -468,7 +470,7 @@ Namespace Welravia.DataLayer
                     ' Set under the same condition used when the parameter was added.
                     If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = CType(ConfigurationInfo.BitacoraDays, Integer)
                     If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = CType(ConfigurationInfo.BitacoraStorage, Integer)
-                    .ExecuteNonQuery()
+                    Update = .ExecuteNonQuery()
                 End With
             Catch defErr As Exception
                 Throw New Exception(String.Format("Error al modificar o crear configuración del sistema. {0}", defErr.Message))
@@ -532,6 +534,7 @@ Namespace Welravia.DataLayer
             Dim strCommand As String = Sql.UPDATE_TRAINING_RPOJECT
             strCommand = String.Format(strCommand, LastProductionProjectId)
             Dim intRowsAffected As Integer = SqlHelper.ExecuteNonQuery(strCommand, ConnectionString)
+            Return intRowsAffected > 0
         End Function
 
         ''' <summary>

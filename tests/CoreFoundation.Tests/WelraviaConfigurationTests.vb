@@ -94,9 +94,19 @@ Public Class WelraviaConfigurationTests
         Assert.Equal(page, ribbon.RibbonAddPage("Ventas", code))
         Assert.Equal(group, ribbon.RibbonAddGroup(page, 4, "Facturas", code))
         ribbon.RibbonAddItems(group, New List(Of String) From {"Consulta", "Alta"}, code)
+        ' A page of menu options, found by their names among the options of a registered program.
+        Dim data As New CLS_BaseDataObject()
+        data.ExecuteNonQuery("INSERT INTO Welravia_WebModule_4520 (ProgramaId) VALUES (@Programa)", {"@Programa"}, {4520})
+        Dim options As New Dictionary(Of String, Integer)
+        For Each name In {"wv_Ventas", "wv_Compras", "wv_Inventario"}
+            options(name & Suffix) = CInt(data.ExecuteScalar("INSERT INTO Welravia_OptionMenu (MenuItemDescription, ProgramaId, ProgramCode) VALUES (@Nombre, @Programa, @Codigo); SELECT SCOPE_IDENTITY()",
+                                                             {"@Nombre", "@Programa", "@Codigo"}, {name & Suffix, 4520, code}))
+        Next
+        Assert.True(ribbon.CreateRibbonPageOptions("Menu" & Suffix, options.Keys.ToList(), code))
 
         Dim rows = ribbon.GetSimpleTable().Rows.Cast(Of DataRow).Where(Function(Row) Row("ProgramCode").ToString = code).ToList()
-        Assert.Equal({2, 3, 5, 5}, rows.Select(Function(Row) CInt(Row("ItemType"))).OrderBy(Function(T) T).ToArray())
+        Assert.Equal({2, 2, 3, 3, 5, 5, 5, 5, 5}, rows.Select(Function(Row) CInt(Row("ItemType"))).OrderBy(Function(T) T).ToArray())
+        Assert.Equal(options.Values, rows.Where(Function(Row) options.ContainsKey(Row("Descripcion").ToString)).OrderBy(Function(Row) CInt(Row("Order"))).Select(Function(Row) CInt(Row("MenuOptionId"))))
         Assert.Equal(4, ribbon.RibbonGetElementById(group).Order)
         Dim items = rows.Where(Function(Row) CInt(Row("ItemType")) = 5).ToDictionary(Function(Row) Row("Descripcion").ToString, Function(Row) CInt(Row("Id")))
         Assert.Equal(1, ribbon.RibbonGetElementById(items("Alta")).Order)

@@ -30,9 +30,10 @@ Public Class CLS_RibbonConfiguration
     Public Function GetMenuOptionId(OptionName As String, Menu As DataTable) As Integer
         If Menu IsNot Nothing Then
             If Menu.Rows.Count > 0 Then
-                ' The option name is matched against whatever column 1 is called. Single quotes
-                ' are doubled so the name is a valid Select literal, so O'Brien becomes
-                ' Name='O''Brien'. A null name is matched as an empty string.
+                ' The option name is matched against column 1, the option's description
+                ' (MenuItemDescription). Single quotes are doubled so the name is a valid Select
+                ' literal, so O'Brien becomes MenuItemDescription='O''Brien'. A null name is
+                ' matched as an empty string.
                 Dim ssql As String = String.Format("{0}='{1}'", Menu.Columns(1).ColumnName, If(OptionName, String.Empty).Replace("'", "''"))
                 Dim foundRows() As DataRow = Menu.Select(ssql, String.Empty, DataViewRowState.CurrentRows)
                 If foundRows IsNot Nothing Then

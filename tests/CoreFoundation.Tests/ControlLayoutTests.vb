@@ -52,6 +52,15 @@ Public Class ControlLayoutTests
         Assert.False(Layouts.ExistsUserLayout("LUIS", Form, "Grid", ""))
         Assert.True(Layouts.ExistsDefaultLayout(Form, "Grid", ""))
         Assert.NotEqual(DefaultId, UserId)
+
+        ' A user's layouts of two extra keys are two rows; each keeps its own XML and the user's login.
+        Dim Branch As CLS_eControlLayout_Info = Layout("<suc1/>")
+        Branch.ExtraKey = "SUC1"
+        Dim Suc1 As Integer = Layouts.SaveUserLayout("IBANA", Branch)
+        Branch.ExtraKey = "SUC2" : Branch.LayoutXml = "<suc2/>"
+        Assert.NotEqual(Suc1, Layouts.SaveUserLayout("IBANA", Branch))
+        Assert.Equal("<suc1/>", Layouts.GetUserLayout("IBANA", Form, "Grid", "SUC1").LayoutXml)
+        Assert.Equal("IBANA", Layouts.GetEntityObject(Suc1).UserLogin)
     End Sub
 
 End Class

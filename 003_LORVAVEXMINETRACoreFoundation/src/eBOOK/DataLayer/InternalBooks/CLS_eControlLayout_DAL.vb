@@ -238,6 +238,7 @@ Public Class CLS_eControlLayout_DAL
                 If Not IsDBNull(dr("ExtraKey")) Then .ExtraKey = dr("ExtraKey")
                 If Not IsDBNull(dr("LayoutXml")) Then .LayoutXml = dr("LayoutXml")
                 If Not IsDBNull(dr("IsDefault")) Then .IsDefault = dr("IsDefault")
+                If Not IsDBNull(dr("UserLogin")) Then .UserLogin = dr("UserLogin")
             End With
 
             Return ReturnValue

@@ -219,10 +219,9 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         Public Function SaveUserLayout(ByVal UserName As String, ByVal EntityObject As CLS_eControlLayout_Info) As Integer
             Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado (Ref: CONTABILIDAD-3114 (5.2))
                 With EntityObject
-                    ' The lookup passes String.Empty as the extra key, not .ExtraKey. An existing
-                    ' record found here keeps its Id, so SaveLayout updates it instead of
-                    ' inserting another row.
-                    Dim OldValue As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, String.Empty)
+                    ' An existing record found here keeps its Id, so SaveLayout updates it instead
+                    ' of inserting another row.
+                    Dim OldValue As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, .ExtraKey)
                     Dim RealObject As CLS_eControlLayout_Info = OldValue
                     If RealObject Is Nothing Then RealObject = New CLS_eControlLayout_Info
                     RealObject.FormName = .FormName

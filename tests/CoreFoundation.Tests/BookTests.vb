@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports LORVAVEX.EVRERA.DataAccess
+Imports LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
@@ -114,6 +115,11 @@ Public Class BookTests
         Assert.Equal(ViewId, CLS_View.SimpleHelp_FindBy(New CLS_View() With {.Description = Name}).Single().Id)
         Assert.Equal(ViewId, CInt(CLS_View.GetSimpleHelpTable(Book.Id).Rows.Cast(Of DataRow).Single()("CVE_DOC")))
         Assert.Equal(ViewId, New CLS_View().GetId(Name))
+
+        Dim FieldNotCreated As Boolean
+        Assert.Equal(ViewId, Found.VerifyTemplateStruct(Data.ConnectionString, FieldNotCreated))
+        Assert.Equal(ViewId, (New CLS_View() With {.Description = Name, .BookId = Book.Id, .Version = "1.0"}).VerifyTemplateStruct(Data.ConnectionString, FieldNotCreated))
+        Assert.Equal(ViewId, CLS_View.FindBy(New CLS_View() With {.BookId = Book.Id}).Single().Id)
     End Sub
 
     ''' <summary>
@@ -135,14 +141,20 @@ Public Class BookTests
     Public Sub CreateBookSavesItsTemplateAndRegistryRowMakesItsTablesAndDeletesLogically()
         Dim Books As New CLS_Book()
         Dim Template As CLS_Template = NewTemplate(Unique("PLANTILLA"), "1.0", "NOMBRE")
+        Template.Fields.Add(New CLS_Template_Fields With {.FieldName = "ALTA", .Description = "ALTA", .FieldType = "Fecha", .SectionType = "E"c})
         Dim Book As New CLS_BookInfo With {.Name = Unique("LIBRO")}
         Dim Id As Integer = Books.CreateBook(New CLS_BookStructure("Tests", Book, String.Empty, Template))
 
         Assert.Equal(Id, Books.GetBook(Book.Name).Id)
         Assert.Equal(Template.Id, Books.GetBook(Id).TemplateId)
         Assert.Equal(Template.Description, New DAL.CLS_Template(Template.Id).Desc_Doc)
-        Assert.Equal("NOMBRE", CLS_Template_Fields.GetFields(Data.ConnectionString, Template.Id).Single().FieldName)
+        Assert.Equal({"ALTA", "NOMBRE"}, CLS_Template_Fields.GetFields(Data.ConnectionString, Template.Id).Select(Function(f) f.FieldName).OrderBy(Function(n) n))
         Assert.Equal(0, CInt(Data.ExecuteScalar(String.Format("SELECT COUNT(*) FROM BOOK_H_{0} JOIN BOOK_D_{0} ON BOOK_H_{0}.RowId = BOOK_D_{0}.RowId", Id), Nothing, Nothing)))
+        Dim NumDoc As Integer = DAL.Functions.InsertinBook(Book.Name, New List(Of CLS_FieldValues) From {
+            New CLS_FieldValues("NOMBRE", "Ana", LORVAVEX.MINETRA.CoreFoundation.FieldType.Texto), New CLS_FieldValues("ALTA", New Date(2024, 3, 5), LORVAVEX.MINETRA.CoreFoundation.FieldType.Fecha)})
+        Dim Document As DataRow = Data.ExecuteDatatable("SELECT NOMBRE, ALTA FROM BOOK_H_" & Id & " WHERE NUM_DOC = @NumDoc", {"@NumDoc"}, {NumDoc}).Rows(0)
+        Assert.Equal("Ana", Document("NOMBRE"))
+        Assert.Equal(New Date(2024, 3, 5), Document("ALTA"))
 
         Books.DeleteLogic(Id)
         Assert.Null(Books.GetBook(Book.Name))

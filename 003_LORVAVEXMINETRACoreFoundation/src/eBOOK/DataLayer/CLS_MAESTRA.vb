@@ -3,8 +3,9 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Namespace eBOOK.DataLayer
 ''' <summary>
 ''' A book's tables: the header (one row per document, NUM_DOC) and the detail (its lines, joined to
-''' the header by RowId), with the fixed columns that CLS_BookDataset fills and stamps. A book whose
-''' registry row names no table uses BOOK_H_{Id} and BOOK_D_{Id}.
+''' the header by RowId), with the fixed columns that CLS_BookDataset fills and stamps and a column for
+''' each field of the book's template in that section. A book whose registry row names no table uses
+''' BOOK_H_{Id} and BOOK_D_{Id}.
 ''' </summary>
 Public Class CLS_MAESTRA
     Inherits CLS_BaseDataObject
@@ -18,23 +19,25 @@ Public Class CLS_MAESTRA
 
 #Region "Métodos"
     ''' <summary>
-    ''' Creates the header table unless it exists; 0 when it is there, negative on failure.
+    ''' Creates the header table, with the template's header fields, unless it exists; 0 when it is
+    ''' there, negative on failure.
     ''' </summary>
     Public Function CreateTabEnc(ByVal TableName As String, ByVal TemplateId As Integer) As Integer
-        Return CreateTable(TableName, HeaderColumns)
+        Return CreateTable(TableName, HeaderColumns, TemplateId, "E"c)
     End Function
 
     ''' <summary>
-    ''' Creates the detail table unless it exists; 0 when it is there, negative on failure.
+    ''' Creates the detail table, with the template's detail fields, unless it exists; 0 when it is
+    ''' there, negative on failure.
     ''' </summary>
     Public Function CreateTabDet(ByVal TableName As String, ByVal TemplateId As Integer) As Integer
-        Return CreateTable(TableName, DetailColumns)
+        Return CreateTable(TableName, DetailColumns, TemplateId, "D"c)
     End Function
 
     Public Function CreateBookTablesOnlyFixedFields(ByVal BookId As Integer) As Boolean
         Dim Book As CLS_BookInfo = New CLS_Conf_Bloq(ConnectionString).GetBook(BookId)
         If Book Is Nothing Then Return False
-        Return CreateTabEnc(HeaderTableName(Book), Book.TemplateId) >= 0 AndAlso CreateTabDet(DetailTableName(Book), Book.TemplateId) >= 0
+        Return CreateTabEnc(HeaderTableName(Book), 0) >= 0 AndAlso CreateTabDet(DetailTableName(Book), 0) >= 0
     End Function
 
     ''' <summary>
@@ -69,16 +72,30 @@ Public Class CLS_MAESTRA
 #End Region
 
 #Region "Métodos privados"
-    Private Function CreateTable(ByVal TableName As String, ByVal Columns As String) As Integer
+    Private Function CreateTable(ByVal TableName As String, ByVal Columns As String, ByVal TemplateId As Integer, ByVal Section As Char) As Integer
         Try
             If CInt(ExecuteScalar("SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE UPPER(TABLE_NAME) = UPPER(@Table)", {"@Table"}, {TableName})) = 0 Then
-                ExecuteNonQuery(String.Format("CREATE TABLE [{0}] ({1})", TableName, Columns), Nothing, Nothing)
+                ExecuteNonQuery(String.Format("CREATE TABLE [{0}] ({1}{2})", TableName, Columns, String.Concat(FieldColumns(TemplateId, Section))), Nothing, Nothing)
             End If
             Return 0
         Catch ex As Exception
             Console.WriteLine(String.Format("No se pudo crear la tabla {0}: {1}", TableName, ex.Message))
             Return -1
         End Try
+    End Function
+
+    ''' <summary>
+    ''' A column for each field of the template in this section ("E" header, "D" detail), named as the
+    ''' field and typed as Functions.InsertinBook stores it: text and key NVARCHAR of the field's length,
+    ''' date DATETIME, yes/no BIT, the DOC_CVE02 yes-type NVARCHAR(50) (the length CLS_Template_Fields
+    ''' gives it); none for template 0. Number fields get none: CLS_Doc_Num03 can't load them (By.p).
+    ''' </summary>
+    Private Function FieldColumns(ByVal TemplateId As Integer, ByVal Section As Char) As IEnumerable(Of String)
+        If TemplateId = 0 Then Return {}
+        Dim Texts = CLS_DOC_GRL01.FindBy(New CLS_DOC_GRL01 With {.ConnectionString = ConnectionString, .Cve_Doc = TemplateId, .Tipo_Sec = Section}).Select(
+            Function(Field) String.Format(", [{0}] {1}", Field.Nombre, If(Field.F_Obs = "1"c, "DATETIME", If(Field.F_Obs = "3"c, "BIT", "NVARCHAR(" & If(Field.Longitud > 0, CStr(Field.Longitud), "MAX") & ")"))))
+        Dim Others = (New CLS_DOC_CVE02 With {.ConnectionString = ConnectionString}).FindBy(New CLS_TemplateFieldInfo With {.TemplateId = TemplateId, .SectionType = Section, .FieldType = My.Resources.Ltr_YesPhrase.ToUpper})
+        Return Texts.Concat(Others.Select(Function(Field) String.Format(", [{0}] NVARCHAR(50)", Field.FieldName)))
     End Function
 #End Region
 

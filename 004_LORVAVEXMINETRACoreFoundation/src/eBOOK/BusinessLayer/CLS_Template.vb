@@ -22,7 +22,8 @@ Public Class CLS_Template
 #Region "Métodos"
     ''' <summary>
     ''' Stores the template on that database and returns its Id: the CE01DOCS row of this Id, or else
-    ''' the active template of this Description, takes these values, or a new row is inserted; then
+    ''' the active template (view, for a CLS_View) of this Description, takes these values, or a new
+    ''' row is inserted; a CLS_View's row is a view (TIPO_DOC DataLayer.CLS_VIEW.TIPO_VISTA). Then
     ''' the data layer's VerifyTemplateFields runs the fields' scripts. FieldNotCreated tells that
     ''' they failed (the data layer keeps the script in VerifyTemplateFields.sql).
     ''' </summary>
@@ -40,7 +41,7 @@ Public Class CLS_Template
     Private Function VerifyStruct(ByVal ConnectionString As String, ByRef FieldNotCreated As Boolean, ByVal byCheckaModule As Boolean?) As Integer
         Dim Header As New DataLayer.CLS_Template With {.ConnectionString = ConnectionString, .Cve_Doc = Id, .Desc_Doc = Description, .Version = Version,
             .Cve_Bloq = BookId, .Common_Template = CommonTemplate, .Ult_Acc = LastModification, .Ult_Pasw = LastPassword, .PlantillaPadre = ParentTemplate,
-            .Alto_Pnlenc = PnlHeight, .Estatus = CChar(Status)}
+            .Alto_Pnlenc = PnlHeight, .Estatus = CChar(Status), .Tipo_Doc = If(TypeOf Me Is CLS_View, DataLayer.CLS_VIEW.TIPO_VISTA, 0)}
         If Header.Cve_Doc = 0 Then Header.Cve_Doc = Header.GetCveDoc(Description)
         Id = Header.Save()
         Dim FieldData As New ArrayList

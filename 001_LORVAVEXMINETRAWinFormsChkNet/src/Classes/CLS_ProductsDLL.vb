@@ -23,7 +23,7 @@ Public Class CLS_ProductsDLL
 
     Public Shared Sub AddFiles(Satellite As String, Version As String, Archivos() As ProductsService.CLS_ArchivoInfo)
 
-        ' Any failure here, including load or save errors, is not passed to the caller.
+        ' Any failure here, including load or save errors, is passed to the caller.
         Try
             Dim Sat = LoadXML()
 
@@ -53,8 +53,8 @@ Public Class CLS_ProductsDLL
             Next
 
             SaveXML(List_Sat)
-        Catch
-
+        Catch ex As Exception
+            Throw New Exception($"Error al registrar archivos {ex.Message}")
         End Try
 
 

@@ -6,8 +6,8 @@ Namespace eBook
 Public Class CLS_IDRELACIONAL
 
     ''' <summary>
-    ''' Links document NUM_DOC to block CVE_BLOQ through a stored procedure. Errors are only shown
-    ''' in a message box, so callers cannot tell whether the save succeeded.
+    ''' Links document NUM_DOC to block CVE_BLOQ through a stored procedure. Errors are shown
+    ''' in a message box and then passed on to the caller.
     ''' </summary>
     Public Shared Sub GUARDAR_(CVE_BLOQ As Integer, NUM_DOC As Integer)
         Dim cn As SqlConnection = Nothing
@@ -27,6 +27,7 @@ Public Class CLS_IDRELACIONAL
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Log_: " & ex.Message)
+            Throw
         Finally
             ' The null checks are needed because the constructor or Open can throw before cn or
             ' cmd is assigned.
@@ -57,6 +58,7 @@ Public Class CLS_IDRELACIONAL
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Log_: " & ex.Message)
+            Throw
         Finally
             If cn IsNot Nothing Then cn.Close()
             If cmd IsNot Nothing Then cmd.Dispose()

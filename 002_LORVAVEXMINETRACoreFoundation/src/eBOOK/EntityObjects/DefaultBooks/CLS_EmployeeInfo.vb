@@ -56,12 +56,13 @@ Public Class CLS_EmployeeInfo
     Public Property NumSeguridadSocial As String = String.Empty
     Private _fechaInicioRelLaboral As String = String.Empty
     ''' <summary>
-    ''' Stored as text and converted on each access, so read it only after a set. CDate on the
-    ''' initial empty string throws InvalidCastException. CStr and CDate both follow the current
+    ''' Stored as text and converted on each access. Before any set it reads as the default
+    ''' Date value. CStr and CDate both follow the current
     ''' culture, so the value only round-trips if the culture is the same at set and get.
     ''' </summary>
     Public Property FechaInicioRelLaboral As Date
         Get
+            If String.IsNullOrEmpty(_fechaInicioRelLaboral) Then Return Nothing
             Return CDate(_fechaInicioRelLaboral)
         End Get
         Set(value As Date)

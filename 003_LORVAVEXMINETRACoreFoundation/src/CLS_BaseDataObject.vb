@@ -34,27 +34,35 @@ Public Class CLS_BaseDataObject
         Dim myconn As New SqlClient.SqlConnection(ConnectionString)
         myconn.Open()
         Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
-        ' 120 seconds here and in ExecuteScalar, against 480 in ExecuteDatatable.
-        mycmd.CommandTimeout = 120
-        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
-        Dim R As Integer = mycmd.ExecuteNonQuery
-        myconn.Close()
-        If myconn IsNot Nothing Then myconn.Dispose()
-        If mycmd IsNot Nothing Then mycmd.Dispose()
+        Dim R As Integer
+        Try
+            ' 120 seconds here and in ExecuteScalar, against 480 in ExecuteDatatable.
+            mycmd.CommandTimeout = 120
+            If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+            R = mycmd.ExecuteNonQuery
+        Finally
+            myconn.Close()
+            If myconn IsNot Nothing Then myconn.Dispose()
+            If mycmd IsNot Nothing Then mycmd.Dispose()
+        End Try
         Return R
     End Function
     Public Function ExecuteScalar(ByVal CommandText As String, ByVal ParamNames As String(), ByVal ParamValues As Object()) As Object
         Dim myconn As New SqlClient.SqlConnection(ConnectionString)
         myconn.Open()
         Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
-        mycmd.CommandTimeout = 120
-        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
-        ' Nothing when the query returns no rows. DBNull.Value when the first column of the first
-        ' row is NULL.
-        Dim result As Object = mycmd.ExecuteScalar
-        myconn.Close()
-        If myconn IsNot Nothing Then myconn.Dispose()
-        If mycmd IsNot Nothing Then mycmd.Dispose()
+        Dim result As Object
+        Try
+            mycmd.CommandTimeout = 120
+            If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+            ' Nothing when the query returns no rows. DBNull.Value when the first column of the first
+            ' row is NULL.
+            result = mycmd.ExecuteScalar
+        Finally
+            myconn.Close()
+            If myconn IsNot Nothing Then myconn.Dispose()
+            If mycmd IsNot Nothing Then mycmd.Dispose()
+        End Try
         Return result
     End Function
     ''' <summary>
@@ -65,14 +73,18 @@ Public Class CLS_BaseDataObject
         Dim myconn As New SqlClient.SqlConnection(ConnectionString)
         myconn.Open()
         Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
-        mycmd.CommandTimeout = 480
-        If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
-        Dim mydap As New SqlClient.SqlDataAdapter(mycmd)
-        mydap.Fill(Res)
-        myconn.Close()
-        If myconn IsNot Nothing Then myconn.Dispose()
-        If mycmd IsNot Nothing Then mycmd.Dispose()
-        If mydap IsNot Nothing Then mydap.Dispose()
+        Dim mydap As SqlClient.SqlDataAdapter = Nothing
+        Try
+            mycmd.CommandTimeout = 480
+            If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
+            mydap = New SqlClient.SqlDataAdapter(mycmd)
+            mydap.Fill(Res)
+        Finally
+            myconn.Close()
+            If myconn IsNot Nothing Then myconn.Dispose()
+            If mycmd IsNot Nothing Then mycmd.Dispose()
+            If mydap IsNot Nothing Then mydap.Dispose()
+        End Try
         Return Res
     End Function
     ''' <summary>

@@ -239,6 +239,7 @@ Namespace Welravia.DataLayer
                     If Chk IsNot Nothing Then
                         Dim ChkConnection As SqlConnection = Chk.Item1
                         Connection = ChkConnection
+                        blnResultad = True
                     End If
                 End If
                 If Connection Is Nothing Then

@@ -333,9 +333,8 @@ From   Welravia_RibbonConfiguration rc_
             Sql &= "   And Not Exists (Select 1
                From   Welravia_RibbonConfiguration rco_
                Where  rco_.ParentId = rc_.Id)"
-            ' This runs on the global Welravia connection string, not on the ConnectionString
-            ' property, so a value assigned to the property has no effect here.
-            Dim Value As Integer = SqlHelper.ExecuteNonQuery(Sql, [GLOBAL].CONFIG.WelraviaConnectionString)
+            ' This runs on the ConnectionString property, like the rest of the class.
+            Dim Value As Integer = SqlHelper.ExecuteNonQuery(Sql, ConnectionString)
         End Sub
 
         Public Sub RibbonRemoveMissingItems(GroupId As Integer, CurrentOptionsList As List(Of String))
@@ -395,10 +394,11 @@ Where  rcg_.ItemType = 3
                       from Welravia_RibbonConfiguration rc_
                       where Id = {0}", ItemId)
 
-                    Dim Item As String = SqlHelper.ExecuteScalar(Sql, ConnectionString)
+                    Dim Value As Object = SqlHelper.ExecuteScalar(Sql, ConnectionString)
+                    Dim Item As String = If(Value Is DBNull.Value, Nothing, CStr(Value))
                     Return Item
                 Else
-                    Return False
+                    Return Nothing
                 End If
             Catch ex As Exception
                 Throw New Exception(String.Format("Error al obtener el Ribbon Configuration - {0}", ex.Message))

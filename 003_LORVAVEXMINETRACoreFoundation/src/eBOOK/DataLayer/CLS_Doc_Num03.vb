@@ -671,10 +671,10 @@ Namespace eBOOK.DataLayer
                             & By.p(-715054719) & ModFunciones.sqlEscape(_validaEsp) _
                             & By.p(-715054694) & ModFunciones.sqlEscape(_funcionEsp) _
                             & By.p(-715054990) & ModFunciones.sqlEscape(_funcionAuto) _
-                            & By.p(-715059928) & IIf(_linkBook <> 0, 1, 0) _
+                            & By.p(-715059928) & _linkBook _
                             & By.p(-715059961) & If(_color, 1, 0) _
                             & By.p(-715059949) & _linkVista _
-                            & By.p(-715060138) & m_DisplayFormat _
+                            & By.p(-715060138) & EscapeLiteral(m_DisplayFormat) _
                             & By.p(-715060183) & ModFunciones.sqlEscape(FunctionInParameters) _
                             & " , FUNCIONOUTPARAMETERS = " & ModFunciones.sqlEscape(FunctionOutParameters) _
                             & By.p(-715055021) & ModFunciones.sqlEscape(m_Nombre) _
@@ -759,7 +759,7 @@ Namespace eBOOK.DataLayer
                             & By.p(-715059928) & _linkBook _
                             & By.p(-715059961) & If(_color, 1, 0) _
                             & By.p(-715059949) & _linkVista _
-                            & By.p(-715060138) & m_DisplayFormat _
+                            & By.p(-715060138) & EscapeLiteral(m_DisplayFormat) _
                             & By.p(-715060183) & ModFunciones.sqlEscape(FunctionInParameters) _
                             & " , FUNCIONOUTPARAMETERS = " & ModFunciones.sqlEscape(FunctionOutParameters) _
                             & By.p(-715055021) & ModFunciones.sqlEscape(m_Nombre) _
@@ -785,7 +785,8 @@ Namespace eBOOK.DataLayer
 
         Public Function Update(ConnString As String) As Int32
             Try
-                Dim x As Integer = CInt(SqlHelper.ExecuteScalar(GetUpdateScript() & ";SELECT CAST(scope_identity() AS int)", ConnString))
+                Dim result As Object = SqlHelper.ExecuteScalar(GetUpdateScript() & ";SELECT CAST(scope_identity() AS int)", ConnString)
+                Dim x As Integer = If(result Is Nothing OrElse IsDBNull(result), Me._id_Num, CInt(result))
                 Return x
             Catch ex As Exception
                 Dim err As String = String.Format("Error en Funcion Update {0}", ex.Message)
@@ -860,7 +861,7 @@ Namespace eBOOK.DataLayer
                     If Row.Item(By.p(-715053713)).ToString.Trim <> String.Empty Then _llave = Row.Item(By.p(-715053713)).ToString.Trim
                     If Not IsDBNull(Row.Item(By.p(-715053709))) Then _tabBng = CInt(Row.Item(By.p(-715053709)))
                     If Row.Item(By.p(-715053738)).ToString.Trim <> String.Empty Then _oculto = Row.Item(By.p(-715053738)).ToString.Trim
-                    If Row.Item(By.p(-715053787)).ToString.Trim.ToUpper = By.p(-715039081) Then _actualizaChecka = True
+                    If Not IsDBNull(Row.Item(By.p(-715053787))) Then _actualizaChecka = (Row.Item(By.p(-715053787)).ToString.Trim.ToUpper = By.p(-715039081))
                     If Row.Item(By.p(-715053796)).ToString.Trim <> String.Empty Then m_Unico = CChar(Row.Item(By.p(-715053796)).ToString.Trim)
                     _formula = Row.Item(By.p(-715059606)).ToString.Trim
                     _letra = Row.Item(By.p(-715059592)).ToString.Trim

@@ -44,14 +44,14 @@ Public Class CLS_SessWorkSpace
                         Me.Aditional_Info1 = .Item("adit_info1").ToString.Trim
                         Me.Aditional_Info2 = .Item("adit_info2").ToString.Trim
                         Me.Aditional_Info3 = .Item("adit_info3").ToString.Trim
-                        ' Joins the three pieces written by the insert and update scripts. Each
-                        ' piece is trimmed, so spaces at a 2000-character boundary are lost.
-                        Me.Chain = .Item("chain1").ToString.Trim & .Item("chain2").ToString.Trim & .Item("chain3").ToString.Trim
+                        ' Joins the three pieces written by the insert and update scripts. Only the
+                        ' joined value is trimmed, so spaces at a 2000-character boundary are kept.
+                        Me.Chain = (.Item("chain1").ToString & .Item("chain2").ToString & .Item("chain3").ToString).Trim
                         Me.Filter_Selection = .Item("filter_selection").ToString.Trim
                         If Not IsDBNull(.Item("id")) Then
                             Me.Id = .Item("id")
                         End If
-                        Me.SqlStatement = .Item("sql1").ToString.Trim & .Item("sql2").ToString.Trim & .Item("sql3").ToString.Trim
+                        Me.SqlStatement = (.Item("sql1").ToString & .Item("sql2").ToString & .Item("sql3").ToString).Trim
                         Me.User_Ini = .Item("user_ini").ToString.Trim
                         If Not IsDBNull(.Item("wsreport_id")) Then
                             Me.WsReport_Id = .Item("wsreport_id")

@@ -121,7 +121,8 @@ Public Class CLS_eControlLayout_DAL
     End Function
 
     ''' <summary>
-    ''' Returns last_refresh_date of the matching layout, or 1900-01-01 when no row matches.
+    ''' Returns last_refresh_date of the matching layout, or 1900-01-01 when no row matches or its
+    ''' date is null.
     ''' </summary>
     Public Function GetLayout_Fha_cambio(ByVal FormName As String, ByVal LayoutName As String, ByVal ExtraKey As String, ByVal isDefault As Boolean) As Date
         Try
@@ -153,7 +154,7 @@ Public Class CLS_eControlLayout_DAL
                         ' The column value is converted implicitly to Date on return.
                         Return dtResult.Rows(0)(0)
                     Else
-                        Return dtResult.Rows(0)(1)
+                        Return New Date(1900, 1, 1)
                     End If
 
                 End If

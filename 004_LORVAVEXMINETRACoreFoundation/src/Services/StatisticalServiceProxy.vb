@@ -41,10 +41,12 @@ Public Class CLS_StatisticalService
         proxy.ClientCredentials.UserName.Password = Credentials.Password
         Return proxy.SaveStatistics(stads_info)
       Finally
-        ' Close is tried only in the Opened state. A faulted or never-opened client is left as is,
+        ' Close is tried only in the Opened state. A faulted or never-opened client is aborted instead,
         ' because Close on a faulted client throws and would hide the original exception.
         If proxy.State = ServiceModel.CommunicationState.Opened Then
           proxy.Close()
+        Else
+          proxy.Abort()
         End If
       End Try
     Catch ex As Exception
@@ -71,6 +73,8 @@ Public Class CLS_StatisticalService
       Finally
         If proxy.State = ServiceModel.CommunicationState.Opened Then
           proxy.Close()
+        Else
+          proxy.Abort()
         End If
       End Try
     Catch ex As Exception
@@ -92,6 +96,8 @@ Public Class CLS_StatisticalService
       Finally
         If proxy.State = ServiceModel.CommunicationState.Opened Then
           proxy.Close()
+        Else
+          proxy.Abort()
         End If
       End Try
     Catch ex As Exception

@@ -52,7 +52,7 @@ Public Class CLS_ClientConfiguration
                     Dim IMGDATA(-1) As Byte
                     ConfigInfo.Image = IMGDATA
                     ConfigInfo.ImageName = "logo.jpg"
-                    LogData.Update(ConfigInfo)
+                    Return LogData.Update(ConfigInfo)
                 End If
             End If
         Catch ex As Exception
@@ -173,7 +173,7 @@ Public Class CLS_ClientConfiguration
                     Dim IMGDATA(-1) As Byte
                     ConfigInfo.LogoFileData = IMGDATA
                     ConfigInfo.LogoFileName = "logo.jpg"
-                    LogData.Update(ConfigInfo)
+                    Return LogData.Update(ConfigInfo)
                 End If
             End If
         Catch ex As Exception

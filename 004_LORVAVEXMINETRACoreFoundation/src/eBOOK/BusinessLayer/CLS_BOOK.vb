@@ -329,7 +329,7 @@ Public Class CLS_Book
                     ' Errors from this save are ignored, so the template check and the returned Id
                     ' do not depend on it.
                     Try
-                        Dim BookBl As New CLS_Book
+                        Dim BookBl As New CLS_Book With {.ConnectionString = _connectionString}
                         BookBl.Save(BookUpd)
                     Catch
                     End Try

@@ -200,7 +200,7 @@ Public Class CLS_FileAttach
     Public Function UploadFileData(ByVal FileAttachInfo As eBook.EntityObjects.CLS_FileAttachInfo, ByVal FileFullName As String) As Integer
         Dim filedata() As Byte
         Dim file As System.IO.FileInfo
-        Dim filestream As System.IO.FileStream
+        Dim filestream As System.IO.FileStream = Nothing
 
         Try
             file = New System.IO.FileInfo(FileFullName)
@@ -235,6 +235,8 @@ Public Class CLS_FileAttach
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If filestream IsNot Nothing Then filestream.Close()
         End Try
     End Function
     ''' <summary>

@@ -193,8 +193,9 @@ Namespace eBook.BusinessLayer
                     Result = Views
                 End If
             Catch ex As System.Exception
-                ' Errors are only written to the console and not rethrown, so callers get Nothing.
+                ' Errors are written to the console and then rethrown to the caller.
                 Console.WriteLine(LORVAVEX.MINETRA.CoreFoundation.Languages.CLS_METHOD_VIEW_1_A_B + ex.TargetSite.Name + LORVAVEX.MINETRA.CoreFoundation.Languages.CLS_ERROR_LOADING_TEMPLATE_VIEW + ex.Message)
+                Throw
             End Try
             Return Result
         End Function

@@ -46,8 +46,9 @@ Namespace BusinessLayer
       ' The path is validated before any field changes, so a bad path leaves the previous state
       ' untouched.
       Dim Assembly As FileInfo = DynamicLoader.GetAssemblyInfo(AssemblyPath)
-      mDynamicLoader = New DynamicLoader
-      mDynamicLoader.LoadAssembly(Assembly.FullName)
+      Dim Loader As New DynamicLoader
+      Loader.LoadAssembly(Assembly.FullName)
+      mDynamicLoader = Loader
       mAssemblyInfo = Assembly
     End Sub
     ''' <summary>
@@ -66,11 +67,13 @@ Namespace BusinessLayer
                                                      .DisallowCodeDownload = True,
                                                      .ConfigurationFile = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile}
         Dim SecurityInfo As Security.Policy.Evidence = New Security.Policy.Evidence(AppDomain.CurrentDomain.Evidence)
+        UnloadAssembly()
         mMiDominio = AppDomain.CreateDomain(DomainName, SecurityInfo, ConfigDomain)
         ' DynamicLoader is a MarshalByRefObject, so this is a proxy. Its calls and the plugin load
         ' run inside the new domain.
-        mDynamicLoader = TryCast(mMiDominio.CreateInstanceAndUnwrap(System.Reflection.Assembly.GetExecutingAssembly().FullName, GetType(DynamicLoader).FullName), DynamicLoader)
-        mDynamicLoader.LoadAssembly(Assembly.FullName)
+        Dim Loader As DynamicLoader = TryCast(mMiDominio.CreateInstanceAndUnwrap(System.Reflection.Assembly.GetExecutingAssembly().FullName, GetType(DynamicLoader).FullName), DynamicLoader)
+        Loader.LoadAssembly(Assembly.FullName)
+        mDynamicLoader = Loader
         mAssemblyInfo = Assembly
       Catch ex As Exception
         Throw New Exception(String.Format("No se pudo cargar el assembly en un dominio independiente." & vbNewLine & "{0}", ex.Message))

@@ -48,7 +48,7 @@ Partial Public Class xBook
             Dim _Vritofant As Double = 0
 
             ' Nothing is computed unless the price and quantity cells both hold values.
-            If _Grid.CurrentRow.Cells(ResourceStrings.a(1443273427)).ToString.Trim <> String.Empty AndAlso _Grid.CurrentRow.Cells(ResourceStrings.a(1443272800)).ToString.Trim <> String.Empty AndAlso
+            If Convert.ToString(_Grid.CurrentRow.Cells(ResourceStrings.a(1443273427)).Value).Trim <> String.Empty AndAlso Convert.ToString(_Grid.CurrentRow.Cells(ResourceStrings.a(1443272800)).Value).Trim <> String.Empty AndAlso
             Not IsDBNull(_Grid.CurrentRow.Cells(ResourceStrings.a(1443273427)).Value) AndAlso Not IsDBNull(_Grid.CurrentRow.Cells(ResourceStrings.a(1443272800)).Value) Then ' items validos
                 If Not ValidateRowValues2(i_Fila, i_Grid) Then
                     Return False
@@ -217,7 +217,7 @@ Partial Public Class xBook
             If _dt IsNot Nothing AndAlso _dt.Rows.Count > 0 Then
                 ' The second query uses the table name and the login. Its result replaces the
                 ' first table.
-                _dt = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.a(1443242564), _Tabla, _Usuario), CONFIG.CONN_STRING_BOOK)
+                _dt = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(String.Format(ResourceStrings.a(1443242564), _Tabla, _Usuario.Replace("'", "''")), CONFIG.CONN_STRING_BOOK)
                 Dim _Existe As Boolean = False
                 For Each _Row As DataRow In _dt.Rows
                     ' The comparison is exact and case-sensitive. The code was trimmed but the

@@ -57,7 +57,7 @@ Partial Public Class xBook
 			Dim loEscalatorias As New CoreFoundation.eBook.BusinessLayer.CLS_Book_Document(New CoreFoundation.eBOOK.BusinessLayer.CLS_Book().GetBook(ResourceStrings.a(1443273312)))
 			loEscalatorias.SetNumDocto(1)
 
-			If loEscalatorias.dtEnc IsNot Nothing AndAlso loEscalatorias.dtEnc.Rows.Count > 0 AndAlso loEscalatorias.dtEnc.Rows(0)(ResourceStrings.a(1443273369)) Then
+			If loEscalatorias.dtEnc IsNot Nothing AndAlso loEscalatorias.dtEnc.Rows.Count > 0 AndAlso loEscalatorias.dtEnc.Rows(0)(ResourceStrings.a(1443273369)) = sNumObra Then
 				If Not String.IsNullOrEmpty(oSpreadSheet.CurrentRow.Cells("Num_Obra").Value) Then
 					If oSpreadSheet.CurrentRow.Cells("Num_Obra").Value.ToString.Trim <> String.Empty Then
 						If Not String.IsNullOrEmpty(oSpreadSheet.CurrentRow.Cells("Num_OrdenTrabajo").Value) Then
@@ -65,8 +65,8 @@ Partial Public Class xBook
 								'obtener el precio unitario del concepto dif
 								Dim sNumConcepto_dif As String = String.Empty
 								Dim sNumOrdenCambio As String = String.Empty
-								sNumConcepto_dif = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_Concepto_Dif from tep01OrdenesCambio with (nolock) where Num_OrdenTrabajo={0} and Activo=1", ResourceStrings.a(1443242986), ResourceStrings.a(1443273268)), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
-								sNumOrdenCambio = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", sNumConcepto_dif.ToString.Replace("'", "''"), iNumOrdenTrabajo), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
+								sNumConcepto_dif = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_Concepto_Dif from tep01OrdenesCambio with (nolock) where Num_OrdenTrabajo={0} and Activo=1", iNumOrdenTrabajo), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
+								sNumOrdenCambio = SqlHelper.ExecuteScalar(String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", If(sNumConcepto_dif, String.Empty).ToString.Replace("'", "''"), iNumOrdenTrabajo), EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
 
 								Dim loPrecioUnitario As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")
 								Dim nPrecioUnitario As Double = 0
@@ -98,13 +98,13 @@ Partial Public Class xBook
 		End Try
 
 		Try
-			sNumObra = oSpreadSheet.CurrentRow.Cells("Num_Obra").Value
+			sNumObra = Convert.ToString(oSpreadSheet.CurrentRow.Cells("Num_Obra").Value)
 		Catch ex As Exception
 			Return True
 		End Try
 
 		Try
-			If Not String.IsNullOrEmpty(oSpreadSheet.CurrentRow.Cells("Num_Obra").Value) AndAlso oSpreadSheet.CurrentRow.Cells("Num_Obra").Value.ToString.Trim <> String.Empty Then
+			If Not String.IsNullOrEmpty(sNumObra) AndAlso sNumObra.Trim <> String.Empty Then
 				Try
 					Dim nCantidad As Double = oSpreadSheet.CurrentRow.Cells("Cantidad").Value
 
@@ -122,7 +122,7 @@ Partial Public Class xBook
 
 					sNumConcepto = CallByName(oForm.spdEncabezado, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443273334)).ToString.Trim
 					Try
-						Dim sFiltro As String = String.Format("Num_Obra={0};Num_Concepto='{1}'", ResourceStrings.a(1443273334), sNumConcepto)
+						Dim sFiltro As String = String.Format("Num_Obra={0};Num_Concepto='{1}'", sNumObra, sNumConcepto)
 						nNumVersion = New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.usp_FactorActualizacionOC_GetVersion", sFiltro).HeaderTable.Rows(0)(ResourceStrings.a(1443273334))
 					Catch ex As Exception
 						MsgBox(String.Format("Error al obtener la versión actual del factor de actualización:{1}{0}", ex.Message, sSQL))
@@ -144,7 +144,7 @@ Partial Public Class xBook
 							'obtener precio unitario
 							Try
 								Dim nMin As Double = 0
-								Dim nMax As Double = 0
+								Dim nMax As Double = Double.MaxValue
 								Dim drPrecioTope As DataRow = dtPrecioTope.Rows(0)
 
 								nPrecioUnitario = oSpreadSheet.CurrentRow.Cells("Precio_UnitarioXLS").Value
@@ -183,6 +183,7 @@ Partial Public Class xBook
 								End If
 							Catch ex As Exception
 								MsgBox("error al buscar tipo de concepto y rango de precio unitario tope:" + ex.Message)
+								Return False
 							End Try
 						End If
 					End If
@@ -218,9 +219,9 @@ Partial Public Class xBook
 									Dim nNumOrdenTrabajo As Integer = oSpreadSheet.CurrentRow.Cells("Num_OrdenTrabajo").Value
 									Dim sNumConcepto_dif As String = String.Empty
 									Dim sNumOrdenCambio As String = String.Empty
-									sSQL = String.Format("select top 1 Num_Concepto_Dif from tep01OrdenesCambio with (nolock) where Num_OrdenTrabajo={0} and Activo=1", ResourceStrings.a(1443242986), ResourceStrings.a(1443273268))
+									sSQL = String.Format("select top 1 Num_Concepto_Dif from tep01OrdenesCambio with (nolock) where Num_OrdenTrabajo={0} and Activo=1", nNumOrdenTrabajo)
 									sNumConcepto_dif = SqlHelper.ExecuteScalar(sSQL, EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
-									sSQL = String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", sNumConcepto_dif.ToString.Replace("'", "''"), nNumOrdenTrabajo)
+									sSQL = String.Format("select top 1 Num_OrdenCambio from tep01OrdenesCambio with (nolock) where Num_Expediente='{0}' and Num_Concepto_Dif={1} and Activo=1", If(sNumConcepto_dif, String.Empty).ToString.Replace("'", "''"), nNumOrdenTrabajo)
 									sNumOrdenCambio = SqlHelper.ExecuteScalar(sSQL, EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
 
 									Dim loPrecio As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset("tep.sp_mto_obtenerPrecioUnitarioOC", "Num_Obra=" + sNumObra + ";Num_OrdenCambio=" + sNumOrdenCambio + ";Version_PU=0")

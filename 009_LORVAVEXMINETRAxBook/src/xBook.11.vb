@@ -65,7 +65,7 @@ Partial Public Class xBook
                             If Form.chkEnc.SelectedItem.Value <> String.Empty Then
                                 dTable = New DataTable()
                                 NumUsers = Convert.ToInt32(Form.chkEnc.SelectedItem.Value)
-                                dTable = SqlHelper.ExecuteDatatable(String.Format("SELECT Name, Last_Name FROM Employee WHERE Code = {0} and Active = 1 and Deleted = 0", NumUsers), CONFIG.SystemConnectionString)
+                                dTable = SqlHelper.ExecuteDatatable(String.Format("SELECT user_id, Name, Last_Name FROM Employee WHERE Code = {0} and Active = 1 and Deleted = 0", NumUsers), CONFIG.SystemConnectionString)
                                 ' If the employee is found, both checks below return, so the
                                 ' document and grid are never loaded on this path.
                                 If Not dTable Is Nothing AndAlso dTable.Rows.Count > 0 Then
@@ -86,7 +86,7 @@ Partial Public Class xBook
                                 ' literal. CHARINDEX matches strPayId anywhere inside user_id, not
                                 ' only as a whole value.
                                 DocNo = SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(Code) FROM Employee WHERE CHARINDEX('{0}', user_id) > 0", strPayId.ToString.Replace("'", "''")), CONFIG.SystemConnectionString)
-                                If DocNo > 0 AndAlso CInt(SqlHelper.ExecuteScalar(String.Format("SELECT TOP 1 Code FROM Employee WHERE CHARINDEX('{0}', user_id) > 0", strPayId.Replace("'", "''")), CONFIG.SystemConnectionString)) > 0 Then
+                                If Not (DocNo > 0 AndAlso CInt(SqlHelper.ExecuteScalar(String.Format("SELECT TOP 1 Code FROM Employee WHERE CHARINDEX('{0}', user_id) > 0", strPayId.Replace("'", "''")), CONFIG.SystemConnectionString)) > 0) Then
                                     MsgBox("No existe el código de usuario")
                                     Return False
                                 End If
@@ -241,9 +241,10 @@ Partial Public Class xBook
 
                                 Return True
                             End If
-                            ' This is reached when the pay document has no header row. Execution
-                            ' then falls through to Return True.
+                            ' This is reached when the pay document has no header row. The
+                            ' method then returns False.
                             MsgBox("El Código o Número de Periodo: " & strPayId)
+                            Return False
                         End If
                     End If
                 End If

@@ -5,8 +5,8 @@ Partial Public Class xBook
     Private Shared Function ValidateBookRecord(ByVal sender As Object, ByVal e As Object) As Boolean
         Try
             If sender.parent.controls IsNot Nothing Then
-                Dim DuiNitTxt As String = sender.parent.controls.Item("DuiNitTxt").ToString().Trim()
-                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").ToString().Trim()
+                Dim DuiNitTxt As String = sender.parent.controls.Item("DuiNitTxt").Text.Trim()
+                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").Text.Trim()
                 ' A process value of 1 makes this field required. Otherwise an empty field is
                 ' accepted without any format checks.
                 If ProcesTxt = "1" AndAlso String.IsNullOrEmpty(DuiNitTxt) Then
@@ -126,8 +126,8 @@ Partial Public Class xBook
     Private Shared Function ValidateShortRecord(ByVal sender As Object, ByVal e As Object) As Boolean
         Try
             If sender.parent.controls IsNot Nothing Then
-                Dim NITTxt As String = sender.parent.controls.Item("NITTxt").ToString().Trim()
-                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").ToString().Trim()
+                Dim NITTxt As String = sender.parent.controls.Item("NITTxt").Text.Trim()
+                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").Text.Trim()
                 ' A process value of 4 makes the NIT required. A filled NIT must be ten
                 ' numeric digits that pass the registration check.
                 If ProcesTxt = "4" AndAlso String.IsNullOrEmpty(NITTxt) Then
@@ -214,8 +214,8 @@ Partial Public Class xBook
     Private Shared Function ValidateOptionalRecord(ByVal sender As Object, ByVal e As Object) As Boolean
         Try
             If sender.parent.controls IsNot Nothing Then
-                Dim NIUTxt As String = sender.parent.controls.Item("NIUTxt").ToString().Trim()
-                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").ToString().Trim()
+                Dim NIUTxt As String = sender.parent.controls.Item("NIUTxt").Text.Trim()
+                Dim ProcesTxt As String = sender.parent.controls.Item("ProcesTxt").Text.Trim()
                 ' Only the required rule applies here. The NIU is not checked for format when
                 ' process value 6 is set.
                 If ProcesTxt = "6" AndAlso String.IsNullOrEmpty(NIUTxt) Then

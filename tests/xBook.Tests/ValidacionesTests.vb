@@ -72,7 +72,10 @@ Public Class ValidacionesTests
     End Sub
 
     Private Shared Function DocumentForm(Campo As String, Valor As String, Proceso As String) As Object
-        Return New With {.parent = New With {.controls = New Dictionary(Of String, String) From {{Campo, Valor}, {"ProcesTxt", Proceso}}}}
+        Dim Panel As New Panel()
+        Panel.Controls.Add(New TextBox With {.Name = Campo, .Text = Valor})
+        Panel.Controls.Add(New TextBox With {.Name = "ProcesTxt", .Text = Proceso})
+        Return New With {.parent = Panel}
     End Function
 
     <Fact>

@@ -44,8 +44,9 @@ Partial Public Class xBook
             End If
             If Not Book.BookValues Is Nothing Then
                 Dim sValorNumerico As String = CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443245761)).ToString.Trim
-                Dim dFechaRegistro As Date = CDate(CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443245985)).ToString.Trim)
-                If (Not sValorNumerico = String.Empty And Not String.IsNullOrEmpty(CStr(dFechaRegistro))) Then
+                Dim sFechaRegistro As String = CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443245985)).ToString.Trim
+                If (Not sValorNumerico = String.Empty And Not sFechaRegistro = String.Empty) Then
+                    Dim dFechaRegistro As Date = CDate(sFechaRegistro)
                     Dim iValorMinimo As Integer = CInt(CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443246044)).ToString.Trim)
                     Dim iValorMaximo As Integer = CInt(CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443246031)).ToString.Trim)
                     Dim dFechaMinima As Date = CDate(CallByName(Book.BookValues, ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443246078)).ToString.Trim)
@@ -120,8 +121,8 @@ Partial Public Class xBook
 
     ''' <summary>
     ''' Fills the patient's personal fields from the citizen-registry lookup by identity number.
-    ''' Every field is written before CodigoError is checked, so a lookup that finds nobody still
-    ''' overwrites them with whatever the response holds.
+    ''' The fields are written only when CodigoError is "ok", so a lookup that finds nobody leaves
+    ''' them as they were.
     ''' </summary>
     Public Shared Function Clinica_RegistroCivil_ValidaCedula(ByVal Book As Object, ByVal Sender As Object) As Boolean
         Try
@@ -130,20 +131,22 @@ Partial Public Class xBook
                 Dim objConsulta As New ConsultaCiudadanoClient
                 Dim persona As New ciudadano()
                 persona = objConsulta.BusquedaPorNui("2019-04-30", "2029-05-30", "C.C", "52", CEDULA)
-                With persona
-                    Book.BookValues.SetData(ResourceStrings.a(1443254786), .Nombre)
-                    Book.BookValues.SetData(ResourceStrings.a(1443254832), .FechaNacimiento)
-                    ' Any Sexo other than "M", including an empty one, is stored as FEMENINO.
-                    Book.BookValues.SetData(ResourceStrings.a(1443254828), IIf(.Sexo = "M", "MASCULINO", "FEMENINO"))
-                    ' The parts are joined with " - ". For example, Calle "A", NumeroCasa "12" and
-                    ' Domicilio "B" give "A - 12 - B".
-                    Book.BookValues.SetData(ResourceStrings.a(1443254860), .Calle + " - " + .NumeroCasa + " - " + .Domicilio)
-                    Book.BookValues.SetData(ResourceStrings.a(1443254909), .Instruccion)
-                    Book.BookValues.SetData(ResourceStrings.a(1443254891), .LugarNacimiento)
-                    Book.BookValues.SetData(ResourceStrings.a(1443254917), .EstadoCivil)
-                    Book.BookValues.SetData(ResourceStrings.a(1443254963), .Profesion)
-                End With
-                If Not persona.CodigoError = "ok" Then
+                objConsulta.Close()
+                If persona.CodigoError = "ok" Then
+                    With persona
+                        Book.BookValues.SetData(ResourceStrings.a(1443254786), .Nombre)
+                        Book.BookValues.SetData(ResourceStrings.a(1443254832), .FechaNacimiento)
+                        ' Any Sexo other than "M", including an empty one, is stored as FEMENINO.
+                        Book.BookValues.SetData(ResourceStrings.a(1443254828), IIf(.Sexo = "M", "MASCULINO", "FEMENINO"))
+                        ' The parts are joined with " - ". For example, Calle "A", NumeroCasa "12" and
+                        ' Domicilio "B" give "A - 12 - B".
+                        Book.BookValues.SetData(ResourceStrings.a(1443254860), .Calle + " - " + .NumeroCasa + " - " + .Domicilio)
+                        Book.BookValues.SetData(ResourceStrings.a(1443254909), .Instruccion)
+                        Book.BookValues.SetData(ResourceStrings.a(1443254891), .LugarNacimiento)
+                        Book.BookValues.SetData(ResourceStrings.a(1443254917), .EstadoCivil)
+                        Book.BookValues.SetData(ResourceStrings.a(1443254963), .Profesion)
+                    End With
+                Else
                     MessageBox.Show("No se encontraron datos para esta identificacion.", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If

@@ -81,7 +81,7 @@ Partial Public Class xBook
             Return True
         End If
         Try
-            If Not String.IsNullOrEmpty(CType(dgdLista.CurrentRow.Cells("FCH_ArchivoAplicacion").Value, String)) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dgdLista.CurrentRow.Cells("FCH_ArchivoAplicacion").Value)) Then
                 ' The outer test lets only non-empty codes through. This test also filters out
                 ' codes made only of blanks.
                 If dgdLista.CurrentRow.Cells("FCH_ArchivoAplicacion").Value.ToString.Trim <> String.Empty Then
@@ -331,11 +331,16 @@ Partial Public Class xBook
                                         End Try
                                     End If
                                     dblDisponible2 = dblCantidadDocto2 - dblCantidadAplicada2
-                                    ' In this block the cap is written even when the available
-                                    ' amount is zero or negative, and the method goes on.
+                                    ' When nothing is left (available of 0 or less), the row
+                                    ' is rejected without changing the cell.
                                     If dblCantidadMax > dblDisponible2 Then
-                                        MsgBox(String.Format("", dblDisponible2.ToString()))
-                                        dgdLista.CurrentRow.Cells("FCH_CA").Value = dblDisponible2
+                                        If dblDisponible2 > 0 Then
+                                            MsgBox(String.Format("", dblDisponible2.ToString()))
+                                            dgdLista.CurrentRow.Cells("FCH_CA").Value = dblDisponible2
+                                        Else
+                                            MsgBox("")
+                                            Return False
+                                        End If
                                     End If
                                     dgdLista.CurrentRow.Cells("").Value = Math.Round(rwExist(""), 5)
                                 Else
@@ -387,8 +392,13 @@ Partial Public Class xBook
                                     End If
                                     dblDisponible3 = dblCantidadDocto3 - dblCantidadAplicada3
                                     If dblCantidadMax > dblDisponible3 Then
-                                        MsgBox(String.Format("", dblDisponible3.ToString()))
-                                        dgdLista.CurrentRow.Cells("FCH_CA").Value = dblDisponible3
+                                        If dblDisponible3 > 0 Then
+                                            MsgBox(String.Format("", dblDisponible3.ToString()))
+                                            dgdLista.CurrentRow.Cells("FCH_CA").Value = dblDisponible3
+                                        Else
+                                            MsgBox("")
+                                            Return False
+                                        End If
                                     End If
                                     dgdLista.CurrentRow.Cells("").Value = Math.Round(rwExist(""), 5)
                                 Else

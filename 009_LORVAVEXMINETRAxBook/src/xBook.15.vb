@@ -17,7 +17,7 @@ Partial Public Class xBook
 
         Dim book As String
         Try
-            If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value)) Then
                 If dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value.ToString().Trim() <> String.Empty Then
                     book = dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value
                     Try
@@ -109,7 +109,7 @@ Partial Public Class xBook
 
         Dim book As String
         Try
-            If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value)) Then
                 If dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value.ToString().Trim() <> String.Empty Then
                     book = dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value
 
@@ -147,7 +147,8 @@ Partial Public Class xBook
                                 If row("NDOCTOS") > 0 Then
                                     dgv.CurrentRow.Cells("UNI").Value = row("UNI")
                                     dgv.CurrentRow.Cells("BOOOKCostoUnitario").Value = Math.Round(row("VALOR") / row("NDOCTOS"), 5)
-                                    Dim val_res As Double = SqlHelper.ExecuteScalar(String.Format("SELECT SUM({1}) FROM {0} WHERE BOOOKCodigoLibroContable = '{2}'", "##Cur_Resumen_Document_ByNumber", "BOOOKCantidadEntra", book), config.SystemConnectionString)
+                                    Dim obj_res As Object = SqlHelper.ExecuteScalar(String.Format("SELECT SUM({1}) FROM {0} WHERE BOOOKCodigoLibroContable = '{2}'", "##Cur_Resumen_Document_ByNumber", "BOOOKCantidadEntra", book), config.SystemConnectionString)
+                                    Dim val_res As Double = If(obj_res Is Nothing OrElse IsDBNull(obj_res), 0.0, CDbl(obj_res))
 
                                     dgv.CurrentRow.Cells("BOOOKCantidadEntra").Value = row("NDOCTOS") - val_res
                                 Else
@@ -201,7 +202,7 @@ Partial Public Class xBook
         End If
 
         Try
-            If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value)) Then
                 If dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value.ToString().Trim() <> String.Empty Then
                     book = dgv.CurrentRow.Cells("BOOOKCodigoLibroContable").Value
                     Try
@@ -237,21 +238,6 @@ Partial Public Class xBook
                         Dim book_number As Long
                         If Not Long.TryParse(book, book_number) Then Return False
 
-                        command = String.Format(SQLQuerys.SqlInsertPar_Lib_Ext, str_item_type, book, str_item_id)
-
-                        ' Execute Para_Lib_Ext insertion query
-                        Dim insert_result As Double = CDbl(SqlHelper.ExecuteScalar(command, config.SystemConnectionString))
-
-                        command = String.Format("SELECT VALOR FROM " & param_table & "..PARLIB WHERE LC = {0}", book)
-
-                        Valor_anual = CDbl(SqlHelper.ExecuteScalar(command, config.SystemConnectionString))
-
-                        command = String.Format("SELECT BOOOKConsecutivoItemCode FROM " & param_table & "..PARLIB WHERE LC = {0}", book)
-
-                        prefix_item_code = SqlHelper.ExecuteScalar(command, config.SystemConnectionString)
-
-                        dgv.CurrentRow.Cells("BOOOKCodigoItem").Value = prefix_item_code
-
                         ' Check contable Book Duplicated
                         Try
                             For Each row As DataGridViewRow In dgv.Rows
@@ -268,6 +254,21 @@ Partial Public Class xBook
                             MsgBox(String.Format("Ocurrio el siguiente error al comprobar el libro contable: {0}", ex.Message, command))
                             Return False
                         End Try
+
+                        command = String.Format(SQLQuerys.SqlInsertPar_Lib_Ext, str_item_type, book, str_item_id)
+
+                        ' Execute Para_Lib_Ext insertion query
+                        Dim insert_result As Double = CDbl(SqlHelper.ExecuteScalar(command, config.SystemConnectionString))
+
+                        command = String.Format("SELECT VALOR FROM " & param_table & "..PARLIB WHERE LC = {0}", book)
+
+                        Valor_anual = CDbl(SqlHelper.ExecuteScalar(command, config.SystemConnectionString))
+
+                        command = String.Format("SELECT BOOOKConsecutivoItemCode FROM " & param_table & "..PARLIB WHERE LC = {0}", book)
+
+                        prefix_item_code = SqlHelper.ExecuteScalar(command, config.SystemConnectionString)
+
+                        dgv.CurrentRow.Cells("BOOOKCodigoItem").Value = prefix_item_code
 
                         command = String.Format("SELECT * FROM " & param_table & "..PARLIB WHERE LC = {0}", book)
 

@@ -77,13 +77,13 @@ Partial Public Class xBook
 
                             End If
 
-                            CantidadDisponibleConversion1 = CDbl(SqlHelper.ExecuteScalar(String.Format(ResourceStrings.GetString(1443255202), miClaveDeControlUnidadDeMedidaDeSalido, miClaveDeUnidad, ClaveAlmacen), [GLOBAL].CONFIG.SystemConnectionString))
-                            CantidadDisponibleConversion = CDbl(SqlHelper.ExecuteScalar(String.Format(ResourceStrings.GetString(1443254452) & miClavePeru & ResourceStrings.GetString(1443273134), miClaveDeUnidad), [GLOBAL].CONFIG.SystemConnectionString))
+                            CantidadDisponibleConversion1 = CDbl(SqlHelper.ExecuteScalar(String.Format(ResourceStrings.GetString(1443255202), miClaveDeControlUnidadDeMedidaDeSalido, Replace(miClaveDeUnidad, "'", "''"), ClaveAlmacen), [GLOBAL].CONFIG.SystemConnectionString))
+                            CantidadDisponibleConversion = CDbl(SqlHelper.ExecuteScalar(String.Format(ResourceStrings.GetString(1443254452) & miClavePeru & ResourceStrings.GetString(1443273134), Replace(miClaveDeUnidad, "'", "''")), [GLOBAL].CONFIG.SystemConnectionString))
 
                             If Math.Round(CDbl(dtgLista.CurrentRow.Cells(ResourceStrings.GetString(1443273427)).Value), 4) > Math.Round(CantidadDisponibleConversion + CantidadDisponibleConversion1, 4) Then
                                 MsgBox(String.Format(ResourceStrings.GetString(1443257637), Math.Round(CantidadDisponibleConversion + CantidadDisponibleConversion1, 4)))
 
-                                dtgLista.CurrentRow.Cells(ResourceStrings.GetString(1443273427)).Value = CantidadDisponibleConversion
+                                dtgLista.CurrentRow.Cells(ResourceStrings.GetString(1443273427)).Value = Math.Round(CantidadDisponibleConversion + CantidadDisponibleConversion1, 4)
                                 Return False
                             End If
 
@@ -97,6 +97,7 @@ Partial Public Class xBook
                 Return True 'Si no existe conversion
             Catch exThumb As Exception
                 MsgBox(String.Format(ResourceStrings.GetString(1443257673), exThumb.Message))
+                Return False
 
             End Try
         End If
@@ -172,7 +173,7 @@ Partial Public Class xBook
             If miTipoDeConversion.ToUpper().Trim() = ResourceStrings.GetString(1443268942) Then
                 miQuery = ResourceStrings.GetString(1443272946)
                 dtConfiguracion = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
-                miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), miClaveDeUnidad)
+                miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), Replace(miClaveDeUnidad, "'", "''"))
                 dtRango = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
                 If dtRango IsNot Nothing AndAlso dtRango.Rows.Count > 0 Then
                     Try
@@ -180,6 +181,7 @@ Partial Public Class xBook
                         miValor = CDbl(dtgLista.CurrentRow.Cells(ResourceStrings.GetString(1443272800)).Value)
                         miMinimo = CDbl(miFila(ResourceStrings.GetString(1443242162)).ToString())
                         miMaximo = CDbl(miFila(ResourceStrings.GetString(1443242145)).ToString())
+                        miResultado = True
                         If miValor < miMinimo Or miValor > miMaximo Then
                             If miValor < miMinimo Then
                                 Return MsgBox(String.Format(ResourceStrings.GetString(1443242204), miMinimo.ToString()), MsgBoxStyle.YesNo) = MsgBoxResult.Yes
@@ -257,7 +259,7 @@ Partial Public Class xBook
                         If objBook.dtEnc.Rows(0)(ResourceStrings.GetString(1443242118)) = ResourceStrings.GetString(1443267263) Then
                             miQuery = ResourceStrings.GetString(1443272946)
                             dtConfiguracion = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
-                            miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), miClaveDeUnidad)
+                            miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), Replace(miClaveDeUnidad, "'", "''"))
                             dtRango = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
                             If dtRango IsNot Nothing AndAlso dtRango.Rows.Count > 0 Then
                                 Try
@@ -299,7 +301,7 @@ Partial Public Class xBook
                     Try
                         miQuery = ResourceStrings.GetString(1443272946)
                         dtConfiguracion = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
-                        miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), miClaveDeUnidad)
+                        miQuery = String.Format(ResourceStrings.GetString(1443273091) & dtConfiguracion.Rows(0)(ResourceStrings.GetString(1443273148)).ToString().Trim() & ResourceStrings.GetString(1443273134), Replace(miClaveDeUnidad, "'", "''"))
                         dtRango = SqlHelper.ExecuteDatatable(miQuery, [GLOBAL].CONFIG.SystemConnectionString)
                         If dtRango IsNot Nothing AndAlso dtRango.Rows.Count > 0 Then
                             miFila = dtRango.Rows(0)

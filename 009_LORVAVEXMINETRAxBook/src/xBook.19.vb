@@ -7,8 +7,8 @@ Partial Public Class xBook
 
     Public Shared Function eFact_ValidaSerieFacturas(ClientForm As Object, ClaveControl As Object) As Boolean
 
-        ' The return value starts as True, so when the Catch shows its error message the
-        ' function still returns True.
+        ' The return value starts as True; the Catch shows its error message and returns
+        ' False.
         eFact_ValidaSerieFacturas = True
         Try
 
@@ -61,6 +61,7 @@ Partial Public Class xBook
             End If
         Catch ex As Exception
             MsgBox(String.Format("Error al validar la serie de facturación. {0} ", ex.Message), MsgBoxStyle.OkOnly)
+            Return False
         End Try
     End Function
 
@@ -78,7 +79,7 @@ Partial Public Class xBook
             End Try
 
 
-            If Not String.IsNullOrEmpty(miFoco.CurrentRow.Cells("item").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(miFoco.CurrentRow.Cells("item").Value)) Then
                 If miFoco.CurrentRow.Cells("item").Value.ToString().Trim() <> String.Empty Then
 
 
@@ -147,17 +148,16 @@ Partial Public Class xBook
                 miCodigo = 0
             End Try
 
-            ' Substring throws when the number is shorter than the prefix being tested, and
-            ' this Catch accepts it, so only numbers of five or more characters reach the
-            ' lookups below; "AB1", for example, is accepted unchecked.
+            ' Each prefix is tested only when the number is long enough to hold it, so
+            ' shorter numbers such as "AB1" still reach the lookups below.
             Try
                 If miNumero = String.Empty Or miNumero.Trim() = ResourceStrings.GetString(1443273403) Then
                     Return True
                 End If
-                If miNumero.Substring(0, 2).ToUpper() = ResourceStrings.GetString(1443253792) Then
+                If miNumero.Length >= 2 AndAlso miNumero.Substring(0, 2).ToUpper() = ResourceStrings.GetString(1443253792) Then
                     Return True
                 End If
-                If miNumero.Substring(0, 5).ToUpper() = ResourceStrings.GetString(1443253801) Then
+                If miNumero.Length >= 5 AndAlso miNumero.Substring(0, 5).ToUpper() = ResourceStrings.GetString(1443253801) Then
                     Return True
                 End If
             Catch ex As Exception
@@ -230,6 +230,9 @@ Partial Public Class xBook
             ' leaves no stale prefix or number.
             miFoco.CurrentRow.Cells(ResourceStrings.GetString(1443263198)).Value = String.Empty
             miFoco.CurrentRow.Cells(ResourceStrings.GetString(1443263223)).Value = 0
+            If String.IsNullOrEmpty(miValor) Then
+                Return True
+            End If
             ' An all-digit value goes whole into the number cell with an empty prefix.
             ' Otherwise the first character is the prefix: "B0457" gives "B" and "0457".
             If IsNumeric(miValor) Then

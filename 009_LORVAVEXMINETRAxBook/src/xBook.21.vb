@@ -26,13 +26,13 @@ Partial Public Class xBook
                         If ctrl.GetType.BaseType.Name.ToString.Trim = "DateTimePicker" Then
                             Dim cellname As Object = CallByName(CallByName(CallByName(CallByName(ctrl, ResourceStrings.a(1443265316), CallType.Get), ResourceStrings.a(1443265320), CallType.Get), ResourceStrings.a(1443273517), CallType.Get), ResourceStrings.a(1443237253), CallType.Get)
                             If cellname = ResourceStrings.a(1443280057) Then
-                                ' A failed read only shows a message and scanning goes on. The
-                                ' date keeps its earlier value, or DateTime.MinValue if no picker
-                                ' set it.
+                                ' A failed read shows a message and the function returns False.
+                                ' The date keeps DateTime.MinValue if no picker sets it.
                                 Try
                                     FechaInicio = CType(CallByName(ctrl, ResourceStrings.a(1443265368), CallType.Get), DateTimePicker).Value
                                 Catch inn As Exception
                                     MessageBox.Show("Fecha Inicio: " + inn.Message)
+                                    Return False
                                 End Try
 
 
@@ -41,6 +41,7 @@ Partial Public Class xBook
                                     FechaFin = CType(CallByName(ctrl, ResourceStrings.a(1443265368), CallType.Get), DateTimePicker).Value
                                 Catch fn As Exception
                                     MessageBox.Show(ResourceStrings.a(1443265430) + fn.Message)
+                                    Return False
                                 End Try
                             ElseIf cellname = ResourceStrings.a(1443265461) Then
                                 Try
@@ -139,6 +140,7 @@ Partial Public Class xBook
                             End If
                         Catch ce As Exception
                             MessageBox.Show(ResourceStrings.a(1443264654) + ce.Message)
+                            Return False
                         End Try
 
                     Next
@@ -154,12 +156,12 @@ Partial Public Class xBook
             ' With no matching row, both price cells keep their old values.
             If Not DailyResult Is Nothing AndAlso DailyResult.Rows.Count > 0 Then
                 DoNothing(ResourceStrings.a(1443264801) + CStr(NumDias))
-                ' Counts of 1 to 4 and 5 to 8 use different tariff columns. Below 1, neither range
+                ' Counts of 1 to 4 and from 5 up use different tariff columns. Below 1, neither range
                 ' matches, Tarifa stays 0, and that 0 is still written.
                 If NumDias >= 1 And NumDias <= 4 Then
                     Tarifa = CInt(DailyResult.Rows(0)(ResourceStrings.a(1443264863)))
                 End If
-                If NumDias >= 5 And NumDias <= 8 Then
+                If NumDias >= 5 Then
                     Tarifa = CInt(DailyResult.Rows(0)(ResourceStrings.a(1443264842)))
                 End If
                 DoNothing(ResourceStrings.a(1443264801) + CStr(NumDias) + ResourceStrings.a(1443264889) + CStr(Tarifa))
@@ -176,8 +178,10 @@ Partial Public Class xBook
                 celdatarifa2.LinkedCell.Value = Tarifa
             End If
 
+            Return True
         Catch ex As Exception
             MessageBox.Show(ResourceStrings.a(1443264899) + ex.Message + vbCrLf + ex.StackTrace)
+            Return False
         End Try
     End Function
 End Class

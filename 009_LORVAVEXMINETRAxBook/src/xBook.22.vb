@@ -55,7 +55,7 @@ Partial Public Class xBook
                             newVal = CStr(cmd.ExecuteScalar())
                         End Using
                     End Using
-                    dgv.CurrentRow.Cells("ProveedorDescripcion").Value = newVal.ToString
+                    dgv.CurrentRow.Cells("ProveedorDescripcion").Value = If(newVal, String.Empty)
                 End If
 
             End If
@@ -112,9 +112,10 @@ Partial Public Class xBook
     End Function
 
     Public Shared Function EventoDuracPrecio(ByVal Book As Object, ByVal sender As Object) As Boolean
-        DuracionEvento(Book, sender)
+        Dim blnDuracion As Boolean = DuracionEvento(Book, sender)
         RentaSalon(Book, sender)
         Totales(Book, sender)
+        Return blnDuracion
     End Function
     Public Shared Function DorrariaDuracionEvento(ByVal Book As Object, ByVal sender As Object) As Boolean
         Dim child As Object = Nothing

@@ -109,7 +109,7 @@ Partial Public Class xBook
         End Try
     End Function
     ''' <summary>
-    ''' The function has no Return, so callers always receive False.
+    ''' Returns False only when an exception reaches the outer handler.
     ''' </summary>
     Shared Function CamBanqRentaSalon(ByVal Book As Object, ByVal sender As Object) As Boolean
         Try
@@ -170,20 +170,22 @@ Partial Public Class xBook
             Next
             sql = "SELECT  * from servicios where idServicio in (" & String.Join(",", idsValidos) & ")"
             DoNothing("Consulta: " & sql & " Conexion: " & LORVAVEX.EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
-            dtConfig = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(sql, LORVAVEX.EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
+            dtConfig = Nothing
+            If idsValidos.Count > 0 Then
+                dtConfig = LORVAVEX.EVRERA.DataAccess.SqlHelper.ExecuteDatatable(sql, LORVAVEX.EVRERA.[GLOBAL].CONFIG.SystemConnectionString)
+            End If
             DoNothing("Cadena: " & sql)
             If Not dtConfig Is Nothing AndAlso dtConfig.Rows.Count > 0 Then
                 DoNothing("numero salones convenio " & numSalones)
-                ' Only the first returned row is priced. 1–4 rooms use adultBanket and 5–8 use
-                ' adultCoktail. Above 8 rooms, priceAdditional is added for each room beyond
-                ' 8. No tier sets a base above 8, so 10 rooms with priceAdditional 50 give 0 +
-                ' 2 × 50 = 100.
+                ' Only the first returned row is priced. 1–4 rooms use adultBanket and from 5
+                ' up adultCoktail. Above 8 rooms, priceAdditional is added for each room beyond
+                ' 8, so 10 rooms with adultCoktail 250 and priceAdditional 50 give 250 + 2 × 50.
                 If numSalones >= 1 And numSalones <= 4 Then
                     ' With Option Strict Off the column value is converted to Integer here,
                     ' which rounds any fraction.
                     precio = dtConfig.Rows(0)("adultBanket")
                 End If
-                If numSalones >= 5 And numSalones <= 8 Then
+                If numSalones >= 5 Then
                     precio = dtConfig.Rows(0)("adultCoktail")
                 End If
                 DoNothing("numero salones convenio " & numSalones & " precio: " & precio)
@@ -198,6 +200,7 @@ Partial Public Class xBook
                 synctrl.Range.Value = precio
             End If
 
+            Return True
         Catch ex As Exception
             MessageBox.Show("Error 1: " & ex.Message & " - " & ex.StackTrace)
         End Try

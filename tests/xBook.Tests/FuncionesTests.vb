@@ -177,8 +177,8 @@ Public Class FuncionesTests
     Public Sub CamBanqEvent_CountsTheDaysAndPricesTheServiceByTheirTier()
         Dim Id As Integer = New Random().Next(100000, 999999)
         Datos().ExecuteNonQuery("INSERT INTO servicios (idServicio, Descripcion, adultBanket, adultCoktail, priceAdditional) VALUES (@Id, 'Convención', 300, 250, 40)", {"@Id"}, {Id})
-        ' Days 2 (1-4: adultBanket), 6 (5-8: adultCoktail) and 10 (over 8: 2 x priceAdditional only).
-        For Each Caso In {(2, 300D), (6, 250D), (10, 80D)}
+        ' Days 2 (1-4: adultBanket), 6 (from 5: adultCoktail) and 10 (adultCoktail plus 2 x priceAdditional over 8).
+        For Each Caso In {(2, 300D), (6, 250D), (10, 330D)}
             Dim Book As New Libro
             Dim Hoja As New Hoja
             Book.Worksheets.Add(Hoja)

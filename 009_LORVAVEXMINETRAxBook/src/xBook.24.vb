@@ -8,6 +8,7 @@ Partial Public Class xBook
         Dim blnDuracion As Boolean = CamBanqDuracionEvento(Book, sender)
         Call CamBanqRentaSalon(Book, sender)
         Call CamBanqTotales(Book, sender)
+        Return blnDuracion
     End Function
 
     Public Shared Function VillBanqDuracionEvento(ByVal Book, ByVal sender) As Boolean
@@ -179,6 +180,7 @@ Partial Public Class xBook
                     ' group box.
                     ValBanqUMT.Parent.Name = intDiasBanqNormal
                     ValBanqUMB.Parent.Name = intDiasBanqNormal
+                    Return True
                 End If
             End If
         Catch ex As Exception

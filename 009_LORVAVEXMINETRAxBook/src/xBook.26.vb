@@ -169,6 +169,7 @@ Partial Public Class xBook
                 End If
             End If
 
+            Return True
         Catch ex As Exception
             MessageBox.Show(String.Format("Error {0}", ex.Message))
         End Try
@@ -187,6 +188,7 @@ Partial Public Class xBook
             If Not String.IsNullOrEmpty(valor) Then
                 CallByName(CallByName(CallByName(pParent, ResourceStrings.a(1443246503), CallType.Get), ResourceStrings.a(1443337122), CallType.Get), ResourceStrings.a(1443281434), CallType.Method, ResourceStrings.a(1443337161), valor)
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show(String.Format(ResourceStrings.a(1443337188), ex.Message))
         End Try

@@ -9,7 +9,8 @@ Partial Public Class xBook
             If CallByName(param1, ResourceStrings.a(1443280479), CallType.Get).WindowTag IsNot Nothing Then
                 Dim vFechaNac As Date = CDate(CallByName(param1, ResourceStrings.a(1443280479), CallType.Get).WindowTag.Campos("FechaNac"))
                 Dim iEdad As Integer
-                iEdad = DateDiff("m", vFechaNac, Date.Now) \ 12
+                iEdad = Date.Today.Year - vFechaNac.Year
+                If Date.Today < vFechaNac.Date.AddYears(iEdad) Then iEdad -= 1
                 CallByName(param1, ResourceStrings.a(1443280479), CallType.Get).WindowTag.SetField("Edad", iEdad)
             End If
         Catch ex As Exception
@@ -150,8 +151,8 @@ Partial Public Class xBook
                             param1.WindowTag.SetField(ResourceStrings.a(1443338849), strSerial)
                             param1.WindowTag.SetField(ResourceStrings.a(1443338886), strValor2)
                             param1.WindowTag.SetField(ResourceStrings.a(1443338932), strValor3)
-                            param1.WindowTag.SetField(ResourceStrings.a(1443338808), dtFecha1)
-                            param1.WindowTag.SetField(ResourceStrings.a(1443338793), dtFecha2)
+                            param1.WindowTag.SetField(ResourceStrings.a(1443338808), IIf(CDbl(strOpcion) = 1, dtFecha1, DBNull.Value))
+                            param1.WindowTag.SetField(ResourceStrings.a(1443338793), IIf(CDbl(strOpcion) = 1, dtFecha2, DBNull.Value))
                             param1.WindowTag.SetField(ResourceStrings.a(1443338821), strValor4)
                             param1.WindowTag.SetField(ResourceStrings.a(1443338864), strValor5)
                         End If

@@ -102,15 +102,6 @@ Partial Public Class xBook
         End With
         dt.Rows.Add(dtr)
 
-        dtr = dt.NewRow
-        With dtr
-            .Item("Id_Auxiliar") = 6
-            .Item("Nombre") = "[Resultado] = @FECHA_AC"
-            .Item("Id_Grupo_Auxiliar") = ResourceStrings.a(1443294987)
-            .Item("Consulta") = String.Empty
-        End With
-        dt.Rows.Add(dtr)
-
         'Resultado_por_Constante
         Dim StrQuery_1 As New System.Text.StringBuilder(ResourceStrings.a(1443295080))
         ' The argument-less AppendLine ends the opening fragment with a newline. Each following

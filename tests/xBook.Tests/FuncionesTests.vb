@@ -164,7 +164,7 @@ Public Class FuncionesTests
         Assert.Equal({"Id_Auxiliar", "Nombre", "Id_Grupo_Auxiliar", "Consulta"}, Funciones.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
         Dim Ids = Funciones.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("Id_Auxiliar"))).ToList()
         Assert.Equal(Enumerable.Range(1, 34), Ids.Distinct().OrderBy(Function(i) i))
-        Assert.Equal(35, Ids.Count)
+        Assert.Equal(34, Ids.Count)
         Assert.Equal("[Resultado] = 1 + 2 + 3", Funciones.Rows(0)("Nombre"))
     End Sub
 

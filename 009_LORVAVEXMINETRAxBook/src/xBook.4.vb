@@ -45,13 +45,13 @@ Partial Public Class xBook
             Else
                 'verifica el control
 
-                wDefault = SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(*) FROM {0} WHERE NOMBRE='{1}'", wTabla, Replace(pTablaOpcion, "'", "''")), LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
-
                 If pForm.TXTID.Text.Trim <> String.Empty Then
                     wActual = Convert.ToInt32(pForm.TXTID.Text.Trim)
                 End If
 
-                If wActual = wDefault Then
+                wDefault = SqlHelper.ExecuteScalar(String.Format("SELECT COUNT(*) FROM {0} WHERE NOMBRE='{1}' AND IDREGISTRO<>{2}", wTabla, Replace(pTablaOpcion, "'", "''"), wActual), LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
+
+                If wDefault = 0 Then
                     wTieneDefault = True
                 Else
                     wTieneDefault = False

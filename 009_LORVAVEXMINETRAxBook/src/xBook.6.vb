@@ -46,7 +46,7 @@ Partial Public Class xBook
         End If
 
         Try
-            If Not String.IsNullOrEmpty(dsGrid.CurrentRow.Cells("Clave").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dsGrid.CurrentRow.Cells("Clave").Value)) Then
                 If Not dsGrid.CurrentRow.Cells("Clave").Value.ToString.Trim = String.Empty Then
                     clavePed = dsGrid.CurrentRow.Cells("Clave").Value
 
@@ -125,7 +125,7 @@ Partial Public Class xBook
                         ' Catalog-key entries need a lot/serial key before any lookup.
                         If String.Compare(dsHead.HeaderTable.Rows(0).Item("CveDocto"), doctoBok.dtEnc.Rows(0).Item("TIPO_ENTRADA_CAT_CLAVES"), True) = 0 Then
                             CveTrans = rowRESFields.Fields.Item("CveTrans").ToString.Trim
-                            If CveTrans = String.Empty Or CveTrans = String.Empty Then
+                            If CveTrans = String.Empty Or CveTrans = "(Todos)" Then
                                 MsgBox("Debe indicar una clave de Lote/Serie")
                                 Return False
                             Else
@@ -181,6 +181,9 @@ Partial Public Class xBook
                                             qry = String.Format("SELECT CantidadProgramada FROM " & tableName & " where CveDocto='{0}';", clavePed.Replace("'", "''"))
                                             CantProgramada = SqlHelper.ExecuteScalar(qry, CONFIG.SystemConnectionString)
                                         End If
+                                    Else
+                                        qry = String.Format("SELECT CantidadProgramada FROM " & tableName & " where CveDocto='{0}';", clavePed.Replace("'", "''"))
+                                        CantProgramada = SqlHelper.ExecuteScalar(qry, CONFIG.SystemConnectionString)
                                     End If
                                 End If
 
@@ -332,13 +335,15 @@ Partial Public Class xBook
                         ' 12 the pending limit shown is 12 - 6 = 6.
                         If Cant + (Actual - Original) < Minimo Then
                             MsgBox("Cantidad recibida no debe ser mayor a la pendiente " & (Minimo - (Actual - Original)).ToString & " (mínimo)")
+                            Return False
                         End If
                         If Cant + (Actual - Original) > Maximo Then
                             MsgBox("Cantidad recibida no debe ser mayor a la pendiente " & (Maximo - (Actual - Original)).ToString & " (máximo)")
+                            Return False
                         End If
                     End If
-                    ' The captured quantity is copied to CantRecibida once the sign check has
-                    ' passed.
+                    ' The captured quantity is copied to CantRecibida once the sign and range
+                    ' checks have passed.
                     dsGrid.CurrentRow.Cells("CantRecibida").Value = Cant
                 End If
             End If

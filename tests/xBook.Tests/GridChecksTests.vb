@@ -61,7 +61,7 @@ Public Class GridChecksTests
     End Sub
 
     <Fact>
-    Public Sub GoodsReceipt_RejectsANegativeQuantityAndOnlyWarnsOutsideTheRange()
+    Public Sub GoodsReceipt_RejectsANegativeQuantityAndOneOutsideTheRange()
         ' The receipts' book RGMBK names the entry types in its document 1.
         NewBook("RGMBK", {"TIPO_ENTRADA", "TIPO_ENTRADA_DEVOLUCION", "TIPO_ENTRADA_CAT_CLAVES"}, {"ENT", "DEV", "CAT"})
         Dim Fila = New With {.Fields = New Dictionary(Of String, String) From {{"CveDocto", "ENT"}}}
@@ -72,11 +72,11 @@ Public Class GridChecksTests
         Assert.False(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser menor a 0"}, Mensajes.ToArray())
         Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
-        ' 10 received beyond the original 4, plus 7, passes the maximum 12: a warning, and it is taken.
+        ' 10 received beyond the original 4, plus 7, passes the maximum 12: rejected, and it is not taken.
         Recibo = Grid(Columnas, {4.0, 7.0, 1.0, 10.0, 5.0, 12.0, Nothing})
-        Assert.True(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser mayor a la pendiente 6 (máximo)"}, Mensajes.ToArray())
-        Assert.Equal(7.0, Recibo.CurrentRow.Cells("CantRecibida").Value)
+        Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
     End Sub
 
     <Fact>

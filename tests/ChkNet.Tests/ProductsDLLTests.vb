@@ -38,6 +38,10 @@ Public Class ProductsDLLTests
 
         CLS_ProductsDLL.AddFiles("Nomina", "4", Archivos())
         Assert.Equal({"Bancos/2/c.dll"}, Filas())
+
+        ' A register that can't be read is reported, not passed over.
+        File.WriteAllText(CLS_ProductsDLL.filename, "no es xml")
+        Assert.ThrowsAny(Of Exception)(Sub() CLS_ProductsDLL.AddFiles("Nomina", "5", Archivos("e.dll")))
     End Sub
 
     <Fact>

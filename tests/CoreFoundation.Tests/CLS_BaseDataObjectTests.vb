@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports LORVAVEX.EVRERA.BusinessLayer
 
 ' C33: parameterised SQL through CLS_BaseDataObject and the SQL Server stand-in.
@@ -16,6 +17,19 @@ Public Class CLS_BaseDataObjectTests
         Dim rows As DataTable = data.ExecuteDatatable("SELECT Clave FROM " & table & " WHERE Nombre = @Nombre", {"@Nombre"}, {"Siete"})
         Assert.Equal(1, rows.Rows.Count)
         Assert.Equal(7, CInt(rows.Rows(0)("Clave")))
+    End Sub
+
+    <Fact>
+    Public Sub AFailingStatementGivesItsConnectionBack()
+        UseShippedConfig()
+        Dim data As New CLS_BaseDataObject()
+        ' One pooled connection: a call that keeps it makes the next one wait and fail.
+        data.ConnectionString = New SqlConnectionStringBuilder(data.ConnectionString) With {.MaxPoolSize = 1, .ConnectTimeout = 5}.ConnectionString
+        Dim missing As String = "SELECT * FROM C33_" & Guid.NewGuid().ToString("N")
+        Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteNonQuery(missing, Nothing, Nothing))
+        Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteScalar(missing, Nothing, Nothing))
+        Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteDatatable(missing, Nothing, Nothing))
+        Assert.Equal(1, CInt(data.ExecuteScalar("SELECT 1", Nothing, Nothing)))
     End Sub
 
     ''' <summary>

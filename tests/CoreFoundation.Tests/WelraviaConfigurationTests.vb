@@ -1,9 +1,13 @@
+Imports System.Data.SqlClient
 Imports System.IO
+Imports LORVAVEX.EVRERA.DataAccess
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 
 ' C9, C14: the client configuration with its images, and the ribbon tree, through the Welravia
-' business classes and the SQL Server stand-in.
+' business classes and the SQL Server stand-in. Alone: a test holds a transaction in the shared
+' SqlHelper.CHKConnections.
+<Collection("Sin paralelo")>
 Public Class WelraviaConfigurationTests
 
     Private ReadOnly Suffix As String = Guid.NewGuid().ToString("N").Substring(0, 10)
@@ -52,6 +56,24 @@ Public Class WelraviaConfigurationTests
         Assert.Equal(1 - optionType, Config.UpdateOptionTypeId())
         Assert.Equal(1 - optionType, Config.GetOptionType())
         Assert.Equal(optionType, Config.UpdateOptionTypeId())
+    End Sub
+
+    <Fact>
+    Public Sub ANewConfigurationSavedInTheCallersTransactionLeavesItToCommit()
+        Dim connectionString As String = LORVAVEX.EVRERA.GLOBAL.CONFIG.WelraviaConnectionString
+        Dim user As String = "tx" & Suffix
+        Using connection As New SqlConnection(connectionString)
+            connection.Open()
+            Dim transaction As SqlTransaction = connection.BeginTransaction()
+            SqlHelper.CHKConnections = New Dictionary(Of String, Tuple(Of SqlConnection, SqlTransaction)) From {{connectionString, Tuple.Create(connection, transaction)}}
+            Try
+                Assert.Equal(1, Config.Save(New CLS_WelraviaConfigurationInfo With {.UserName = user, .SmtpServer = "", .CultureFormat = "", .ProxyServer = "", .ProxyDomain = ""}))
+                transaction.Commit()
+            Finally
+                SqlHelper.CHKConnections = Nothing
+            End Try
+        End Using
+        Assert.Equal(user, Config.GetConfig(user).UserName)
     End Sub
 
     <Fact>

@@ -45,6 +45,9 @@ Public Class BookHelperTests
         Assert.Equal(Chain, Found.Chain)
         Assert.Equal("SELECT 'x'", Found.SqlStatement)
         Assert.Equal(User, CLS_SessWorkSpace.FindBy(New CLS_SessWorkSpace With {.Id = Id}).Single().User_Ini)
+        ' A space that ends a 2000-character piece is kept.
+        Dim Statement As String = New String("x"c, 1999) & " FROM T"
+        Assert.Equal(Statement, New CLS_SessWorkSpace(New CLS_SessWorkSpace With {.SqlStatement = Statement}.Insert()).SqlStatement)
     End Sub
 
     <Fact>

@@ -37,4 +37,17 @@ Public Class CLS_AssemblyManagerTests
         Assert.Throws(Of Exception)(Sub() Call New CLS_AssemblyManager().LoadAssembly(Path.ChangeExtension(PluginPath, ".exe")))
     End Sub
 
+    <Fact>
+    Public Sub AFileThatFailsToLoadLeavesNoAssemblyLoaded()
+        Dim BadPath As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dll")
+        File.WriteAllText(BadPath, "no es un assembly")
+        Using manager As New CLS_AssemblyManager
+            Assert.ThrowsAny(Of Exception)(Sub() manager.LoadAssembly(BadPath))
+            Assert.False(manager.AssemblyIsLoaded)
+            Assert.Throws(Of Exception)(Sub() manager.LoadAssembly("", BadPath))
+            Assert.False(manager.AssemblyIsLoaded)
+        End Using
+        File.Delete(BadPath)
+    End Sub
+
 End Class

@@ -54,7 +54,8 @@ Public Class RegistroCivilTests
             Dim Book = Valida(" " & Nui & " ", Mensajes)
             Assert.Equal(New Object() {"PEREZ LOPEZ ANA", "03/02/1980", "MASCULINO", "AV. SUCRE - 12 - CENTRO", "SUPERIOR", "QUITO", "CASADO", "MEDICO"}, Book.BookValues.Escritos)
             Assert.Empty(Mensajes)
-            Valida("X" & Nui, Mensajes)
+            ' A registry that does not know the id leaves the book's values as they were.
+            Assert.Empty(Valida("X" & Nui, Mensajes).BookValues.Escritos)
             Assert.Equal({"No se encontraron datos para esta identificacion."}, Mensajes)
         Finally
             Servicio.Stop()

@@ -90,6 +90,16 @@ Public Class GridChecksTests
         Libros = Grid({"BOOOKCodigoLibroContable", "BOOOKValorNeto"}, {"7", 10}, {"", 20})
         Assert.True(ValidacionesTests.Valida(Nothing, Libros, "1443288534", Mensajes))
         Assert.Empty(Mensajes)
+        ' Nor is a new row of a grid bound to a table, whose book is still DBNull (both checks of the book).
+        Dim Tabla As New Data.DataTable()
+        Tabla.Columns.Add("BOOOKCodigoLibroContable")
+        Tabla.Rows.Add(DBNull.Value)
+        Libros = New DataGridView With {.AllowUserToAddRows = False, .BindingContext = New BindingContext(), .DataSource = Tabla}
+        Libros.CurrentCell = Libros.Rows(0).Cells(0)
+        For Each Validacion As String In {"1443288534", "1443289631"}
+            Assert.True(ValidacionesTests.Valida(Nothing, Libros, Validacion, Mensajes))
+            Assert.Empty(Mensajes)
+        Next
     End Sub
 
 End Class

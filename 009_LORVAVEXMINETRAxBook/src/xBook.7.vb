@@ -52,9 +52,9 @@ Partial Public Class xBook
                     ' Only the first row of dtEnc is compared; any other rows are ignored.
                     If BookDocumentSE.dtEnc.Rows(0)("cod_doc_ate") = strCod Then
                         If dgv.Columns("QTD_CTR_DOC_ATE").Visible = True Then
-                            If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("QTD_CTR_DOC_ATE").Value) Then
+                            If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("QTD_CTR_DOC_ATE").Value)) Then
                                 If Not dgv.CurrentRow.Cells("QTD_CTR_DOC_ATE").Value.ToString().Trim() = String.Empty Then
-                                    If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value) Then
+                                    If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value)) Then
                                         If Not dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value.ToString().Trim() = String.Empty Then
                                             Dim qtdCtrDocSE As Double = 0
                                             Dim qtdCtrItemSE As Double = 0
@@ -122,7 +122,7 @@ Partial Public Class xBook
 
         Try
 
-            If Not String.IsNullOrEmpty(dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value) Then
+            If Not String.IsNullOrEmpty(Convert.ToString(dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value)) Then
                 If Not dgv.CurrentRow.Cells("SLD_MED_ITE_ATE").Value.ToString.Trim() = String.Empty Then
                     ' The cell value is converted for the comparison, so non-numeric text throws
                     ' and reaches the handler below.

@@ -12,9 +12,10 @@ Partial Public Class xBook
     ''' sender.
     ''' </summary>
     Public Shared Function VillBanqEventoDuracPrecio(Book As Object, sender As Object) As Boolean
-        VillBanqDuracionEvento(Book, sender)
+        Dim blnDuracion As Boolean = VillBanqDuracionEvento(Book, sender)
         VillBanqRentaSalon(Book, sender)
         VillBanqTotales(Book, sender)
+        Return blnDuracion
     End Function
     ''' <summary>
     ''' Fills ESTADO from the pre-invoice matching the configured country and the reference. It does

@@ -129,6 +129,10 @@ Public Class ValidacionesTests
         Numero.txt_numero.Text = "121"
         Assert.False(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
         Assert.Equal({String.Format("El documento #{0} ya ha sido generado ", Serie)}, Mensajes.ToArray())
+        ' A number that is no number is refused, with the error shown.
+        Numero.txt_numero.Text = "12O"
+        Assert.False(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))
+        Assert.Single(Mensajes)
         ' A series with no active row takes any number.
         Form("1443272486") = New Campos With {.Serie = Serie & "X"}
         Assert.True(Valida(Form, Nothing, "eFact_ValidaSerieFacturas", Mensajes))

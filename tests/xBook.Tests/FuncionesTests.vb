@@ -189,7 +189,7 @@ Public Class FuncionesTests
             Dim Convencion = Hoja.Celda("Convenção"), Tren = Hoja.Celda("SyncTrain"), Total = Hoja.Celda("Total")
             Dim Mensajes As New List(Of String)
 
-            Funcion(Book, Nothing, "NumeroPersonaTelefonoCiudadEstado", Mensajes)
+            Assert.True(Funcion(Book, Nothing, "NumeroPersonaTelefonoCiudadEstado", Mensajes))
 
             Assert.Empty(Mensajes)
             Assert.Equal(Caso.Item1, CInt(Dias.Range.Value))
@@ -218,7 +218,7 @@ Public Class FuncionesTests
         Next
         Dim Mensajes As New List(Of String)
 
-        Funcion(Book, Nothing, "super_total", Mensajes)
+        Assert.True(Funcion(Book, Nothing, "super_total", Mensajes))
 
         Assert.Empty(Mensajes)
         Assert.Equal("5", Cajas("dtpFechaCheckOut").Name)

@@ -164,7 +164,7 @@ Public Class FuncionesTests
         Assert.Equal({"Id_Auxiliar", "Nombre", "Id_Grupo_Auxiliar", "Consulta"}, Funciones.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
         Dim Ids = Funciones.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("Id_Auxiliar"))).ToList()
         Assert.Equal(Enumerable.Range(1, 34), Ids.Distinct().OrderBy(Function(i) i))
-        Assert.Equal(35, Ids.Count)
+        Assert.Equal(34, Ids.Count)
         Assert.Equal("[Resultado] = 1 + 2 + 3", Funciones.Rows(0)("Nombre"))
     End Sub
 
@@ -177,8 +177,8 @@ Public Class FuncionesTests
     Public Sub CamBanqEvent_CountsTheDaysAndPricesTheServiceByTheirTier()
         Dim Id As Integer = New Random().Next(100000, 999999)
         Datos().ExecuteNonQuery("INSERT INTO servicios (idServicio, Descripcion, adultBanket, adultCoktail, priceAdditional) VALUES (@Id, 'Convención', 300, 250, 40)", {"@Id"}, {Id})
-        ' Days 2 (1-4: adultBanket), 6 (5-8: adultCoktail) and 10 (over 8: 2 x priceAdditional only).
-        For Each Caso In {(2, 300D), (6, 250D), (10, 80D)}
+        ' Days 2 (1-4: adultBanket), 6 (from 5: adultCoktail) and 10 (adultCoktail plus 2 x priceAdditional over 8).
+        For Each Caso In {(2, 300D), (6, 250D), (10, 330D)}
             Dim Book As New Libro
             Dim Hoja As New Hoja
             Book.Worksheets.Add(Hoja)
@@ -189,7 +189,7 @@ Public Class FuncionesTests
             Dim Convencion = Hoja.Celda("Convenção"), Tren = Hoja.Celda("SyncTrain"), Total = Hoja.Celda("Total")
             Dim Mensajes As New List(Of String)
 
-            Funcion(Book, Nothing, "NumeroPersonaTelefonoCiudadEstado", Mensajes)
+            Assert.True(Funcion(Book, Nothing, "NumeroPersonaTelefonoCiudadEstado", Mensajes))
 
             Assert.Empty(Mensajes)
             Assert.Equal(Caso.Item1, CInt(Dias.Range.Value))
@@ -218,7 +218,7 @@ Public Class FuncionesTests
         Next
         Dim Mensajes As New List(Of String)
 
-        Funcion(Book, Nothing, "super_total", Mensajes)
+        Assert.True(Funcion(Book, Nothing, "super_total", Mensajes))
 
         Assert.Empty(Mensajes)
         Assert.Equal("5", Cajas("dtpFechaCheckOut").Name)

@@ -61,7 +61,7 @@ Public Class GridChecksTests
     End Sub
 
     <Fact>
-    Public Sub GoodsReceipt_RejectsANegativeQuantityAndOnlyWarnsOutsideTheRange()
+    Public Sub GoodsReceipt_RejectsANegativeQuantityAndOneOutsideTheRange()
         ' The receipts' book RGMBK names the entry types in its document 1.
         NewBook("RGMBK", {"TIPO_ENTRADA", "TIPO_ENTRADA_DEVOLUCION", "TIPO_ENTRADA_CAT_CLAVES"}, {"ENT", "DEV", "CAT"})
         Dim Fila = New With {.Fields = New Dictionary(Of String, String) From {{"CveDocto", "ENT"}}}
@@ -72,11 +72,11 @@ Public Class GridChecksTests
         Assert.False(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser menor a 0"}, Mensajes.ToArray())
         Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
-        ' 10 received beyond the original 4, plus 7, passes the maximum 12: a warning, and it is taken.
+        ' 10 received beyond the original 4, plus 7, passes the maximum 12: rejected, and it is not taken.
         Recibo = Grid(Columnas, {4.0, 7.0, 1.0, 10.0, 5.0, 12.0, Nothing})
-        Assert.True(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
+        Assert.False(ValidacionesTests.Valida(Fila, Recibo, "1443289459", Mensajes))
         Assert.Equal({"Cantidad recibida no debe ser mayor a la pendiente 6 (máximo)"}, Mensajes.ToArray())
-        Assert.Equal(7.0, Recibo.CurrentRow.Cells("CantRecibida").Value)
+        Assert.Null(Recibo.CurrentRow.Cells("CantRecibida").Value)
     End Sub
 
     <Fact>
@@ -90,6 +90,16 @@ Public Class GridChecksTests
         Libros = Grid({"BOOOKCodigoLibroContable", "BOOOKValorNeto"}, {"7", 10}, {"", 20})
         Assert.True(ValidacionesTests.Valida(Nothing, Libros, "1443288534", Mensajes))
         Assert.Empty(Mensajes)
+        ' Nor is a new row of a grid bound to a table, whose book is still DBNull (both checks of the book).
+        Dim Tabla As New Data.DataTable()
+        Tabla.Columns.Add("BOOOKCodigoLibroContable")
+        Tabla.Rows.Add(DBNull.Value)
+        Libros = New DataGridView With {.AllowUserToAddRows = False, .BindingContext = New BindingContext(), .DataSource = Tabla}
+        Libros.CurrentCell = Libros.Rows(0).Cells(0)
+        For Each Validacion As String In {"1443288534", "1443289631"}
+            Assert.True(ValidacionesTests.Valida(Nothing, Libros, Validacion, Mensajes))
+            Assert.Empty(Mensajes)
+        Next
     End Sub
 
 End Class

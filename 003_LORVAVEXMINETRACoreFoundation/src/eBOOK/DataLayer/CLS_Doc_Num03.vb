@@ -906,14 +906,14 @@ Namespace eBOOK.DataLayer
         ''' <returns>Resultado de la busqueda</returns>
         ''' <remarks>Generado</remarks>
         Public Shared Function FindBy(Numero As CLS_Doc_Num03) As CLS_Doc_Num03()
-            Dim betta As CLS_Doc_Num03
+            Dim objDefault As CLS_Doc_Num03
 
             Dim stringBuilder As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
-                    betta = New CLS_Doc_Num03
+                    objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
-                    If Not Numero.C_Num = betta.C_Num Then
+                    If Not Numero.C_Num = objDefault.C_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
                         Else
@@ -921,7 +921,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Binding.Trim.ToUpper = betta.Cmp_Binding.Trim.ToUpper Then
+                    If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
@@ -929,7 +929,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Filtro.Trim.ToUpper = betta.Cmp_Filtro.Trim.ToUpper Then
+                    If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
@@ -937,7 +937,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Padre.Trim.ToUpper = betta.Cmp_Padre.Trim.ToUpper Then
+                    If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
@@ -946,7 +946,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.CmpBase = betta.CmpBase Then
+                    If Not Numero.CmpBase = objDefault.CmpBase Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
 
@@ -956,7 +956,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_X = betta.Coord_X Then
+                    If Not Numero.Coord_X = objDefault.Coord_X Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
 
@@ -966,7 +966,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_Y = betta.Coord_Y Then
+                    If Not Numero.Coord_Y = objDefault.Coord_Y Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
 
@@ -976,7 +976,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cve_Doc = betta.Cve_Doc Then
+                    If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
 
@@ -986,7 +986,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Dato_Num.Trim.ToUpper = betta.Dato_Num.Trim.ToUpper Then
+                    If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
 
@@ -996,7 +996,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = betta.DefValue.ToString.Trim.ToUpper Then
+                    If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = objDefault.DefValue.ToString.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
 
@@ -1006,7 +1006,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Documentacion.Trim.ToUpper = betta.Documentacion.Trim.ToUpper Then
+                    If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
 
@@ -1016,7 +1016,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Formula.Trim.ToUpper = betta.Formula.Trim.ToUpper Then
+                    If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
 
@@ -1026,7 +1026,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionAutomatica.Trim.ToUpper = betta.FuncionAutomatica.Trim.ToUpper Then
+                    If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
 
@@ -1036,7 +1036,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionEsp.Trim.ToUpper = betta.FuncionEsp.Trim.ToUpper Then
+                    If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
 
@@ -1046,7 +1046,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Id_Num = betta.Id_Num Then
+                    If Not Numero.Id_Num = objDefault.Id_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
 
@@ -1056,7 +1056,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Idx_Tab = betta.Idx_Tab Then
+                    If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
 
@@ -1066,7 +1066,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Letra.Trim.ToUpper = betta.Letra.Trim.ToUpper Then
+                    If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
 
@@ -1076,7 +1076,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkBook = betta.LinkBook Then
+                    If Not Numero.LinkBook = objDefault.LinkBook Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
 
@@ -1086,7 +1086,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.UseColor = betta.UseColor Then
+                    If Not Numero.UseColor = objDefault.UseColor Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
 
@@ -1096,7 +1096,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkVista = betta.LinkVista Then
+                    If Not Numero.LinkVista = objDefault.LinkVista Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
 
@@ -1106,7 +1106,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Llave.Trim.ToUpper = betta.Llave.Trim.ToUpper Then
+                    If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
 
@@ -1116,7 +1116,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nom_Col.Trim.ToUpper = betta.Nom_Col.Trim.ToUpper Then
+                    If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
 
@@ -1126,7 +1126,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nombre.Trim.ToUpper = betta.Nombre.Trim.ToUpper Then
+                    If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
 
@@ -1136,7 +1136,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.O_Num = betta.O_Num Then
+                    If Not Numero.O_Num = objDefault.O_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
 
@@ -1146,7 +1146,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Oculto.Trim.ToUpper = betta.Oculto.Trim.ToUpper Then
+                    If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
 
@@ -1156,7 +1156,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.OrdenCalculo = betta.OrdenCalculo Then
+                    If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
 
@@ -1166,7 +1166,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Page_Index = betta.Page_Index Then
+                    If Not Numero.Page_Index = objDefault.Page_Index Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
 
@@ -1176,7 +1176,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Plantilla = betta.Plantilla Then
+                    If Not Numero.Plantilla = objDefault.Plantilla Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
 
@@ -1186,7 +1186,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Rel_Def = betta.Rel_Def Then
+                    If Not Numero.Rel_Def = objDefault.Rel_Def Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
 
@@ -1196,7 +1196,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.SoloLectura.Trim.ToUpper = betta.SoloLectura.Trim.ToUpper Then
+                    If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
 
@@ -1206,7 +1206,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tab_Bng = betta.Tab_Bng Then
+                    If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
 
@@ -1216,7 +1216,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tipo_Sec = betta.Tipo_Sec Then
+                    If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
 
@@ -1226,7 +1226,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Valida.Trim.ToUpper = betta.Valida.Trim.ToUpper Then
+                    If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
 
@@ -1236,7 +1236,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.ValidacionEsp.Trim.ToUpper = betta.ValidacionEsp.Trim.ToUpper Then
+                    If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
 
@@ -1246,7 +1246,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Width = betta.Width Then
+                    If Not Numero.Width = objDefault.Width Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
 
@@ -1289,14 +1289,14 @@ Namespace eBOOK.DataLayer
         ''' <returns>Resultado de la busqueda</returns>
         ''' <remarks>Generado</remarks>
         Public Shared Function FindBy(Numero As CLS_Doc_Num03, ConnectionString As String) As CLS_Doc_Num03()
-            Dim betta As CLS_Doc_Num03
+            Dim objDefault As CLS_Doc_Num03
 
             Dim stringBuilder As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
-                    betta = New CLS_Doc_Num03
+                    objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
-                    If Not Numero.C_Num = betta.C_Num Then
+                    If Not Numero.C_Num = objDefault.C_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
                         Else
@@ -1304,7 +1304,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Binding.Trim.ToUpper = betta.Cmp_Binding.Trim.ToUpper Then
+                    If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
@@ -1312,7 +1312,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Filtro.Trim.ToUpper = betta.Cmp_Filtro.Trim.ToUpper Then
+                    If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
@@ -1320,7 +1320,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Padre.Trim.ToUpper = betta.Cmp_Padre.Trim.ToUpper Then
+                    If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
@@ -1328,7 +1328,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.CmpBase = betta.CmpBase Then
+                    If Not Numero.CmpBase = objDefault.CmpBase Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
@@ -1336,7 +1336,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_X = betta.Coord_X Then
+                    If Not Numero.Coord_X = objDefault.Coord_X Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
@@ -1344,7 +1344,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_Y = betta.Coord_Y Then
+                    If Not Numero.Coord_Y = objDefault.Coord_Y Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
@@ -1352,7 +1352,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cve_Doc = betta.Cve_Doc Then
+                    If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
@@ -1360,7 +1360,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Dato_Num.Trim.ToUpper = betta.Dato_Num.Trim.ToUpper Then
+                    If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
@@ -1368,7 +1368,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = betta.DefValue.ToString.Trim.ToUpper Then
+                    If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = objDefault.DefValue.ToString.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
@@ -1376,7 +1376,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Documentacion.Trim.ToUpper = betta.Documentacion.Trim.ToUpper Then
+                    If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
@@ -1384,7 +1384,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Formula.Trim.ToUpper = betta.Formula.Trim.ToUpper Then
+                    If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
@@ -1392,7 +1392,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionAutomatica.Trim.ToUpper = betta.FuncionAutomatica.Trim.ToUpper Then
+                    If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
@@ -1400,7 +1400,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionEsp.Trim.ToUpper = betta.FuncionEsp.Trim.ToUpper Then
+                    If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
@@ -1408,7 +1408,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Id_Num = betta.Id_Num Then
+                    If Not Numero.Id_Num = objDefault.Id_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
@@ -1416,7 +1416,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Idx_Tab = betta.Idx_Tab Then
+                    If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
@@ -1424,7 +1424,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Letra.Trim.ToUpper = betta.Letra.Trim.ToUpper Then
+                    If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
@@ -1432,7 +1432,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkBook = betta.LinkBook Then
+                    If Not Numero.LinkBook = objDefault.LinkBook Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
@@ -1440,7 +1440,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkVista = betta.LinkVista Then
+                    If Not Numero.LinkVista = objDefault.LinkVista Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
@@ -1448,7 +1448,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Llave.Trim.ToUpper = betta.Llave.Trim.ToUpper Then
+                    If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
@@ -1456,7 +1456,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nom_Col.Trim.ToUpper = betta.Nom_Col.Trim.ToUpper Then
+                    If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
@@ -1464,7 +1464,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nombre.Trim.ToUpper = betta.Nombre.Trim.ToUpper Then
+                    If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
@@ -1472,7 +1472,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.O_Num = betta.O_Num Then
+                    If Not Numero.O_Num = objDefault.O_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
@@ -1480,7 +1480,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Oculto.Trim.ToUpper = betta.Oculto.Trim.ToUpper Then
+                    If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
@@ -1488,7 +1488,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.OrdenCalculo = betta.OrdenCalculo Then
+                    If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
@@ -1496,7 +1496,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Page_Index = betta.Page_Index Then
+                    If Not Numero.Page_Index = objDefault.Page_Index Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
@@ -1504,7 +1504,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Plantilla = betta.Plantilla Then
+                    If Not Numero.Plantilla = objDefault.Plantilla Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
@@ -1512,7 +1512,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Rel_Def = betta.Rel_Def Then
+                    If Not Numero.Rel_Def = objDefault.Rel_Def Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
@@ -1520,7 +1520,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.SoloLectura.Trim.ToUpper = betta.SoloLectura.Trim.ToUpper Then
+                    If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
@@ -1528,7 +1528,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tab_Bng = betta.Tab_Bng Then
+                    If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
@@ -1536,7 +1536,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tipo_Sec = betta.Tipo_Sec Then
+                    If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
@@ -1544,7 +1544,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Valida.Trim.ToUpper = betta.Valida.Trim.ToUpper Then
+                    If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
@@ -1552,7 +1552,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.ValidacionEsp.Trim.ToUpper = betta.ValidacionEsp.Trim.ToUpper Then
+                    If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
@@ -1560,7 +1560,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Width = betta.Width Then
+                    If Not Numero.Width = objDefault.Width Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
                         Else
@@ -1601,14 +1601,14 @@ Namespace eBOOK.DataLayer
         ''' <returns>Resultado de la busqueda</returns>
         ''' <remarks>Generado</remarks>
         Public Shared Function SimpleHelp_FindBy(Numero As CLS_Doc_Num03) As CLS_Doc_Num03()
-            Dim betta As CLS_Doc_Num03
+            Dim objDefault As CLS_Doc_Num03
 
             Dim stringBuilder As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
-                    betta = New CLS_Doc_Num03
+                    objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
-                    If Not Numero.C_Num = betta.C_Num Then
+                    If Not Numero.C_Num = objDefault.C_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
                         Else
@@ -1616,7 +1616,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Binding.Trim.ToUpper = betta.Cmp_Binding.Trim.ToUpper Then
+                    If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
@@ -1624,7 +1624,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Filtro.Trim.ToUpper = betta.Cmp_Filtro.Trim.ToUpper Then
+                    If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
@@ -1632,7 +1632,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Padre.Trim.ToUpper = betta.Cmp_Padre.Trim.ToUpper Then
+                    If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
@@ -1640,7 +1640,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.CmpBase = betta.CmpBase Then
+                    If Not Numero.CmpBase = objDefault.CmpBase Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
@@ -1648,7 +1648,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_X = betta.Coord_X Then
+                    If Not Numero.Coord_X = objDefault.Coord_X Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
@@ -1656,7 +1656,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_Y = betta.Coord_Y Then
+                    If Not Numero.Coord_Y = objDefault.Coord_Y Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
@@ -1664,7 +1664,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cve_Doc = betta.Cve_Doc Then
+                    If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
@@ -1672,7 +1672,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Dato_Num.Trim.ToUpper = betta.Dato_Num.Trim.ToUpper Then
+                    If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
@@ -1680,7 +1680,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> betta.DefValue.Trim.ToUpper Then
+                    If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> objDefault.DefValue.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
@@ -1688,7 +1688,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Documentacion.Trim.ToUpper = betta.Documentacion.Trim.ToUpper Then
+                    If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
@@ -1696,7 +1696,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Formula.Trim.ToUpper = betta.Formula.Trim.ToUpper Then
+                    If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
@@ -1704,7 +1704,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionAutomatica.Trim.ToUpper = betta.FuncionAutomatica.Trim.ToUpper Then
+                    If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
@@ -1712,7 +1712,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionEsp.Trim.ToUpper = betta.FuncionEsp.Trim.ToUpper Then
+                    If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
@@ -1720,7 +1720,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Id_Num = betta.Id_Num Then
+                    If Not Numero.Id_Num = objDefault.Id_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
@@ -1728,7 +1728,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Idx_Tab = betta.Idx_Tab Then
+                    If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
@@ -1736,7 +1736,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Letra.Trim.ToUpper = betta.Letra.Trim.ToUpper Then
+                    If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
@@ -1744,7 +1744,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkBook = betta.LinkBook Then
+                    If Not Numero.LinkBook = objDefault.LinkBook Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
@@ -1752,7 +1752,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.UseColor = betta.UseColor Then
+                    If Not Numero.UseColor = objDefault.UseColor Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
                         Else
@@ -1760,7 +1760,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkVista = betta.LinkVista Then
+                    If Not Numero.LinkVista = objDefault.LinkVista Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
@@ -1768,7 +1768,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Llave.Trim.ToUpper = betta.Llave.Trim.ToUpper Then
+                    If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
@@ -1776,7 +1776,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nom_Col.Trim.ToUpper = betta.Nom_Col.Trim.ToUpper Then
+                    If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
@@ -1784,7 +1784,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nombre.Trim.ToUpper = betta.Nombre.Trim.ToUpper Then
+                    If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
@@ -1792,7 +1792,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.O_Num = betta.O_Num Then
+                    If Not Numero.O_Num = objDefault.O_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
@@ -1800,7 +1800,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Oculto.Trim.ToUpper = betta.Oculto.Trim.ToUpper Then
+                    If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
@@ -1808,7 +1808,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.OrdenCalculo = betta.OrdenCalculo Then
+                    If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
@@ -1816,7 +1816,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Page_Index = betta.Page_Index Then
+                    If Not Numero.Page_Index = objDefault.Page_Index Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
@@ -1824,7 +1824,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Plantilla = betta.Plantilla Then
+                    If Not Numero.Plantilla = objDefault.Plantilla Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
@@ -1832,7 +1832,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Rel_Def = betta.Rel_Def Then
+                    If Not Numero.Rel_Def = objDefault.Rel_Def Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
@@ -1840,7 +1840,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.SoloLectura.Trim.ToUpper = betta.SoloLectura.Trim.ToUpper Then
+                    If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
@@ -1848,7 +1848,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tab_Bng = betta.Tab_Bng Then
+                    If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
@@ -1856,7 +1856,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tipo_Sec = betta.Tipo_Sec Then
+                    If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
@@ -1864,7 +1864,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Valida.Trim.ToUpper = betta.Valida.Trim.ToUpper Then
+                    If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
@@ -1872,7 +1872,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.ValidacionEsp.Trim.ToUpper = betta.ValidacionEsp.Trim.ToUpper Then
+                    If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
@@ -1880,7 +1880,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Width = betta.Width Then
+                    If Not Numero.Width = objDefault.Width Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
                         Else
@@ -1928,14 +1928,14 @@ Namespace eBOOK.DataLayer
         ''' <returns>Resultado de la busqueda</returns>
         ''' <remarks>Generado</remarks>
         Public Shared Function SimpleHelp_FindBy(Numero As CLS_Doc_Num03, connectionString As String) As CLS_Doc_Num03()
-            Dim betta As CLS_Doc_Num03
+            Dim objDefault As CLS_Doc_Num03
 
             Dim stringBuilder As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
-                    betta = New CLS_Doc_Num03
+                    objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
-                    If Not Numero.C_Num = betta.C_Num Then
+                    If Not Numero.C_Num = objDefault.C_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
                         Else
@@ -1943,7 +1943,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Binding.Trim.ToUpper = betta.Cmp_Binding.Trim.ToUpper Then
+                    If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
@@ -1951,7 +1951,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Filtro.Trim.ToUpper = betta.Cmp_Filtro.Trim.ToUpper Then
+                    If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
@@ -1959,7 +1959,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cmp_Padre.Trim.ToUpper = betta.Cmp_Padre.Trim.ToUpper Then
+                    If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
@@ -1967,7 +1967,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.CmpBase = betta.CmpBase Then
+                    If Not Numero.CmpBase = objDefault.CmpBase Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
@@ -1975,7 +1975,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_X = betta.Coord_X Then
+                    If Not Numero.Coord_X = objDefault.Coord_X Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
@@ -1983,7 +1983,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Coord_Y = betta.Coord_Y Then
+                    If Not Numero.Coord_Y = objDefault.Coord_Y Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
@@ -1991,7 +1991,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Cve_Doc = betta.Cve_Doc Then
+                    If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
@@ -1999,7 +1999,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Dato_Num.Trim.ToUpper = betta.Dato_Num.Trim.ToUpper Then
+                    If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
@@ -2007,7 +2007,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> betta.DefValue.Trim.ToUpper Then
+                    If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> objDefault.DefValue.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
@@ -2015,7 +2015,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Documentacion.Trim.ToUpper = betta.Documentacion.Trim.ToUpper Then
+                    If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
@@ -2023,7 +2023,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Formula.Trim.ToUpper = betta.Formula.Trim.ToUpper Then
+                    If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
@@ -2031,7 +2031,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionAutomatica.Trim.ToUpper = betta.FuncionAutomatica.Trim.ToUpper Then
+                    If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
@@ -2039,7 +2039,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.FuncionEsp.Trim.ToUpper = betta.FuncionEsp.Trim.ToUpper Then
+                    If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
@@ -2047,7 +2047,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Id_Num = betta.Id_Num Then
+                    If Not Numero.Id_Num = objDefault.Id_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
@@ -2055,7 +2055,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Idx_Tab = betta.Idx_Tab Then
+                    If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
@@ -2063,7 +2063,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Letra.Trim.ToUpper = betta.Letra.Trim.ToUpper Then
+                    If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
@@ -2071,7 +2071,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkBook = betta.LinkBook Then
+                    If Not Numero.LinkBook = objDefault.LinkBook Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
@@ -2079,7 +2079,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.LinkVista = betta.LinkVista Then
+                    If Not Numero.LinkVista = objDefault.LinkVista Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
@@ -2087,7 +2087,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Llave.Trim.ToUpper = betta.Llave.Trim.ToUpper Then
+                    If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
@@ -2095,7 +2095,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nom_Col.Trim.ToUpper = betta.Nom_Col.Trim.ToUpper Then
+                    If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
@@ -2103,7 +2103,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Nombre.Trim.ToUpper = betta.Nombre.Trim.ToUpper Then
+                    If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
@@ -2111,7 +2111,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.O_Num = betta.O_Num Then
+                    If Not Numero.O_Num = objDefault.O_Num Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
@@ -2119,7 +2119,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Oculto.Trim.ToUpper = betta.Oculto.Trim.ToUpper Then
+                    If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
@@ -2127,7 +2127,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.OrdenCalculo = betta.OrdenCalculo Then
+                    If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
@@ -2135,7 +2135,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Page_Index = betta.Page_Index Then
+                    If Not Numero.Page_Index = objDefault.Page_Index Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
@@ -2143,7 +2143,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Plantilla = betta.Plantilla Then
+                    If Not Numero.Plantilla = objDefault.Plantilla Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
@@ -2151,7 +2151,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Rel_Def = betta.Rel_Def Then
+                    If Not Numero.Rel_Def = objDefault.Rel_Def Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
@@ -2159,7 +2159,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.SoloLectura.Trim.ToUpper = betta.SoloLectura.Trim.ToUpper Then
+                    If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
@@ -2167,7 +2167,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tab_Bng = betta.Tab_Bng Then
+                    If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
@@ -2175,7 +2175,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Tipo_Sec = betta.Tipo_Sec Then
+                    If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
@@ -2183,7 +2183,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Valida.Trim.ToUpper = betta.Valida.Trim.ToUpper Then
+                    If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
@@ -2191,7 +2191,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.ValidacionEsp.Trim.ToUpper = betta.ValidacionEsp.Trim.ToUpper Then
+                    If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
@@ -2199,7 +2199,7 @@ Namespace eBOOK.DataLayer
                         End If
                     End If
 
-                    If Not Numero.Width = betta.Width Then
+                    If Not Numero.Width = objDefault.Width Then
                         If stringBuilder.Trim = String.Empty Then
                             stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
                         Else

@@ -908,358 +908,358 @@ Namespace eBOOK.DataLayer
         Public Shared Function FindBy(Numero As CLS_Doc_Num03) As CLS_Doc_Num03()
             Dim objDefault As CLS_Doc_Num03
 
-            Dim stringBuilder As String = String.Empty
+            Dim Criteria As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
                     objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
                     If Not Numero.C_Num = objDefault.C_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715059687), Numero.C_Num)
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059474), Numero.C_Num)
+                            Criteria = String.Concat(Criteria, By.p(-715059474), Numero.C_Num)
                         End If
                     End If
 
                     If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
-                            stringBuilder &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
+                            Criteria &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.CmpBase = objDefault.CmpBase Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                            Criteria &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Coord_X = objDefault.Coord_X Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053162) & CStr((Numero.Coord_X))
 
                         Else
-                            stringBuilder &= By.p(-715053471) & CStr((Numero.Coord_X))
+                            Criteria &= By.p(-715053471) & CStr((Numero.Coord_X))
 
                         End If
                     End If
 
                     If Not Numero.Coord_Y = objDefault.Coord_Y Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053441) & CStr((Numero.Coord_Y))
 
                         Else
-                            stringBuilder &= By.p(-715053490) & CStr((Numero.Coord_Y))
+                            Criteria &= By.p(-715053490) & CStr((Numero.Coord_Y))
 
                         End If
                     End If
 
                     If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715032676) & CStr((Numero.Cve_Doc))
 
                         Else
-                            stringBuilder &= By.p(-715032977) & CStr((Numero.Cve_Doc))
+                            Criteria &= By.p(-715032977) & CStr((Numero.Cve_Doc))
 
                         End If
                     End If
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = objDefault.DefValue.ToString.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
+                            Criteria &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Id_Num = objDefault.Id_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059562) & CStr((Numero.Id_Num))
 
                         Else
-                            stringBuilder &= By.p(-715062938) & CStr((Numero.Id_Num))
+                            Criteria &= By.p(-715062938) & CStr((Numero.Id_Num))
 
                         End If
                     End If
 
                     If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056845) & CStr((Numero.Idx_Tab))
 
                         Else
-                            stringBuilder &= By.p(-715056894) & CStr((Numero.Idx_Tab))
+                            Criteria &= By.p(-715056894) & CStr((Numero.Idx_Tab))
 
                         End If
                     End If
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.LinkBook = objDefault.LinkBook Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062952) & CStr((Numero.LinkBook))
 
                         Else
-                            stringBuilder &= By.p(-715062998) & CStr((Numero.LinkBook))
+                            Criteria &= By.p(-715062998) & CStr((Numero.LinkBook))
 
                         End If
                     End If
 
                     If Not Numero.UseColor = objDefault.UseColor Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
 
                         Else
-                            stringBuilder &= By.p(-715063011) & CStr(If(Numero.UseColor, 1, 0))
+                            Criteria &= By.p(-715063011) & CStr(If(Numero.UseColor, 1, 0))
 
                         End If
                     End If
 
                     If Not Numero.LinkVista = objDefault.LinkVista Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062806) & CStr((Numero.LinkVista))
 
                         Else
-                            stringBuilder &= By.p(-715062841) & CStr((Numero.LinkVista))
+                            Criteria &= By.p(-715062841) & CStr((Numero.LinkVista))
 
                         End If
                     End If
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.O_Num = objDefault.O_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                            Criteria &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Page_Index = objDefault.Page_Index Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056695) & CStr((Numero.Page_Index))
 
                         Else
-                            stringBuilder &= By.p(-715056731) & CStr((Numero.Page_Index))
+                            Criteria &= By.p(-715056731) & CStr((Numero.Page_Index))
 
                         End If
                     End If
 
                     If Not Numero.Plantilla = objDefault.Plantilla Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058166) & CStr((Numero.Plantilla))
 
                         Else
-                            stringBuilder &= By.p(-715057945) & CStr((Numero.Plantilla))
+                            Criteria &= By.p(-715057945) & CStr((Numero.Plantilla))
 
                         End If
                     End If
 
                     If Not Numero.Rel_Def = objDefault.Rel_Def Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                            Criteria &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056708) & CStr((Numero.Tab_Bng))
 
                         Else
-                            stringBuilder &= By.p(-715056753) & CStr((Numero.Tab_Bng))
+                            Criteria &= By.p(-715056753) & CStr((Numero.Tab_Bng))
 
                         End If
                     End If
 
                     If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                            Criteria &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
 
                         Else
-                            stringBuilder &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Width = objDefault.Width Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057145) & CStr((Numero.Width))
 
                         Else
-                            stringBuilder &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
+                            Criteria &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
 
                         End If
                     End If
 
-                    If Not stringBuilder.Trim = String.Empty Then
-                        stringBuilder = By.p(-715122665) & stringBuilder
+                    If Not Criteria.Trim = String.Empty Then
+                        Criteria = By.p(-715122665) & Criteria
                     End If
-                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(String.Concat(By.p(-715063204), stringBuilder), LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
+                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(String.Concat(By.p(-715063204), Criteria), LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
                     If dt IsNot Nothing Then
                         If dt.Rows.Count > 0 Then
                             Dim toReturn(-1) As CLS_Doc_Num03
@@ -1291,287 +1291,287 @@ Namespace eBOOK.DataLayer
         Public Shared Function FindBy(Numero As CLS_Doc_Num03, ConnectionString As String) As CLS_Doc_Num03()
             Dim objDefault As CLS_Doc_Num03
 
-            Dim stringBuilder As String = String.Empty
+            Dim Criteria As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
                     objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
                     If Not Numero.C_Num = objDefault.C_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715059687), Numero.C_Num)
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059474), Numero.C_Num)
+                            Criteria = String.Concat(Criteria, By.p(-715059474), Numero.C_Num)
                         End If
                     End If
 
                     If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
-                            stringBuilder &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
+                            Criteria &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.CmpBase = objDefault.CmpBase Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                            Criteria &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Coord_X = objDefault.Coord_X Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
-                            stringBuilder &= By.p(-715053471) & CStr((Numero.Coord_X))
+                            Criteria &= By.p(-715053471) & CStr((Numero.Coord_X))
                         End If
                     End If
 
                     If Not Numero.Coord_Y = objDefault.Coord_Y Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
-                            stringBuilder &= By.p(-715053490) & CStr((Numero.Coord_Y))
+                            Criteria &= By.p(-715053490) & CStr((Numero.Coord_Y))
                         End If
                     End If
 
                     If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
-                            stringBuilder &= By.p(-715032977) & CStr((Numero.Cve_Doc))
+                            Criteria &= By.p(-715032977) & CStr((Numero.Cve_Doc))
                         End If
                     End If
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Numero.DefValue IsNot Nothing AndAlso Not Numero.DefValue.ToString.Trim.ToUpper = objDefault.DefValue.ToString.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
+                            Criteria &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Id_Num = objDefault.Id_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
-                            stringBuilder &= By.p(-715062938) & CStr((Numero.Id_Num))
+                            Criteria &= By.p(-715062938) & CStr((Numero.Id_Num))
                         End If
                     End If
 
                     If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
-                            stringBuilder &= By.p(-715056894) & CStr((Numero.Idx_Tab))
+                            Criteria &= By.p(-715056894) & CStr((Numero.Idx_Tab))
                         End If
                     End If
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.LinkBook = objDefault.LinkBook Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
-                            stringBuilder &= By.p(-715062998) & CStr((Numero.LinkBook))
+                            Criteria &= By.p(-715062998) & CStr((Numero.LinkBook))
                         End If
                     End If
 
                     If Not Numero.LinkVista = objDefault.LinkVista Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
-                            stringBuilder &= By.p(-715062841) & CStr((Numero.LinkVista))
+                            Criteria &= By.p(-715062841) & CStr((Numero.LinkVista))
                         End If
                     End If
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.O_Num = objDefault.O_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                            Criteria &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Page_Index = objDefault.Page_Index Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
-                            stringBuilder &= By.p(-715056731) & CStr((Numero.Page_Index))
+                            Criteria &= By.p(-715056731) & CStr((Numero.Page_Index))
                         End If
                     End If
 
                     If Not Numero.Plantilla = objDefault.Plantilla Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
-                            stringBuilder &= By.p(-715057945) & CStr((Numero.Plantilla))
+                            Criteria &= By.p(-715057945) & CStr((Numero.Plantilla))
                         End If
                     End If
 
                     If Not Numero.Rel_Def = objDefault.Rel_Def Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                            Criteria &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
-                            stringBuilder &= By.p(-715056753) & CStr((Numero.Tab_Bng))
+                            Criteria &= By.p(-715056753) & CStr((Numero.Tab_Bng))
                         End If
                     End If
 
                     If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                            Criteria &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Width = objDefault.Width Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057145) & CStr((Numero.Width))
                         Else
-                            stringBuilder &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
+                            Criteria &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
                         End If
                     End If
 
-                    If Not stringBuilder.Trim = String.Empty Then
-                        stringBuilder = By.p(-715122665) & stringBuilder
+                    If Not Criteria.Trim = String.Empty Then
+                        Criteria = By.p(-715122665) & Criteria
                     End If
-                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(String.Concat(By.p(-715063204), stringBuilder), ConnectionString)
+                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(String.Concat(By.p(-715063204), Criteria), ConnectionString)
                     If dt IsNot Nothing Then
                         If dt.Rows.Count > 0 Then
                             Dim toReturn(-1) As CLS_Doc_Num03
@@ -1603,295 +1603,295 @@ Namespace eBOOK.DataLayer
         Public Shared Function SimpleHelp_FindBy(Numero As CLS_Doc_Num03) As CLS_Doc_Num03()
             Dim objDefault As CLS_Doc_Num03
 
-            Dim stringBuilder As String = String.Empty
+            Dim Criteria As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
                     objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
                     If Not Numero.C_Num = objDefault.C_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715059687), Numero.C_Num)
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059474), Numero.C_Num)
+                            Criteria = String.Concat(Criteria, By.p(-715059474), Numero.C_Num)
                         End If
                     End If
 
                     If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
-                            stringBuilder &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
+                            Criteria &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.CmpBase = objDefault.CmpBase Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                            Criteria &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Coord_X = objDefault.Coord_X Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
-                            stringBuilder &= By.p(-715053471) & CStr((Numero.Coord_X))
+                            Criteria &= By.p(-715053471) & CStr((Numero.Coord_X))
                         End If
                     End If
 
                     If Not Numero.Coord_Y = objDefault.Coord_Y Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
-                            stringBuilder &= By.p(-715053490) & CStr((Numero.Coord_Y))
+                            Criteria &= By.p(-715053490) & CStr((Numero.Coord_Y))
                         End If
                     End If
 
                     If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
-                            stringBuilder &= By.p(-715032977) & CStr((Numero.Cve_Doc))
+                            Criteria &= By.p(-715032977) & CStr((Numero.Cve_Doc))
                         End If
                     End If
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> objDefault.DefValue.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
+                            Criteria &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Id_Num = objDefault.Id_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
-                            stringBuilder &= By.p(-715062938) & CStr((Numero.Id_Num))
+                            Criteria &= By.p(-715062938) & CStr((Numero.Id_Num))
                         End If
                     End If
 
                     If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
-                            stringBuilder &= By.p(-715056894) & CStr((Numero.Idx_Tab))
+                            Criteria &= By.p(-715056894) & CStr((Numero.Idx_Tab))
                         End If
                     End If
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.LinkBook = objDefault.LinkBook Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
-                            stringBuilder &= By.p(-715062998) & CStr((Numero.LinkBook))
+                            Criteria &= By.p(-715062998) & CStr((Numero.LinkBook))
                         End If
                     End If
 
                     If Not Numero.UseColor = objDefault.UseColor Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063037) & CStr(If(Numero.UseColor, 1, 0))
                         Else
-                            stringBuilder &= By.p(-715063011) & CStr(If(Numero.UseColor, 1, 0))
+                            Criteria &= By.p(-715063011) & CStr(If(Numero.UseColor, 1, 0))
                         End If
                     End If
 
                     If Not Numero.LinkVista = objDefault.LinkVista Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
-                            stringBuilder &= By.p(-715062841) & CStr((Numero.LinkVista))
+                            Criteria &= By.p(-715062841) & CStr((Numero.LinkVista))
                         End If
                     End If
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.O_Num = objDefault.O_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                            Criteria &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Page_Index = objDefault.Page_Index Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
-                            stringBuilder &= By.p(-715056731) & CStr((Numero.Page_Index))
+                            Criteria &= By.p(-715056731) & CStr((Numero.Page_Index))
                         End If
                     End If
 
                     If Not Numero.Plantilla = objDefault.Plantilla Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
-                            stringBuilder &= By.p(-715057945) & CStr((Numero.Plantilla))
+                            Criteria &= By.p(-715057945) & CStr((Numero.Plantilla))
                         End If
                     End If
 
                     If Not Numero.Rel_Def = objDefault.Rel_Def Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                            Criteria &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
-                            stringBuilder &= By.p(-715056753) & CStr((Numero.Tab_Bng))
+                            Criteria &= By.p(-715056753) & CStr((Numero.Tab_Bng))
                         End If
                     End If
 
                     If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                            Criteria &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Width = objDefault.Width Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057145) & CStr((Numero.Width))
                         Else
-                            stringBuilder &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
+                            Criteria &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
                         End If
                     End If
 
-                    If Not stringBuilder.Trim = String.Empty Then
-                        stringBuilder = By.p(-715122665) & stringBuilder
+                    If Not Criteria.Trim = String.Empty Then
+                        Criteria = By.p(-715122665) & Criteria
                     End If
-                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(By.p(-715063112) & stringBuilder, LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
+                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(By.p(-715063112) & Criteria, LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString)
                     If dt IsNot Nothing Then
                         If dt.Rows.Count > 0 Then
                             Dim toReturn(-1) As CLS_Doc_Num03
@@ -1930,287 +1930,287 @@ Namespace eBOOK.DataLayer
         Public Shared Function SimpleHelp_FindBy(Numero As CLS_Doc_Num03, connectionString As String) As CLS_Doc_Num03()
             Dim objDefault As CLS_Doc_Num03
 
-            Dim stringBuilder As String = String.Empty
+            Dim Criteria As String = String.Empty
             Try
                 If Numero IsNot Nothing Then
                     objDefault = New CLS_Doc_Num03
                     Numero = WithEscapedText(Numero)
                     If Not Numero.C_Num = objDefault.C_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059687), Numero.C_Num)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715059687), Numero.C_Num)
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715059474), Numero.C_Num)
+                            Criteria = String.Concat(Criteria, By.p(-715059474), Numero.C_Num)
                         End If
                     End If
 
                     If Not Numero.Cmp_Binding.Trim.ToUpper = objDefault.Cmp_Binding.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058390), Numero.Cmp_Binding, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058432), Numero.Cmp_Binding, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Filtro.Trim.ToUpper = objDefault.Cmp_Filtro.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058203), Numero.Cmp_Filtro, By.p(-715118893))
                         Else
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
+                            Criteria = String.Concat(Criteria, By.p(-715058192), Numero.Cmp_Filtro, By.p(-715118893))
                         End If
                     End If
 
                     If Not Numero.Cmp_Padre.Trim.ToUpper = objDefault.Cmp_Padre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder = String.Concat(stringBuilder, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria = String.Concat(Criteria, By.p(-715058230), Numero.Cmp_Padre, By.p(-715118893))
                         Else
-                            stringBuilder &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
+                            Criteria &= By.p(-715058266) & Numero.Cmp_Padre & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.CmpBase = objDefault.CmpBase Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058247) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
+                            Criteria &= By.p(-715058293) & CStr((Numero.CmpBase)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Coord_X = objDefault.Coord_X Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053162) & CStr((Numero.Coord_X))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053162) & CStr((Numero.Coord_X))
                         Else
-                            stringBuilder &= By.p(-715053471) & CStr((Numero.Coord_X))
+                            Criteria &= By.p(-715053471) & CStr((Numero.Coord_X))
                         End If
                     End If
 
                     If Not Numero.Coord_Y = objDefault.Coord_Y Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715053441) & CStr((Numero.Coord_Y))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715053441) & CStr((Numero.Coord_Y))
                         Else
-                            stringBuilder &= By.p(-715053490) & CStr((Numero.Coord_Y))
+                            Criteria &= By.p(-715053490) & CStr((Numero.Coord_Y))
                         End If
                     End If
 
                     If Not Numero.Cve_Doc = objDefault.Cve_Doc Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715032676) & CStr((Numero.Cve_Doc))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715032676) & CStr((Numero.Cve_Doc))
                         Else
-                            stringBuilder &= By.p(-715032977) & CStr((Numero.Cve_Doc))
+                            Criteria &= By.p(-715032977) & CStr((Numero.Cve_Doc))
                         End If
                     End If
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Numero.DefValue IsNot Nothing AndAlso Numero.DefValue.Trim.ToUpper <> objDefault.DefValue.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715052781) & Numero.DefValue & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
+                            Criteria &= By.p(-715052564) & Numero.DefValue & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Id_Num = objDefault.Id_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715059562) & CStr((Numero.Id_Num))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715059562) & CStr((Numero.Id_Num))
                         Else
-                            stringBuilder &= By.p(-715062938) & CStr((Numero.Id_Num))
+                            Criteria &= By.p(-715062938) & CStr((Numero.Id_Num))
                         End If
                     End If
 
                     If Not Numero.Idx_Tab = objDefault.Idx_Tab Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056845) & CStr((Numero.Idx_Tab))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056845) & CStr((Numero.Idx_Tab))
                         Else
-                            stringBuilder &= By.p(-715056894) & CStr((Numero.Idx_Tab))
+                            Criteria &= By.p(-715056894) & CStr((Numero.Idx_Tab))
                         End If
                     End If
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.LinkBook = objDefault.LinkBook Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062952) & CStr((Numero.LinkBook))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062952) & CStr((Numero.LinkBook))
                         Else
-                            stringBuilder &= By.p(-715062998) & CStr((Numero.LinkBook))
+                            Criteria &= By.p(-715062998) & CStr((Numero.LinkBook))
                         End If
                     End If
 
                     If Not Numero.LinkVista = objDefault.LinkVista Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062806) & CStr((Numero.LinkVista))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062806) & CStr((Numero.LinkVista))
                         Else
-                            stringBuilder &= By.p(-715062841) & CStr((Numero.LinkVista))
+                            Criteria &= By.p(-715062841) & CStr((Numero.LinkVista))
                         End If
                     End If
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.O_Num = objDefault.O_Num Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062817) & CStr((Numero.O_Num)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715062865) & CStr((Numero.O_Num)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.OrdenCalculo = objDefault.OrdenCalculo Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715062854) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
+                            Criteria &= By.p(-715062893) & CStr((Numero.OrdenCalculo)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Page_Index = objDefault.Page_Index Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056695) & CStr((Numero.Page_Index))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056695) & CStr((Numero.Page_Index))
                         Else
-                            stringBuilder &= By.p(-715056731) & CStr((Numero.Page_Index))
+                            Criteria &= By.p(-715056731) & CStr((Numero.Page_Index))
                         End If
                     End If
 
                     If Not Numero.Plantilla = objDefault.Plantilla Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058166) & CStr((Numero.Plantilla))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058166) & CStr((Numero.Plantilla))
                         Else
-                            stringBuilder &= By.p(-715057945) & CStr((Numero.Plantilla))
+                            Criteria &= By.p(-715057945) & CStr((Numero.Plantilla))
                         End If
                     End If
 
                     If Not Numero.Rel_Def = objDefault.Rel_Def Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057921) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
+                            Criteria &= By.p(-715057975) & CStr((Numero.Rel_Def)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Tab_Bng = objDefault.Tab_Bng Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715056708) & CStr((Numero.Tab_Bng))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715056708) & CStr((Numero.Tab_Bng))
                         Else
-                            stringBuilder &= By.p(-715056753) & CStr((Numero.Tab_Bng))
+                            Criteria &= By.p(-715056753) & CStr((Numero.Tab_Bng))
                         End If
                     End If
 
                     If Not Numero.Tipo_Sec = objDefault.Tipo_Sec Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715058031) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
+                            Criteria &= By.p(-715055585) & CStr((Numero.Tipo_Sec)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         Else
-                            stringBuilder &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Width = objDefault.Width Then
-                        If stringBuilder.Trim = String.Empty Then
-                            stringBuilder &= By.p(-715057145) & CStr((Numero.Width))
+                        If Criteria.Trim = String.Empty Then
+                            Criteria &= By.p(-715057145) & CStr((Numero.Width))
                         Else
-                            stringBuilder &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
+                            Criteria &= By.p(-715057404) & CStr((Numero.Width)) & By.p(-715118893)
                         End If
                     End If
 
-                    If Not stringBuilder.Trim = String.Empty Then
-                        stringBuilder = By.p(-715122665) & stringBuilder
+                    If Not Criteria.Trim = String.Empty Then
+                        Criteria = By.p(-715122665) & Criteria
                     End If
-                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(By.p(-715063112) & stringBuilder, connectionString)
+                    Dim dt As DataTable = SqlHelper.ExecuteDatatable(By.p(-715063112) & Criteria, connectionString)
                     If dt IsNot Nothing Then
                         If dt.Rows.Count > 0 Then
                             Dim toReturn(-1) As CLS_Doc_Num03

@@ -2273,9 +2273,9 @@ Namespace eBOOK.DataLayer
                 If Counter >= 0 AndAlso Counter < 26 Then
                     Return Chr(Asc("A") + Counter)
                 Else
-                    Dim firtsLetter As UInt16 = CUShort(Counter \ 26)
+                    Dim FirstLetter As UInt16 = CUShort(Counter \ 26)
                     Dim SecondLetter As UInt16 = CUShort(Counter Mod 26)
-                    Return Chr(Asc("A") - 1 + firtsLetter) & Chr(Asc("A") + SecondLetter)
+                    Return Chr(Asc("A") - 1 + FirstLetter) & Chr(Asc("A") + SecondLetter)
                 End If
             Catch ex As Exception
                 Dim err As String = String.Format("Error en Funcion GetLetter {0}", ex.Message)

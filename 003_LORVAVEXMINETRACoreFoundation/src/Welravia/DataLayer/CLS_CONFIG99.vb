@@ -300,48 +300,48 @@ Namespace Welravia.DataLayer
                     ' Values are set by parameter name, so every name used here must match one
                     ' added above. Optional ones are set under the same condition, or the lookup
                     ' throws.
-                    .Parameters(Sql.PARAMETER_CLIENTNAME).Value = CType(ConfigurationInfo.ClientName, String)
-                    .Parameters(Sql.PARAMETER_CLIENTADDRESS).Value = CType(ConfigurationInfo.ClientAddress, String)
-                    .Parameters(Sql.PARAMETER_RAZONSOCIAL).Value = CType(ConfigurationInfo.RazonSocial, String)
-                    .Parameters(Sql.PARAMETER_IMAGENAME).Value = CType(ConfigurationInfo.ImageName, String)
-                    If ConfigurationInfo.Image IsNot Nothing Then .Parameters(Sql.PARAMETER_IMAGE).Value = CType(ConfigurationInfo.Image, Byte())
-                    .Parameters(Sql.PARAMETER_SMTPSERVER).Value = CType(ConfigurationInfo.SmtpServer, String)
-                    .Parameters(Sql.PARAMETER_SMTPPORT).Value = CType(ConfigurationInfo.SmtpPort, Integer)
-                    .Parameters(Sql.PARAMETER_SMTPLOGIN).Value = CType(ConfigurationInfo.SmtpLogin, String)
-                    .Parameters(Sql.PARAMETER_SMTPPASS).Value = CType(ConfigurationInfo.SmtpPass, String)
-                    .Parameters(Sql.PARAMETER_ADMINISTRATOR_EMAIL).Value = CType(ConfigurationInfo.AdministratorEmail, String)
+                    .Parameters(Sql.PARAMETER_CLIENTNAME).Value = ConfigurationInfo.ClientName
+                    .Parameters(Sql.PARAMETER_CLIENTADDRESS).Value = ConfigurationInfo.ClientAddress
+                    .Parameters(Sql.PARAMETER_RAZONSOCIAL).Value = ConfigurationInfo.RazonSocial
+                    .Parameters(Sql.PARAMETER_IMAGENAME).Value = ConfigurationInfo.ImageName
+                    If ConfigurationInfo.Image IsNot Nothing Then .Parameters(Sql.PARAMETER_IMAGE).Value = ConfigurationInfo.Image
+                    .Parameters(Sql.PARAMETER_SMTPSERVER).Value = ConfigurationInfo.SmtpServer
+                    .Parameters(Sql.PARAMETER_SMTPPORT).Value = ConfigurationInfo.SmtpPort
+                    .Parameters(Sql.PARAMETER_SMTPLOGIN).Value = ConfigurationInfo.SmtpLogin
+                    .Parameters(Sql.PARAMETER_SMTPPASS).Value = ConfigurationInfo.SmtpPass
+                    .Parameters(Sql.PARAMETER_ADMINISTRATOR_EMAIL).Value = ConfigurationInfo.AdministratorEmail
                     ' Stored as 1 or 0 because the read compares the column to 1.
                     .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION).Value = IIf(ConfigurationInfo.BackupNotification, 1, 0)
-                    .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION_DAYS).Value = CType(ConfigurationInfo.BackupNotificationDays, Integer)
-                    .Parameters(Sql.PARAMETER_BACKUP_DIRECTORY).Value = CType(ConfigurationInfo.BackupDirectory, String)
+                    .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION_DAYS).Value = ConfigurationInfo.BackupNotificationDays
+                    .Parameters(Sql.PARAMETER_BACKUP_DIRECTORY).Value = ConfigurationInfo.BackupDirectory
                     .Parameters(Sql.PARAMETER_BACKUP_FRECUENCY).Value = ConfigurationInfo.BackupFrecuency
-                    .Parameters(Sql.PARAMETER_SMTPSSL).Value = CType(ConfigurationInfo.SmtpSSL, Boolean)
-                    .Parameters(Sql.PARAMETER_IS_PROXY).Value = CType(ConfigurationInfo.IsProxy, Boolean)
-                    .Parameters(Sql.PARAMETER_PROXY_SERVER).Value = CType(ConfigurationInfo.ProxyServer, String)
-                    .Parameters(Sql.PARAMETER_PROXY_PORT).Value = CType(ConfigurationInfo.ProxyPort, Integer)
-                    .Parameters(Sql.PARAMETER_PROXY_DOMAIN).Value = CType(ConfigurationInfo.ProxyDomain, String)
-                    .Parameters(Sql.PARAMETER_PROXY_LOGIN).Value = CType(ConfigurationInfo.ProxyLogin, String)
-                    .Parameters(Sql.PARAMETER_PROXY_PASS).Value = CType(ConfigurationInfo.ProxyPass, String)
-                    .Parameters(Sql.PARAMETER_IS_TRAINING).Value = CType(ConfigurationInfo.IsTraining, Boolean)
-                    .Parameters(Sql.PARAMETER_LAST_PRODUCTION_PROJECT_ID).Value = CType(ConfigurationInfo.LastProductionProjectId, Integer)
-                    .Parameters(Sql.PARAMETER_OPTION_TYPE).Value = CType(ConfigurationInfo.OptionTypeId, Integer)
-                    .Parameters(Sql.PARAMETER_USER_NAME).Value = CType(ConfigurationInfo.UserName, String)
+                    .Parameters(Sql.PARAMETER_SMTPSSL).Value = ConfigurationInfo.SmtpSSL
+                    .Parameters(Sql.PARAMETER_IS_PROXY).Value = ConfigurationInfo.IsProxy
+                    .Parameters(Sql.PARAMETER_PROXY_SERVER).Value = ConfigurationInfo.ProxyServer
+                    .Parameters(Sql.PARAMETER_PROXY_PORT).Value = ConfigurationInfo.ProxyPort
+                    .Parameters(Sql.PARAMETER_PROXY_DOMAIN).Value = ConfigurationInfo.ProxyDomain
+                    .Parameters(Sql.PARAMETER_PROXY_LOGIN).Value = ConfigurationInfo.ProxyLogin
+                    .Parameters(Sql.PARAMETER_PROXY_PASS).Value = ConfigurationInfo.ProxyPass
+                    .Parameters(Sql.PARAMETER_IS_TRAINING).Value = ConfigurationInfo.IsTraining
+                    .Parameters(Sql.PARAMETER_LAST_PRODUCTION_PROJECT_ID).Value = ConfigurationInfo.LastProductionProjectId
+                    .Parameters(Sql.PARAMETER_OPTION_TYPE).Value = ConfigurationInfo.OptionTypeId
+                    .Parameters(Sql.PARAMETER_USER_NAME).Value = ConfigurationInfo.UserName
                     ' Insert writes the culture as given; only Update replaces an empty culture
                     ' with the default region.
-                    .Parameters(Sql.PARAMETER_CULTURE_FORMAT).Value = CType(ConfigurationInfo.CultureFormat, String)
+                    .Parameters(Sql.PARAMETER_CULTURE_FORMAT).Value = ConfigurationInfo.CultureFormat
                     ' An empty theme is replaced by the default theme, so a saved row never holds
                     ' an empty theme.
                     If String.IsNullOrEmpty(ConfigurationInfo.Theme) Then
                         .Parameters(Sql.PARAMETER_THEME).Value = CommonResources.eStruDefaultTheme
                     Else
-                        .Parameters(Sql.PARAMETER_THEME).Value = CType(ConfigurationInfo.Theme, String)
+                        .Parameters(Sql.PARAMETER_THEME).Value = ConfigurationInfo.Theme
                     End If
                     ' The parameter name is built with the same format as when it was added, so
                     ' both expressions must stay identical.
-                    .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_FILENAME)).Value = CType(ConfigurationInfo.LogoFileName, String)
-                    If ConfigurationInfo.LogoFileData IsNot Nothing Then .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_DATA)).Value = CType(ConfigurationInfo.LogoFileData, Byte())
-                    If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = CType(ConfigurationInfo.BitacoraDays, Integer)
-                    If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = CType(ConfigurationInfo.BitacoraStorage, Integer)
+                    .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_FILENAME)).Value = ConfigurationInfo.LogoFileName
+                    If ConfigurationInfo.LogoFileData IsNot Nothing Then .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_DATA)).Value = ConfigurationInfo.LogoFileData
+                    If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = ConfigurationInfo.BitacoraDays
+                    If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = ConfigurationInfo.BitacoraStorage
                     ' The second statement of the batch sets the optional columns of the same row,
                     ' so the count of rows affected holds that row twice.
                     Insert = If(.ExecuteNonQuery() > 0, 1, 0)
@@ -430,47 +430,47 @@ Namespace Welravia.DataLayer
                     ' the text above.
                     If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters.Add(New SqlParameter(Sql.PARAMETER_BITACORADAYS, SqlDbType.Int, 100, Sql.BITACORADAYS))
                     If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters.Add(New SqlParameter(Sql.PARAMETER_BITACORASTORAGE, SqlDbType.Int, 100, Sql.BITACORASTORAGE))
-                    .Parameters(Sql.PARAMETER_CLIENTNAME).Value = CType(ConfigurationInfo.ClientName, String)
-                    .Parameters(Sql.PARAMETER_CLIENTADDRESS).Value = CType(ConfigurationInfo.ClientAddress, String)
-                    .Parameters(Sql.PARAMETER_RAZONSOCIAL).Value = CType(ConfigurationInfo.RazonSocial, String)
-                    .Parameters(Sql.PARAMETER_IMAGENAME).Value = CType(ConfigurationInfo.ImageName, String)
-                    If ConfigurationInfo.Image IsNot Nothing Then .Parameters(Sql.PARAMETER_IMAGE).Value = CType(ConfigurationInfo.Image, Byte())
-                    .Parameters(Sql.PARAMETER_SMTPSERVER).Value = CType(ConfigurationInfo.SmtpServer, String)
-                    .Parameters(Sql.PARAMETER_SMTPPORT).Value = CType(ConfigurationInfo.SmtpPort, Integer)
-                    .Parameters(Sql.PARAMETER_SMTPLOGIN).Value = CType(ConfigurationInfo.SmtpLogin, String)
-                    .Parameters(Sql.PARAMETER_SMTPPASS).Value = CType(ConfigurationInfo.SmtpPass, String)
-                    .Parameters(Sql.PARAMETER_ADMINISTRATOR_EMAIL).Value = CType(ConfigurationInfo.AdministratorEmail, String)
+                    .Parameters(Sql.PARAMETER_CLIENTNAME).Value = ConfigurationInfo.ClientName
+                    .Parameters(Sql.PARAMETER_CLIENTADDRESS).Value = ConfigurationInfo.ClientAddress
+                    .Parameters(Sql.PARAMETER_RAZONSOCIAL).Value = ConfigurationInfo.RazonSocial
+                    .Parameters(Sql.PARAMETER_IMAGENAME).Value = ConfigurationInfo.ImageName
+                    If ConfigurationInfo.Image IsNot Nothing Then .Parameters(Sql.PARAMETER_IMAGE).Value = ConfigurationInfo.Image
+                    .Parameters(Sql.PARAMETER_SMTPSERVER).Value = ConfigurationInfo.SmtpServer
+                    .Parameters(Sql.PARAMETER_SMTPPORT).Value = ConfigurationInfo.SmtpPort
+                    .Parameters(Sql.PARAMETER_SMTPLOGIN).Value = ConfigurationInfo.SmtpLogin
+                    .Parameters(Sql.PARAMETER_SMTPPASS).Value = ConfigurationInfo.SmtpPass
+                    .Parameters(Sql.PARAMETER_ADMINISTRATOR_EMAIL).Value = ConfigurationInfo.AdministratorEmail
                     .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION).Value = IIf(ConfigurationInfo.BackupNotification, 1, 0)
-                    .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION_DAYS).Value = CType(ConfigurationInfo.BackupNotificationDays, Integer)
-                    .Parameters(Sql.PARAMETER_BACKUP_DIRECTORY).Value = CType(ConfigurationInfo.BackupDirectory, String)
+                    .Parameters(Sql.PARAMETER_BACKUP_NOTIFICATION_DAYS).Value = ConfigurationInfo.BackupNotificationDays
+                    .Parameters(Sql.PARAMETER_BACKUP_DIRECTORY).Value = ConfigurationInfo.BackupDirectory
                     .Parameters(Sql.PARAMETER_BACKUP_FRECUENCY).Value = ConfigurationInfo.BackupFrecuency
-                    .Parameters(Sql.PARAMETER_SMTPSSL).Value = CType(ConfigurationInfo.SmtpSSL, Boolean)
-                    .Parameters(Sql.PARAMETER_IS_PROXY).Value = CType(ConfigurationInfo.IsProxy, Boolean)
-                    .Parameters(Sql.PARAMETER_PROXY_SERVER).Value = CType(ConfigurationInfo.ProxyServer, String)
-                    .Parameters(Sql.PARAMETER_PROXY_PORT).Value = CType(ConfigurationInfo.ProxyPort, Integer)
-                    .Parameters(Sql.PARAMETER_PROXY_DOMAIN).Value = CType(ConfigurationInfo.ProxyDomain, String)
-                    .Parameters(Sql.PARAMETER_PROXY_LOGIN).Value = CType(ConfigurationInfo.ProxyLogin, String)
-                    .Parameters(Sql.PARAMETER_PROXY_PASS).Value = CType(ConfigurationInfo.ProxyPass, String)
-                    .Parameters(Sql.PARAMETER_IS_TRAINING).Value = CType(ConfigurationInfo.IsTraining, Boolean)
-                    .Parameters(Sql.PARAMETER_LAST_PRODUCTION_PROJECT_ID).Value = CType(ConfigurationInfo.LastProductionProjectId, Integer)
-                    .Parameters(Sql.PARAMETER_OPTION_TYPE).Value = CType(ConfigurationInfo.OptionTypeId, Integer)
-                    .Parameters(Sql.PARAMETER_USER_NAME).Value = CType(ConfigurationInfo.UserName, String)
+                    .Parameters(Sql.PARAMETER_SMTPSSL).Value = ConfigurationInfo.SmtpSSL
+                    .Parameters(Sql.PARAMETER_IS_PROXY).Value = ConfigurationInfo.IsProxy
+                    .Parameters(Sql.PARAMETER_PROXY_SERVER).Value = ConfigurationInfo.ProxyServer
+                    .Parameters(Sql.PARAMETER_PROXY_PORT).Value = ConfigurationInfo.ProxyPort
+                    .Parameters(Sql.PARAMETER_PROXY_DOMAIN).Value = ConfigurationInfo.ProxyDomain
+                    .Parameters(Sql.PARAMETER_PROXY_LOGIN).Value = ConfigurationInfo.ProxyLogin
+                    .Parameters(Sql.PARAMETER_PROXY_PASS).Value = ConfigurationInfo.ProxyPass
+                    .Parameters(Sql.PARAMETER_IS_TRAINING).Value = ConfigurationInfo.IsTraining
+                    .Parameters(Sql.PARAMETER_LAST_PRODUCTION_PROJECT_ID).Value = ConfigurationInfo.LastProductionProjectId
+                    .Parameters(Sql.PARAMETER_OPTION_TYPE).Value = ConfigurationInfo.OptionTypeId
+                    .Parameters(Sql.PARAMETER_USER_NAME).Value = ConfigurationInfo.UserName
                     ' An empty culture is saved as the default region.
                     If String.IsNullOrEmpty(ConfigurationInfo.CultureFormat) Then
                         .Parameters(Sql.PARAMETER_CULTURE_FORMAT).Value = CommonResources.eStruDefaultRegion
                     Else
-                        .Parameters(Sql.PARAMETER_CULTURE_FORMAT).Value = CType(ConfigurationInfo.CultureFormat, String)
+                        .Parameters(Sql.PARAMETER_CULTURE_FORMAT).Value = ConfigurationInfo.CultureFormat
                     End If
                     If String.IsNullOrEmpty(ConfigurationInfo.Theme) Then
                         .Parameters(Sql.PARAMETER_THEME).Value = CommonResources.eStruDefaultTheme
                     Else
-                        .Parameters(Sql.PARAMETER_THEME).Value = CType(ConfigurationInfo.Theme, String)
+                        .Parameters(Sql.PARAMETER_THEME).Value = ConfigurationInfo.Theme
                     End If
-                    .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_FILENAME)).Value = CType(ConfigurationInfo.LogoFileName, String)
-                    If ConfigurationInfo.LogoFileData IsNot Nothing Then .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_DATA)).Value = CType(ConfigurationInfo.LogoFileData, Byte())
+                    .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_FILENAME)).Value = ConfigurationInfo.LogoFileName
+                    If ConfigurationInfo.LogoFileData IsNot Nothing Then .Parameters(String.Format(Sql.PARAMETER_LOGO2, Sql.LOGO_DATA)).Value = ConfigurationInfo.LogoFileData
                     ' Set under the same condition used when the parameter was added.
-                    If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = CType(ConfigurationInfo.BitacoraDays, Integer)
-                    If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = CType(ConfigurationInfo.BitacoraStorage, Integer)
+                    If ConfigurationInfo.BitacoraDays >= 0 Then .Parameters(Sql.PARAMETER_BITACORADAYS).Value = ConfigurationInfo.BitacoraDays
+                    If ConfigurationInfo.BitacoraStorage >= 0 Then .Parameters(Sql.PARAMETER_BITACORASTORAGE).Value = ConfigurationInfo.BitacoraStorage
                     Update = .ExecuteNonQuery()
                 End With
             Catch defErr As Exception

@@ -988,10 +988,10 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059462) & Numero.Dato_Num & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & Numero.Dato_Num & By.p(-715118893)
 
                         End If
                     End If
@@ -1008,40 +1008,40 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058603) & Numero.Documentacion & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & Numero.Documentacion & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059537) & Numero.Formula & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & Numero.Formula & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058470) & Numero.FuncionAutomatica & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & Numero.FuncionAutomatica & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715058535) & Numero.FuncionEsp & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & Numero.FuncionEsp & By.p(-715118893)
 
                         End If
                     End If
@@ -1068,10 +1068,10 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062915) & Numero.Letra & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & Numero.Letra & By.p(-715118893)
 
                         End If
                     End If
@@ -1108,30 +1108,30 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057894) & Numero.Llave & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & Numero.Llave & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715057763) & Numero.Nom_Col & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & Numero.Nom_Col & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715038597) & Numero.Nombre & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & Numero.Nombre & By.p(-715118893)
 
                         End If
                     End If
@@ -1148,10 +1148,10 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058131) & Numero.Oculto & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & Numero.Oculto & By.p(-715118893)
 
                         End If
                     End If
@@ -1198,10 +1198,10 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715058010) & Numero.SoloLectura & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & Numero.SoloLectura & By.p(-715118893)
 
                         End If
                     End If
@@ -1228,20 +1228,20 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063177) & Numero.Valida & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & Numero.Valida & By.p(-715118893)
 
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057335) & Numero.ValidacionEsp & By.p(-715118893)
 
                         Else
-                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & Numero.ValidacionEsp & By.p(-715118893)
 
                         End If
                     End If
@@ -1362,9 +1362,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059462) & Numero.Dato_Num & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & Numero.Dato_Num & By.p(-715118893)
                         End If
                     End If
 
@@ -1378,33 +1378,33 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058603) & Numero.Documentacion & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & Numero.Documentacion & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059537) & Numero.Formula & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & Numero.Formula & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058470) & Numero.FuncionAutomatica & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & Numero.FuncionAutomatica & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715058535) & Numero.FuncionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & Numero.FuncionEsp & By.p(-715118893)
                         End If
                     End If
 
@@ -1426,9 +1426,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062915) & Numero.Letra & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & Numero.Letra & By.p(-715118893)
                         End If
                     End If
 
@@ -1450,25 +1450,25 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057894) & Numero.Llave & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & Numero.Llave & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715057763) & Numero.Nom_Col & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & Numero.Nom_Col & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715038597) & Numero.Nombre & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & Numero.Nombre & By.p(-715118893)
                         End If
                     End If
 
@@ -1482,9 +1482,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058131) & Numero.Oculto & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & Numero.Oculto & By.p(-715118893)
                         End If
                     End If
 
@@ -1522,9 +1522,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715058010) & Numero.SoloLectura & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & Numero.SoloLectura & By.p(-715118893)
                         End If
                     End If
 
@@ -1546,17 +1546,17 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063177) & Numero.Valida & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & Numero.Valida & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057335) & Numero.ValidacionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & Numero.ValidacionEsp & By.p(-715118893)
                         End If
                     End If
 
@@ -1674,9 +1674,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059462) & Numero.Dato_Num & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & Numero.Dato_Num & By.p(-715118893)
                         End If
                     End If
 
@@ -1690,33 +1690,33 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058603) & Numero.Documentacion & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & Numero.Documentacion & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059537) & Numero.Formula & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & Numero.Formula & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058470) & Numero.FuncionAutomatica & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & Numero.FuncionAutomatica & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715058535) & Numero.FuncionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & Numero.FuncionEsp & By.p(-715118893)
                         End If
                     End If
 
@@ -1738,9 +1738,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062915) & Numero.Letra & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & Numero.Letra & By.p(-715118893)
                         End If
                     End If
 
@@ -1770,25 +1770,25 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057894) & Numero.Llave & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & Numero.Llave & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715057763) & Numero.Nom_Col & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & Numero.Nom_Col & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715038597) & Numero.Nombre & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & Numero.Nombre & By.p(-715118893)
                         End If
                     End If
 
@@ -1802,9 +1802,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058131) & Numero.Oculto & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & Numero.Oculto & By.p(-715118893)
                         End If
                     End If
 
@@ -1842,9 +1842,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715058010) & Numero.SoloLectura & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & Numero.SoloLectura & By.p(-715118893)
                         End If
                     End If
 
@@ -1866,17 +1866,17 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063177) & Numero.Valida & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & Numero.Valida & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057335) & Numero.ValidacionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & Numero.ValidacionEsp & By.p(-715118893)
                         End If
                     End If
 
@@ -2001,9 +2001,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Dato_Num.Trim.ToUpper = objDefault.Dato_Num.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059462) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059462) & Numero.Dato_Num & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059497) & CStr((Numero.Dato_Num)) & By.p(-715118893)
+                            Criteria &= By.p(-715059497) & Numero.Dato_Num & By.p(-715118893)
                         End If
                     End If
 
@@ -2017,33 +2017,33 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Documentacion.Trim.ToUpper = objDefault.Documentacion.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058603) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058603) & Numero.Documentacion & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058643) & CStr((Numero.Documentacion)) & By.p(-715118893)
+                            Criteria &= By.p(-715058643) & Numero.Documentacion & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Formula.Trim.ToUpper = objDefault.Formula.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715059537) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059537) & Numero.Formula & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715059527) & CStr((Numero.Formula)) & By.p(-715118893)
+                            Criteria &= By.p(-715059527) & Numero.Formula & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionAutomatica.Trim.ToUpper = objDefault.FuncionAutomatica.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058470) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058470) & Numero.FuncionAutomatica & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058498) & CStr((Numero.FuncionAutomatica)) & By.p(-715118893)
+                            Criteria &= By.p(-715058498) & Numero.FuncionAutomatica & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.FuncionEsp.Trim.ToUpper = objDefault.FuncionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058535) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715058535) & Numero.FuncionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057804) & CStr((Numero.FuncionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057804) & Numero.FuncionEsp & By.p(-715118893)
                         End If
                     End If
 
@@ -2065,9 +2065,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Letra.Trim.ToUpper = objDefault.Letra.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715062915) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062915) & Numero.Letra & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715062963) & CStr((Numero.Letra)) & By.p(-715118893)
+                            Criteria &= By.p(-715062963) & Numero.Letra & By.p(-715118893)
                         End If
                     End If
 
@@ -2089,25 +2089,25 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Llave.Trim.ToUpper = objDefault.Llave.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057894) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057894) & Numero.Llave & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057686) & CStr((Numero.Llave)) & By.p(-715118893)
+                            Criteria &= By.p(-715057686) & Numero.Llave & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nom_Col.Trim.ToUpper = objDefault.Nom_Col.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057763) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715057763) & Numero.Nom_Col & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058065) & CStr((Numero.Nom_Col)) & By.p(-715118893)
+                            Criteria &= By.p(-715058065) & Numero.Nom_Col & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.Nombre.Trim.ToUpper = objDefault.Nombre.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715038597) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715038597) & Numero.Nombre & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715088701) & CStr((Numero.Nombre)) & By.p(-715118893)
+                            Criteria &= By.p(-715088701) & Numero.Nombre & By.p(-715118893)
                         End If
                     End If
 
@@ -2121,9 +2121,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Oculto.Trim.ToUpper = objDefault.Oculto.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058131) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058131) & Numero.Oculto & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715058116) & CStr((Numero.Oculto)) & By.p(-715118893)
+                            Criteria &= By.p(-715058116) & Numero.Oculto & By.p(-715118893)
                         End If
                     End If
 
@@ -2161,9 +2161,9 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.SoloLectura.Trim.ToUpper = objDefault.SoloLectura.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715058010) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715058010) & Numero.SoloLectura & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057988) & CStr((Numero.SoloLectura)) & By.p(-715118893)
+                            Criteria &= By.p(-715057988) & Numero.SoloLectura & By.p(-715118893)
                         End If
                     End If
 
@@ -2185,17 +2185,17 @@ Namespace eBOOK.DataLayer
 
                     If Not Numero.Valida.Trim.ToUpper = objDefault.Valida.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715063177) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063177) & Numero.Valida & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715063226) & CStr((Numero.Valida)) & By.p(-715118893)
+                            Criteria &= By.p(-715063226) & Numero.Valida & By.p(-715118893)
                         End If
                     End If
 
                     If Not Numero.ValidacionEsp.Trim.ToUpper = objDefault.ValidacionEsp.Trim.ToUpper Then
                         If Criteria.Trim = String.Empty Then
-                            Criteria &= By.p(-715057335) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057335) & Numero.ValidacionEsp & By.p(-715118893)
                         Else
-                            Criteria &= By.p(-715057375) & CStr((Numero.ValidacionEsp)) & By.p(-715118893)
+                            Criteria &= By.p(-715057375) & Numero.ValidacionEsp & By.p(-715118893)
                         End If
                     End If
 

@@ -17,7 +17,6 @@ Public Class CLS_IDRELACIONAL
             cn.Open()
             cmd = New SqlCommand
             cmd.Connection = cn
-            Dim vv As Integer = cmd.Connection.ConnectionTimeout
             ' Allows the procedure up to 99 seconds, instead of ADO.NET's 30-second default.
             cmd.CommandTimeout = 99
             cmd.CommandText = "GUARDAR_ID_RELACION_BLOQ_DOCTO"
@@ -48,7 +47,6 @@ Public Class CLS_IDRELACIONAL
             cn.Open()
             cmd = New SqlCommand
             cmd.Connection = cn
-            Dim vv As Integer = cmd.Connection.ConnectionTimeout
             cmd.CommandTimeout = 99
             cmd.CommandText = "ACTUALIZAR_ID_RELACION_BLOQ_DOCTO_ENCUADERNACION"
             cmd.CommandType = CommandType.StoredProcedure

@@ -544,8 +544,7 @@ Namespace Welravia.DataLayer
         Public Function GetOptionType() As Integer
             Try
                 ' The start option is read as a single scalar value and converted to Integer.
-                Dim intOptionTYpe = CInt(SqlHelper.ExecuteScalar(Sql.SELECT_OPTION_TYPE, ConnectionString))
-                Return intOptionTYpe
+                Return CInt(SqlHelper.ExecuteScalar(Sql.SELECT_OPTION_TYPE, ConnectionString))
             Catch ex As Exception
                 Dim msg As String = ex.Message
                 Console.WriteLine(String.Format("Error: {0}", msg))
@@ -561,8 +560,7 @@ Namespace Welravia.DataLayer
             Try
                 ' The statement switches the option and returns the new value in the same call, so
                 ' no second read is needed.
-                Dim NewOptionTYpe = CInt(SqlHelper.ExecuteScalar(Sql.UPDATE_OPTION_TYPE, ConnectionString))
-                Return NewOptionTYpe
+                Return CInt(SqlHelper.ExecuteScalar(Sql.UPDATE_OPTION_TYPE, ConnectionString))
             Catch ex As Exception
                 Dim msg As String = ex.Message
                 Console.WriteLine(String.Format("Error: {0}", msg))

@@ -59,8 +59,7 @@ Namespace Welravia.DataLayer
 
         Public Function GetSimpleTable() As DataTable
             Dim Sql As String = "Select * from Welravia_RibbonConfiguration"
-            Dim result As DataTable = SqlHelper.ExecuteDatatable(Sql, ConnectionString)
-            Return result
+            Return SqlHelper.ExecuteDatatable(Sql, ConnectionString)
         End Function
 
         ''' <summary>
@@ -73,8 +72,7 @@ From   Welravia_OptionMenu OM")
             Sql.AppendLine("Where Not Exists (Select 1
                   From   Welravia_OptionHierarchy Oh
                   Where  Oh.OptionMenuId = OM.Id)")
-            Dim result As DataTable = SqlHelper.ExecuteDatatable(Sql.ToString, ConnectionString)
-            Return result
+            Return SqlHelper.ExecuteDatatable(Sql.ToString, ConnectionString)
         End Function
 
         Public Function PageAlreadyExists(PageName As String) As Boolean
@@ -121,8 +119,7 @@ From   Welravia_OptionMenu OM")
 From   Welravia_OptionMenu OM
     Inner Join Welravia_WebModule_4520 WM On WM.ProgramaId = OM.ProgramaId")
             Sql.AppendLine()
-            Dim result As DataTable = SqlHelper.ExecuteDatatable(Sql.ToString, ConnectionString)
-            Return result
+            Return SqlHelper.ExecuteDatatable(Sql.ToString, ConnectionString)
         End Function
 
         ''' <summary>
@@ -219,8 +216,7 @@ From   Welravia_OptionMenu OM
 From   Welravia_OptionMenu
 Where  ProgramCode = '{0}' and MenuItemDescription = '{1}'"
             Sql = String.Format(Sql, EscapeSql(ProgramCode), EscapeSql(Opcion))
-            Dim result As Integer = SqlHelper.ExecuteScalar(Sql, ConnectionString)
-            Return result
+            Return SqlHelper.ExecuteScalar(Sql, ConnectionString)
         End Function
 
         ''' <summary>
@@ -395,8 +391,7 @@ Where  rcg_.ItemType = 3
                       where Id = {0}", ItemId)
 
                     Dim Value As Object = SqlHelper.ExecuteScalar(Sql, ConnectionString)
-                    Dim Item As String = If(Value Is DBNull.Value, Nothing, CStr(Value))
-                    Return Item
+                    Return If(Value Is DBNull.Value, Nothing, CStr(Value))
                 Else
                     Return Nothing
                 End If

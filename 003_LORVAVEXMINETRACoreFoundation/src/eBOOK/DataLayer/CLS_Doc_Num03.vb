@@ -516,8 +516,7 @@ Namespace eBOOK.DataLayer
         ''' <remarks>Generado</remarks>
         Public Function Insert(ConnString As String) As Int32
             Try
-                Dim x As Integer = CInt(SqlHelper.ExecuteScalar(String.Format(By.p(-715046500), GetInsertScript(), By.p(-715060366)), ConnString))
-                Return x
+                Return CInt(SqlHelper.ExecuteScalar(String.Format(By.p(-715046500), GetInsertScript(), By.p(-715060366)), ConnString))
             Catch ex As Exception
                 Dim err As String = String.Format("Error en Funcion Insert {0}", ex.Message)
                 Console.WriteLine(err)
@@ -786,8 +785,7 @@ Namespace eBOOK.DataLayer
         Public Function Update(ConnString As String) As Int32
             Try
                 Dim result As Object = SqlHelper.ExecuteScalar(GetUpdateScript() & ";SELECT CAST(scope_identity() AS int)", ConnString)
-                Dim x As Integer = If(result Is Nothing OrElse IsDBNull(result), Me._id_Num, CInt(result))
-                Return x
+                Return If(result Is Nothing OrElse IsDBNull(result), Me._id_Num, CInt(result))
             Catch ex As Exception
                 Dim err As String = String.Format("Error en Funcion Update {0}", ex.Message)
                 Console.WriteLine(err)
@@ -802,8 +800,7 @@ Namespace eBOOK.DataLayer
         ''' <remarks>Generado</remarks>
         Public Function Delete() As Int32
             Try
-                Dim x As Integer = CInt(SqlHelper.ExecuteScalar(String.Format("DELETE FROM BK_3_TMPL_NUM WHERE  ID_NUMERO = {0}", Me._id_Num), ConnectionString))
-                Return x
+                Return CInt(SqlHelper.ExecuteScalar(String.Format("DELETE FROM BK_3_TMPL_NUM WHERE  ID_NUMERO = {0}", Me._id_Num), ConnectionString))
             Catch ex As Exception
                 Dim err As String = String.Format("Error en Funcion Delete {0}", ex.Message)
                 Console.WriteLine(err)

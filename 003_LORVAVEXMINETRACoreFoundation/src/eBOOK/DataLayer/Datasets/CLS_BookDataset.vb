@@ -153,8 +153,7 @@ Public Class CLS_BookDataset
         Try
             ' Creando un Adaptador que se utiliza para determinar el nombre de las columnas
             ' del header table
-            Dim MyTableName As String = GetHeaderTableName(BookId, Me.ConnectionString)
-            Me.TableName = MyTableName
+            Me.TableName = GetHeaderTableName(BookId, Me.ConnectionString)
 
             Dim Sq_Hd As New StringBuilder
             Sq_Hd.AppendFormat("SELECT * FROM [{0}] ", Me.TableName)
@@ -207,8 +206,7 @@ Public Class CLS_BookDataset
         Try
             ' Creando un Adaptador que se utiliza para determinar el nombre de las columnas
             ' del header table
-            Dim MyTableName As String = GetHeaderTableName(BookId, Transaction)
-            Me.TableName = MyTableName
+            Me.TableName = GetHeaderTableName(BookId, Transaction)
 
             Dim Sq_Hd As New StringBuilder
             Sq_Hd.AppendFormat("SELECT * FROM [{0}] ", Me.TableName)
@@ -420,8 +418,7 @@ Public Class CLS_BookDataset
 
     Private Sub AddNewBookDetails_Det(ByVal BookId As Integer, ByVal DesiredFilter As String)
         Try
-            Dim MyTableName As String = GetDetailTableName(BookId, ConnectionString)
-            Me.TableNameDet = MyTableName
+            Me.TableNameDet = GetDetailTableName(BookId, ConnectionString)
 
             Dim Sq_Hd As New StringBuilder
             Sq_Hd.AppendFormat("SELECT * FROM [{0}] ", Me.TableNameDet)

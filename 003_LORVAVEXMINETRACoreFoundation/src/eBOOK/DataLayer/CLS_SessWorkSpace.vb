@@ -62,11 +62,11 @@ Public Class CLS_SessWorkSpace
                 Throw New Exception("No pudo obtenerse el registro de opciones de barra")
             End If
         Catch ex As Exception
-            Dim W As String = "SessWorkSpace()." + ex.Message
-            Console.WriteLine(W)
+            Dim err As String = "SessWorkSpace()." + ex.Message
+            Console.WriteLine(err)
             ' Callers get a plain Exception that carries only the prefixed message, not the
             ' original exception type.
-            Throw New Exception(W)
+            Throw New Exception(err)
         End Try
     End Sub
 
@@ -108,9 +108,9 @@ Public Class CLS_SessWorkSpace
             Id = SQLDisconectedSchema.ExecuteScalar(Me.GetInsertScript() & "; SELECT SCOPE_IDENTITY()", CONFIG.SystemConnectionString)
             Return Id
         Catch ex As Exception
-            Dim W As String = "SessWorkSpace.Insert." + ex.Message
-            Console.WriteLine(W)
-            Throw New Exception(W)
+            Dim err As String = "SessWorkSpace.Insert." + ex.Message
+            Console.WriteLine(err)
+            Throw New Exception(err)
         End Try
     End Function
 
@@ -136,9 +136,9 @@ Public Class CLS_SessWorkSpace
                   " ADIT_INFO3 = '" & Funciones.sqlEscape(Me.Aditional_Info3) & "' WHERE Id = " & Me.Id & " "
             Return SQL
         Catch ex As Exception
-            Dim W As String = "CLS_SessWorkSpace.GetUpdateScript():" + ex.Message
-            Console.WriteLine(W)
-            Throw New Exception(W)
+            Dim err As String = "CLS_SessWorkSpace.GetUpdateScript():" + ex.Message
+            Console.WriteLine(err)
+            Throw New Exception(err)
         End Try
     End Function
 
@@ -148,9 +148,9 @@ Public Class CLS_SessWorkSpace
             Id = SQLDisconectedSchema.ExecuteScalar(Me.GetUpdateScript() & "; SELECT Id FROM eb_sess_workspace WHERE Id = " & Me.Id, CONFIG.SystemConnectionString)
             Return Id
         Catch ex As Exception
-            Dim W As String = "SessWorkSpace.Update():" + ex.Message
-            Console.WriteLine(W)
-            Throw New Exception(W)
+            Dim err As String = "SessWorkSpace.Update():" + ex.Message
+            Console.WriteLine(err)
+            Throw New Exception(err)
         End Try
     End Function
 
@@ -234,9 +234,9 @@ Public Class CLS_SessWorkSpace
                 Throw New Exception("Sesión de trabajo no especificada")
             End If
         Catch ex As Exception
-            Dim W As String = "CLS_SessWorkSpace.FindBy: " + ex.Message
-            Console.WriteLine(W)
-            Throw New Exception(W)
+            Dim err As String = "CLS_SessWorkSpace.FindBy: " + ex.Message
+            Console.WriteLine(err)
+            Throw New Exception(err)
         End Try
     End Function
 #End Region

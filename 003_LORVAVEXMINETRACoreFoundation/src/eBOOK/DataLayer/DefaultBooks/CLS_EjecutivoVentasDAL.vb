@@ -28,9 +28,9 @@ Public Class CLS_EjecutivoVentasDAL
             ' Set before the lookup below, which passes it to CLS_MAESTRA.
             Me.ConnectionString = CONFIG.SystemConnectionString
             If String.IsNullOrWhiteSpace(Me.m_encabezadoTable) Then
-                Dim mstBP As New CLS_MAESTRA With {.ConnectionString = Me.ConnectionString}
-                Me.m_encabezadoTable = mstBP.GetHeaderTableName(BookName)
-                Me.m_detalleTable = mstBP.GetDetailTableName(BookName)
+                Dim Maestra As New CLS_MAESTRA With {.ConnectionString = Me.ConnectionString}
+                Me.m_encabezadoTable = Maestra.GetHeaderTableName(BookName)
+                Me.m_detalleTable = Maestra.GetDetailTableName(BookName)
             End If
         Else
             ' Raised when CONFIG is Nothing or its connection string is empty; whitespace-only

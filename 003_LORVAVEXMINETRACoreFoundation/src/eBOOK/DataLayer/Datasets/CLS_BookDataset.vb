@@ -140,8 +140,8 @@ Public Class CLS_BookDataset
 
 #Region "ROW DATA"
 
-    Private bt As SqlDataAdapter  ' Header Table Adapter
-    Private bu As SqlDataAdapter  ' Details Table Adapter
+    Private HeaderAdapter As SqlDataAdapter  ' Header Table Adapter
+    Private DetailsAdapter As SqlDataAdapter  ' Details Table Adapter
 
     ''' <summary>
     ''' Adding a new Book
@@ -166,25 +166,25 @@ Public Class CLS_BookDataset
             If SqlHelper.CHKConnections IsNot Nothing Then
                 Dim MyConnectionAndTransaction As Tuple(Of SqlConnection, SqlTransaction) = SqlHelper.GetCHKConnections(Me.ConnectionString)
                 Dim Sq_Hd_Command As New SqlClient.SqlCommand(Sq_Hd.ToString, MyConnectionAndTransaction.Item1, MyConnectionAndTransaction.Item2)
-                Me.bt = New SqlClient.SqlDataAdapter(Sq_Hd_Command)
+                Me.HeaderAdapter = New SqlClient.SqlDataAdapter(Sq_Hd_Command)
             Else
-                Me.bt = New SqlClient.SqlDataAdapter(Sq_Hd.ToString, Me.ConnectionString)
+                Me.HeaderAdapter = New SqlClient.SqlDataAdapter(Sq_Hd.ToString, Me.ConnectionString)
             End If
 
-            Dim cmdBldr As New SqlCommandBuilder(bt)
+            Dim cmdBldr As New SqlCommandBuilder(HeaderAdapter)
             Try
                 ' Especificando el SQL Quote Character
                 cmdBldr.QuotePrefix = "["
                 cmdBldr.QuoteSuffix = "]"
 
-                bt.SelectCommand.CommandTimeout = "40"
-                bt.InsertCommand = CLS_BookDataAdapter.GetBookInsertCommand(cmdBldr.GetInsertCommand(True))
-                bt.InsertCommand.CommandTimeout = "40"
-                bt.DeleteCommand = CLS_BookDataAdapter.GetBookDeleteCommand(Me.TableName, cmdBldr.GetDeleteCommand(True))
-                bt.UpdateCommand = CLS_BookDataAdapter.GetBookUpdateCommand(cmdBldr.GetUpdateCommand(True))
+                HeaderAdapter.SelectCommand.CommandTimeout = "40"
+                HeaderAdapter.InsertCommand = CLS_BookDataAdapter.GetBookInsertCommand(cmdBldr.GetInsertCommand(True))
+                HeaderAdapter.InsertCommand.CommandTimeout = "40"
+                HeaderAdapter.DeleteCommand = CLS_BookDataAdapter.GetBookDeleteCommand(Me.TableName, cmdBldr.GetDeleteCommand(True))
+                HeaderAdapter.UpdateCommand = CLS_BookDataAdapter.GetBookUpdateCommand(cmdBldr.GetUpdateCommand(True))
 
                 Me.HeaderTable = New DataTable("Master")
-                Me.bt.Fill(Me.HeaderTable)
+                Me.HeaderAdapter.Fill(Me.HeaderTable)
 
                 Me.HeaderTable.Columns("IdBook").DefaultValue = BookId
                 Me.HeaderTable.Columns("EntryBy").DefaultValue = 0
@@ -217,29 +217,29 @@ Public Class CLS_BookDataset
             End If
 
             Dim Sq_Hd_Command As New SqlClient.SqlCommand(Sq_Hd.ToString, Transaction.Transaction.Connection, Transaction.Transaction)
-            Me.bt = New SqlClient.SqlDataAdapter(Sq_Hd_Command)
+            Me.HeaderAdapter = New SqlClient.SqlDataAdapter(Sq_Hd_Command)
 
-            Dim cmdBldr As New SqlCommandBuilder(bt)
+            Dim cmdBldr As New SqlCommandBuilder(HeaderAdapter)
             Try
 
                 ' Especificando el SQL Quote Character
                 cmdBldr.QuotePrefix = "["
                 cmdBldr.QuoteSuffix = "]"
 
-                bt.SelectCommand.CommandTimeout = "40"
-                bt.SelectCommand.Transaction = Transaction.Transaction
+                HeaderAdapter.SelectCommand.CommandTimeout = "40"
+                HeaderAdapter.SelectCommand.Transaction = Transaction.Transaction
 
-                bt.InsertCommand = CLS_BookDataAdapter.GetBookInsertCommand(cmdBldr.GetInsertCommand(True))
-                bt.InsertCommand.CommandTimeout = "40"
-                bt.InsertCommand.Transaction = Transaction.Transaction
+                HeaderAdapter.InsertCommand = CLS_BookDataAdapter.GetBookInsertCommand(cmdBldr.GetInsertCommand(True))
+                HeaderAdapter.InsertCommand.CommandTimeout = "40"
+                HeaderAdapter.InsertCommand.Transaction = Transaction.Transaction
 
-                bt.DeleteCommand = CLS_BookDataAdapter.GetBookDeleteCommand(Me.TableName, cmdBldr.GetDeleteCommand(True))
-                bt.DeleteCommand.Transaction = Transaction.Transaction
-                bt.UpdateCommand = CLS_BookDataAdapter.GetBookUpdateCommand(cmdBldr.GetUpdateCommand(True))
-                bt.UpdateCommand.Transaction = Transaction.Transaction
+                HeaderAdapter.DeleteCommand = CLS_BookDataAdapter.GetBookDeleteCommand(Me.TableName, cmdBldr.GetDeleteCommand(True))
+                HeaderAdapter.DeleteCommand.Transaction = Transaction.Transaction
+                HeaderAdapter.UpdateCommand = CLS_BookDataAdapter.GetBookUpdateCommand(cmdBldr.GetUpdateCommand(True))
+                HeaderAdapter.UpdateCommand.Transaction = Transaction.Transaction
 
                 Me.HeaderTable = New DataTable("Master")
-                Me.bt.Fill(Me.HeaderTable)
+                Me.HeaderAdapter.Fill(Me.HeaderTable)
 
                 Me.HeaderTable.Columns("IdBook").DefaultValue = BookId
                 Me.HeaderTable.Columns("EntryBy").DefaultValue = 0
@@ -265,9 +265,9 @@ Public Class CLS_BookDataset
     Public Sub FillTable(ByVal predefinedFilter As String)
         Try
             If Not String.IsNullOrEmpty(Me.TableName) AndAlso Not Me.HeaderTable Is Nothing Then
-                Me.bt.SelectCommand.CommandText = String.Format("SELECT * FROM [{0}] {1}", Me.TableName, IIf(Not predefinedFilter.Trim = String.Empty, String.Concat("WHERE ", predefinedFilter), String.Empty))
+                Me.HeaderAdapter.SelectCommand.CommandText = String.Format("SELECT * FROM [{0}] {1}", Me.TableName, IIf(Not predefinedFilter.Trim = String.Empty, String.Concat("WHERE ", predefinedFilter), String.Empty))
                 Me.HeaderTable.Clear()
-                Me.bt.Fill(Me.HeaderTable)
+                Me.HeaderAdapter.Fill(Me.HeaderTable)
                 Me.HeaderTable.AcceptChanges()
             End If
         Catch ex As Exception
@@ -326,19 +326,19 @@ Public Class CLS_BookDataset
             End If
 
             ' TransaCTION.
-            Me.bt.InsertCommand.Connection = MyConn
-            Me.bt.UpdateCommand.Connection = MyConn
-            Me.bt.DeleteCommand.Connection = MyConn
-            Me.bt.InsertCommand.Transaction = MyTrans
-            Me.bt.UpdateCommand.Transaction = MyTrans
-            Me.bt.DeleteCommand.Transaction = MyTrans
+            Me.HeaderAdapter.InsertCommand.Connection = MyConn
+            Me.HeaderAdapter.UpdateCommand.Connection = MyConn
+            Me.HeaderAdapter.DeleteCommand.Connection = MyConn
+            Me.HeaderAdapter.InsertCommand.Transaction = MyTrans
+            Me.HeaderAdapter.UpdateCommand.Transaction = MyTrans
+            Me.HeaderAdapter.DeleteCommand.Transaction = MyTrans
 
             If Not SqlHelper.CHKConnections Is Nothing Then
-                Me.bt.Update(Me.HeaderTable)
+                Me.HeaderAdapter.Update(Me.HeaderTable)
                 Call Me.UpdateDetails(MyConn, MyTrans)
             Else
                 Try
-                    Me.bt.Update(Me.HeaderTable)
+                    Me.HeaderAdapter.Update(Me.HeaderTable)
                     Call Me.UpdateDetails(MyConn, MyTrans)
                     MyTrans.Commit()
                 Catch ex As Exception
@@ -393,13 +393,13 @@ Public Class CLS_BookDataset
             End If
 
             ' TransaCTION.
-            Me.bt.InsertCommand.Connection = Transaction.Connection
-            Me.bt.UpdateCommand.Connection = Transaction.Connection
-            Me.bt.DeleteCommand.Connection = Transaction.Connection
-            Me.bt.InsertCommand.Transaction = Transaction.Transaction
-            Me.bt.UpdateCommand.Transaction = Transaction.Transaction
-            Me.bt.DeleteCommand.Transaction = Transaction.Transaction
-            Me.bt.Update(Me.HeaderTable)
+            Me.HeaderAdapter.InsertCommand.Connection = Transaction.Connection
+            Me.HeaderAdapter.UpdateCommand.Connection = Transaction.Connection
+            Me.HeaderAdapter.DeleteCommand.Connection = Transaction.Connection
+            Me.HeaderAdapter.InsertCommand.Transaction = Transaction.Transaction
+            Me.HeaderAdapter.UpdateCommand.Transaction = Transaction.Transaction
+            Me.HeaderAdapter.DeleteCommand.Transaction = Transaction.Transaction
+            Me.HeaderAdapter.Update(Me.HeaderTable)
 
             If Not String.IsNullOrEmpty(script) Then
                 Throw New Exception(script)
@@ -431,12 +431,12 @@ Public Class CLS_BookDataset
             If SqlHelper.CHKConnections IsNot Nothing Then
                 Dim MyConnectionAndTransaction As Tuple(Of SqlConnection, SqlTransaction) = SqlHelper.GetCHKConnections(Me.ConnectionString)
                 Dim dsCMD As New SqlClient.SqlCommand(Sq_Hd.ToString, MyConnectionAndTransaction.Item1, MyConnectionAndTransaction.Item2)
-                Me.bu = New SqlClient.SqlDataAdapter(dsCMD)
+                Me.DetailsAdapter = New SqlClient.SqlDataAdapter(dsCMD)
 
                 Dim bta_CMD As New SqlClient.SqlCommand(Sq_Hd_Command, MyConnectionAndTransaction.Item1, MyConnectionAndTransaction.Item2)
                 bta = New SqlClient.SqlDataAdapter(bta_CMD)
             Else
-                Me.bu = New SqlClient.SqlDataAdapter(Sq_Hd.ToString, Me.ConnectionString)
+                Me.DetailsAdapter = New SqlClient.SqlDataAdapter(Sq_Hd.ToString, Me.ConnectionString)
                 bta = New SqlClient.SqlDataAdapter(Sq_Hd_Command, Me.ConnectionString)
             End If
 
@@ -447,14 +447,14 @@ Public Class CLS_BookDataset
                 cmdBldr.QuotePrefix = "["
                 cmdBldr.QuoteSuffix = "]"
 
-                Me.bu.SelectCommand.CommandTimeout = "40"
-                Me.bu.InsertCommand = CLS_BookDataAdapter.GetBookDetInsertCommand(cmdBldr.GetInsertCommand(True))
-                Me.bu.InsertCommand.CommandTimeout = "40"
-                Me.bu.DeleteCommand = CLS_BookDataAdapter.GetBookDetDeleteCommand(Me.TableNameDet, cmdBldr.GetDeleteCommand(True))
-                Me.bu.UpdateCommand = CLS_BookDataAdapter.GetBookDetUpdateCommand(cmdBldr.GetUpdateCommand(True))
+                Me.DetailsAdapter.SelectCommand.CommandTimeout = "40"
+                Me.DetailsAdapter.InsertCommand = CLS_BookDataAdapter.GetBookDetInsertCommand(cmdBldr.GetInsertCommand(True))
+                Me.DetailsAdapter.InsertCommand.CommandTimeout = "40"
+                Me.DetailsAdapter.DeleteCommand = CLS_BookDataAdapter.GetBookDetDeleteCommand(Me.TableNameDet, cmdBldr.GetDeleteCommand(True))
+                Me.DetailsAdapter.UpdateCommand = CLS_BookDataAdapter.GetBookDetUpdateCommand(cmdBldr.GetUpdateCommand(True))
 
                 Me.DetailsTable = New DataTable("Detail")
-                Me.bu.Fill(Me.DetailsTable)
+                Me.DetailsAdapter.Fill(Me.DetailsTable)
 
                 Me.DetailsTable.Columns("deleted").DefaultValue = 0
                 Me.DetailsTable.Columns("ShowedName").DefaultValue = 0
@@ -561,14 +561,14 @@ Public Class CLS_BookDataset
             End If
 
             ' TransaCTION.
-            Me.bu.InsertCommand.Connection = pConnection
-            Me.bu.UpdateCommand.Connection = pConnection
-            Me.bu.DeleteCommand.Connection = pConnection
-            Me.bu.InsertCommand.Transaction = pTransaction
-            Me.bu.UpdateCommand.Transaction = pTransaction
-            Me.bu.DeleteCommand.Transaction = pTransaction
+            Me.DetailsAdapter.InsertCommand.Connection = pConnection
+            Me.DetailsAdapter.UpdateCommand.Connection = pConnection
+            Me.DetailsAdapter.DeleteCommand.Connection = pConnection
+            Me.DetailsAdapter.InsertCommand.Transaction = pTransaction
+            Me.DetailsAdapter.UpdateCommand.Transaction = pTransaction
+            Me.DetailsAdapter.DeleteCommand.Transaction = pTransaction
 
-            Me.bu.Update(Me.DetailsTable)
+            Me.DetailsAdapter.Update(Me.DetailsTable)
         Catch ex As Exception
             Dim errMsg As String = String.Format(CLS_GLOBAL_INTERNATIONALIZATION.GetEbookMsg(3), ex.Message)
             Console.WriteLine(errMsg)

@@ -23,12 +23,12 @@ Public Class CLS_BookDataset
         Call AddNewBook(BookId, DesiredFilter, String.Empty)
     End Sub
 
-    Public Sub New(ByVal BookId As Integer, ByVal DesiredFilter As String, ByVal OderString As String, ByVal LoadDetails As Boolean)
+    Public Sub New(ByVal BookId As Integer, ByVal DesiredFilter As String, ByVal OrderString As String, ByVal LoadDetails As Boolean)
         Call SetConnectionString()
         If LoadDetails Then
-            Call AddNewBookWithDetails(BookId, DesiredFilter, OderString)
+            Call AddNewBookWithDetails(BookId, DesiredFilter, OrderString)
         Else
-            Call AddNewBook(BookId, DesiredFilter, OderString)
+            Call AddNewBook(BookId, DesiredFilter, OrderString)
         End If
     End Sub
 

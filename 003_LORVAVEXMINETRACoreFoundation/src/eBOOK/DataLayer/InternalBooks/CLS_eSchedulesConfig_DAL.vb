@@ -244,7 +244,6 @@ Namespace eBOOK.DataLayer.InternalBooks
         Function GetSimpleHelpTable() As DataTable
             Try
                 Dim TableName As String
-                Dim DataTable As DataTable
 
                 With New CLS_MAESTRA With {.ConnectionString = Me.ConnectionString}
                     TableName = .GetHeaderTableName(BookName)
@@ -252,9 +251,7 @@ Namespace eBOOK.DataLayer.InternalBooks
 
                 If String.IsNullOrWhiteSpace(TableName) Then Throw New Exception(String.Format("El libro [{0}] no esta definido correctamente", BookName))
 
-                DataTable = SqlHelper.ExecuteDatatable(String.Format("SELECT ID_CONFIG, CLAVE, NOMBRE FROM {0} WHERE F_OUTOFINTERVAL = 0", TableName), Me.ConnectionString)
-
-                Return DataTable
+                Return SqlHelper.ExecuteDatatable(String.Format("SELECT ID_CONFIG, CLAVE, NOMBRE FROM {0} WHERE F_OUTOFINTERVAL = 0", TableName), Me.ConnectionString)
 
             Catch ex As Exception
                 Throw New Exception(String.Format("El método 'GetSimpleHelpTable()' presentó el siguiente error: {0}.", ex.Message))
@@ -729,7 +726,6 @@ Namespace eBOOK.DataLayer.InternalBooks
         Function GetDate_Types(ByVal Id As Integer) As DataTable
             Try
                 Dim TableName As String
-                Dim DataTable As DataTable
 
                 With New CLS_MAESTRA With {.ConnectionString = Me.ConnectionString}
                     TableName = .GetHeaderTableName(BookName)
@@ -737,9 +733,7 @@ Namespace eBOOK.DataLayer.InternalBooks
 
                 If String.IsNullOrWhiteSpace(TableName) Then Throw New Exception(String.Format("El libro [{0}] no esta definido correctamente", BookName))
 
-                DataTable = SqlHelper.ExecuteDatatable(String.Format("SELECT ID_CONFIG, CLAVE, NOMBRE FROM {0} WHERE ID_CONFIG = {1}", TableName, Id), Me.ConnectionString)
-
-                Return DataTable
+                Return SqlHelper.ExecuteDatatable(String.Format("SELECT ID_CONFIG, CLAVE, NOMBRE FROM {0} WHERE ID_CONFIG = {1}", TableName, Id), Me.ConnectionString)
 
             Catch ex As Exception
                 Throw New Exception(String.Format("El método 'GetDate_Types()' presentó el siguiente error: {0}.", ex.Message))

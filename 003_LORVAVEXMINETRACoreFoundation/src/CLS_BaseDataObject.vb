@@ -34,18 +34,18 @@ Public Class CLS_BaseDataObject
         Dim myconn As New SqlClient.SqlConnection(ConnectionString)
         myconn.Open()
         Dim mycmd As New SqlClient.SqlCommand(CommandText, myconn)
-        Dim R As Integer
+        Dim result As Integer
         Try
             ' 120 seconds here and in ExecuteScalar, against 480 in ExecuteDatatable.
             mycmd.CommandTimeout = 120
             If ParamNames IsNot Nothing Then CreateParameters(mycmd, ParamNames, ParamValues)
-            R = mycmd.ExecuteNonQuery
+            result = mycmd.ExecuteNonQuery
         Finally
             myconn.Close()
             If myconn IsNot Nothing Then myconn.Dispose()
             If mycmd IsNot Nothing Then mycmd.Dispose()
         End Try
-        Return R
+        Return result
     End Function
     Public Function ExecuteScalar(ByVal CommandText As String, ByVal ParamNames As String(), ByVal ParamValues As Object()) As Object
         Dim myconn As New SqlClient.SqlConnection(ConnectionString)

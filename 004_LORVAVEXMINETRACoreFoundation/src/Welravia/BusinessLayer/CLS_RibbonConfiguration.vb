@@ -12,20 +12,20 @@ Public Class CLS_RibbonConfiguration
     ''' <summary>
     ''' Each instance of this class creates its own data-layer object.
     ''' </summary>
-    Private Property CDR As New LORVAVEX.MINETRA.CoreFoundation.Welravia.DataLayer.CLS_RibbonConfiguration
+    Private Property RibbonData As New LORVAVEX.MINETRA.CoreFoundation.Welravia.DataLayer.CLS_RibbonConfiguration
 
 #Region "Ribbon Configuration"
     Public Function GetSimpleTable() As DataTable
-        Return CDR.GetSimpleTable
+        Return RibbonData.GetSimpleTable
     End Function
     Public Function GetUnassignedOptionMenu() As DataTable
-        Return CDR.GetUnassignedOptionMenu
+        Return RibbonData.GetUnassignedOptionMenu
     End Function
     Public Function GetOptionMenu() As DataTable
-        Return CDR.GetOptionMenu
+        Return RibbonData.GetOptionMenu
     End Function
     Public Function PageAlreadyExists(PageName As String) As Boolean
-        Return CDR.PageAlreadyExists(PageName)
+        Return RibbonData.PageAlreadyExists(PageName)
     End Function
     Public Function GetMenuOptionId(OptionName As String, Menu As DataTable) As Integer
         If Menu IsNot Nothing Then
@@ -85,16 +85,16 @@ Public Class CLS_RibbonConfiguration
     End Function
 
     Public Function InsertChild(RibbonConfigurationInfo As CLS_RibbonConfigurationInfo) As Integer
-        Return CDR.InsertChild(RibbonConfigurationInfo)
+        Return RibbonData.InsertChild(RibbonConfigurationInfo)
     End Function
 
 
     Public Function InsertParent(RibbonConfigurationInfo As CLS_RibbonConfigurationInfo) As Integer
-        Return CDR.InsertParent(RibbonConfigurationInfo)
+        Return RibbonData.InsertParent(RibbonConfigurationInfo)
     End Function
 
     Public Function GetPageConfiguration(PageName As String, Optional ProgramCode As String = Nothing)
-        Return CDR.GetPageConfiguration(PageName, ProgramCode)
+        Return RibbonData.GetPageConfiguration(PageName, ProgramCode)
     End Function
 #End Region
 
@@ -109,7 +109,7 @@ Public Class CLS_RibbonConfiguration
             .ProgramCode = ProgramCode
             ' The lookup key is program code, item type, description and parent, so calling again
             ' returns the existing page instead of adding a duplicate.
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             If .Id <= 0 Then
                 .Id = InsertParent(RibbonConfigurationInfo)
             End If
@@ -125,14 +125,14 @@ Public Class CLS_RibbonConfiguration
             .Order = Order
             .ItemType = 3
             .ProgramCode = ProgramCode
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
         End With
         If RibbonConfigurationInfo.Id <= 0 Then
             RibbonConfigurationInfo.Id = InsertParent(RibbonConfigurationInfo)
         Else
-            Dim currentOrder As Integer = Me.CDR.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
+            Dim currentOrder As Integer = Me.RibbonData.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
             If RibbonConfigurationInfo.Order <> currentOrder Then
-                Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+                Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
             End If
         End If
         Return RibbonConfigurationInfo.Id
@@ -145,20 +145,20 @@ Public Class CLS_RibbonConfiguration
             With RibbonConfigurationInfo
                 ' MenuOptionId is stored only when the item is inserted. For an existing item the
                 ' only value that can change is its order.
-                .MenuOptionId = Me.CDR.GetOptionMenu(OptionName, ProgramCode)
+                .MenuOptionId = Me.RibbonData.GetOptionMenu(OptionName, ProgramCode)
                 .Descripcion = OptionName
                 .ItemType = 5
                 .Order = pageOrder
                 .ParentId = GroupId
                 .ProgramCode = ProgramCode
-                .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+                .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             End With
             If RibbonConfigurationInfo.Id <= 0 Then
                 RibbonConfigurationInfo.Id = InsertChild(RibbonConfigurationInfo)
             Else
-                Dim currentOrder As Integer = Me.CDR.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
+                Dim currentOrder As Integer = Me.RibbonData.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
                 If RibbonConfigurationInfo.Order <> currentOrder Then
-                    Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+                    Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
                 End If
             End If
             ' This counter advances for every name in the list, so each item's order equals its
@@ -168,15 +168,15 @@ Public Class CLS_RibbonConfiguration
     End Sub
 
     Public Sub RibbonRemoveEmptyGroups(PageId As Integer)
-        CDR.RibbonRemoveEmptyGroups(PageId)
+        RibbonData.RibbonRemoveEmptyGroups(PageId)
     End Sub
 
     Public Sub RibbonRemoveMissingItems(GroupId As Integer, CurrentOptionsList As List(Of String))
-        CDR.RibbonRemoveMissingItems(GroupId, CurrentOptionsList)
+        RibbonData.RibbonRemoveMissingItems(GroupId, CurrentOptionsList)
     End Sub
 
     Public Sub RibbonFixGroupProgramCode(PageId As Integer, ProgramCode As String)
-        CDR.RibbonFixGroupProgramCode(PageId, ProgramCode)
+        RibbonData.RibbonFixGroupProgramCode(PageId, ProgramCode)
     End Sub
 
     Public Sub RibbonCleanObsoleteGroup(PageId As Integer, GroupName As String, ProgramCode As String)
@@ -188,18 +188,18 @@ Public Class CLS_RibbonConfiguration
             .Order = 9999
             .ProgramCode = ProgramCode
             ' Order is not part of the lookup key, so 9999 only matters for the update below.
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
         End With
         ' When no such group exists under the page, nothing is removed or reordered.
         If RibbonConfigurationInfo.Id > 0 Then
             Me.RibbonRemoveMissingItems(RibbonConfigurationInfo.Id, Nothing)
-            Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+            Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
         End If
     End Sub
 
     Public Function RibbonGetElementById(Id As Integer) As CLS_RibbonConfigurationInfo
         Try
-            Dim RibbonConfigurationInfo As CLS_RibbonConfigurationInfo = CDR.RibbonGetElementById(Id)
+            Dim RibbonConfigurationInfo As CLS_RibbonConfigurationInfo = RibbonData.RibbonGetElementById(Id)
             Return RibbonConfigurationInfo
         Catch ex As Exception
             ' The new exception carries only the message of the data-layer exception.
@@ -211,7 +211,7 @@ Public Class CLS_RibbonConfiguration
         Dim RibbonId As Integer
         Try
             With RibbonConfigurationInfo
-                RibbonId = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+                RibbonId = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             End With
             Return RibbonId
         Catch ex As Exception
@@ -221,7 +221,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Function FindProgramCodeItem(ItemId As Integer) As String
         Try
-            Dim programCode As String = CDR.FindProgramCodeItem(ItemId)
+            Dim programCode As String = RibbonData.FindProgramCodeItem(ItemId)
             Return programCode
         Catch ex As Exception
             Throw New Exception(String.Format("Error al obtener Informaci" & Chr(243) & "n del Ribbon: {0}", ex.Message))
@@ -234,9 +234,9 @@ Public Class CLS_RibbonConfiguration
                 ' A positive Id means the row is already stored and is updated. Otherwise it is
                 ' inserted and the new id is returned.
                 If RibbonConfigurationInfo.Id > 0 Then
-                    Return CDR.UpdateParent(RibbonConfigurationInfo)
+                    Return RibbonData.UpdateParent(RibbonConfigurationInfo)
                 Else
-                    Dim IdElement As Integer = CDR.InsertParent(RibbonConfigurationInfo)
+                    Dim IdElement As Integer = RibbonData.InsertParent(RibbonConfigurationInfo)
                     Return IdElement
                 End If
             End If
@@ -250,7 +250,7 @@ Public Class CLS_RibbonConfiguration
             ' Insert or update is chosen by Id, as in SaveParents, but this method has no null
             ' check.
             If RibbonConfigurationInfo.Id > 0 Then
-                Return CDR.UpdateChild(RibbonConfigurationInfo)
+                Return RibbonData.UpdateChild(RibbonConfigurationInfo)
             Else
                 Dim IdElement As Integer = Me.InsertChild(RibbonConfigurationInfo)
                 Return IdElement
@@ -269,7 +269,7 @@ Public Class CLS_RibbonConfiguration
             If ListItems IsNot Nothing Then
                 ' A null or empty list never reaches the data layer.
                 If ListItems.Count > 0 Then
-                    CDR.RibbonRemoveItems(ListItems)
+                    RibbonData.RibbonRemoveItems(ListItems)
                 End If
             End If
         Catch ex As Exception
@@ -281,7 +281,7 @@ Public Class CLS_RibbonConfiguration
         Try
             If ListItems IsNot Nothing Then
                 If ListItems.Count > 0 Then
-                    CDR.RibbonRemoveItems(PrograCode, ListItems)
+                    RibbonData.RibbonRemoveItems(PrograCode, ListItems)
                 End If
             End If
         Catch ex As Exception
@@ -291,7 +291,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Sub RibbonRemoveEmtyPagesAndGroups()
         Try
-            Me.CDR.RibbonRemoveEmtyPagesAndGroups()
+            Me.RibbonData.RibbonRemoveEmtyPagesAndGroups()
         Catch ex As Exception
             Throw New Exception(String.Format("Error al eliminar: {0}", ex.Message))
         End Try

@@ -10,23 +10,23 @@ Public Class CLS_ClientConfiguration
 
     Public Property ConnectionString As String
         Get
-            Return LogData.ConnectionString
+            Return ConfigData.ConnectionString
         End Get
         Set(value As String)
-            LogData.ConnectionString = value
+            ConfigData.ConnectionString = value
         End Set
     End Property
 
     Public Function GetConfig() As CLS_WelraviaConfigurationInfo
         If [GLOBAL].LoadFromDbMinetra Then
-            Return LogData.GetConfigDbMinetra()
+            Return ConfigData.GetConfigDbMinetra()
         Else
-            Return LogData.GetConfig()
+            Return ConfigData.GetConfig()
         End If
     End Function
 
     Public Function GetConfig(UserName As String) As CLS_WelraviaConfigurationInfo
-        Return LogData.GetConfig(UserName)
+        Return ConfigData.GetConfig(UserName)
     End Function
 
     ''' <summary>
@@ -35,15 +35,15 @@ Public Class CLS_ClientConfiguration
     ''' </summary>
     Public Function Save(ConfigInfo As CLS_WelraviaConfigurationInfo) As Integer
         If ConfigInfo.Id = 0 Then
-            Return LogData.Insert(ConfigInfo)
+            Return ConfigData.Insert(ConfigInfo)
         Else
-            Return LogData.Update(ConfigInfo)
+            Return ConfigData.Update(ConfigInfo)
         End If
     End Function
 
     Public Function ClearImage() As Integer
         Try
-            Dim ConfigInfo = LogData.GetConfig(String.Empty)
+            Dim ConfigInfo = ConfigData.GetConfig(String.Empty)
             If Not ConfigInfo Is Nothing Then
                 If ConfigInfo.Id > 0 Then
                     ' A bound of -1 gives a zero-length array, not Nothing. Together with the
@@ -52,7 +52,7 @@ Public Class CLS_ClientConfiguration
                     Dim IMGDATA(-1) As Byte
                     ConfigInfo.Image = IMGDATA
                     ConfigInfo.ImageName = "logo.jpg"
-                    Return LogData.Update(ConfigInfo)
+                    Return ConfigData.Update(ConfigInfo)
                 End If
             End If
         Catch ex As Exception
@@ -87,7 +87,7 @@ Public Class CLS_ClientConfiguration
                         If File.Exists(ConfigPath) Then
                             ImageName = ConfigPath
                         Else
-                            Dim ImageData = LogData.GetImageData()
+                            Dim ImageData = ConfigData.GetImageData()
                             If Not ImageData Is Nothing AndAlso ImageData.Length > 0 Then
                                 CLS_FileAccess.WriteFile(ConfigPath, ImageData)
                                 ImageName = ConfigPath
@@ -121,7 +121,7 @@ Public Class CLS_ClientConfiguration
     Public Function InstallBackgroundImage(ImageFullPath As String) As Boolean
         Try
             If File.Exists(ImageFullPath) Then
-                Dim ConfigInfo = LogData.GetConfig(String.Empty)
+                Dim ConfigInfo = ConfigData.GetConfig(String.Empty)
                 If Not ConfigInfo Is Nothing AndAlso ConfigInfo.Id > 0 Then
                     If InStr(GetPublishedImageName(ConfigInfo), "logo.jpg") > 0 Then
                         ConfigInfo.Image = CLS_FileAccess.GetFileAsByteArray(ImageFullPath)
@@ -147,7 +147,7 @@ Public Class CLS_ClientConfiguration
     ''' </summary>
     Public Function InstallBackgroundImage(ImageBytes As Byte(), ImagePath As String) As Boolean
         Try
-            Dim ConfigInfo = LogData.GetConfig(String.Empty)
+            Dim ConfigInfo = ConfigData.GetConfig(String.Empty)
             If Not ConfigInfo Is Nothing AndAlso ConfigInfo.Id > 0 Then
                 If InStr(GetPublishedImageName(ConfigInfo), "logo.jpg") > 0 Then
                     ConfigInfo.Image = ImageBytes
@@ -167,13 +167,13 @@ Public Class CLS_ClientConfiguration
 
     Public Function ClearLogoImage() As Integer
         Try
-            Dim ConfigInfo = LogData.GetConfig(String.Empty)
+            Dim ConfigInfo = ConfigData.GetConfig(String.Empty)
             If Not ConfigInfo Is Nothing Then
                 If ConfigInfo.Id > 0 Then
                     Dim IMGDATA(-1) As Byte
                     ConfigInfo.LogoFileData = IMGDATA
                     ConfigInfo.LogoFileName = "logo.jpg"
-                    Return LogData.Update(ConfigInfo)
+                    Return ConfigData.Update(ConfigInfo)
                 End If
             End If
         Catch ex As Exception
@@ -198,7 +198,7 @@ Public Class CLS_ClientConfiguration
                     If File.Exists(TmpImageName) Then
                         ImageName = ConfigInfo.LogoFileName
                     Else
-                        Dim ImageData = LogData.GetLogoFileData()
+                        Dim ImageData = ConfigData.GetLogoFileData()
                         If Not ImageData Is Nothing AndAlso ImageData.Length > 0 Then
                             CLS_FileAccess.WriteFile(TmpImageName, ImageData)
                             ImageName = ConfigInfo.LogoFileName
@@ -214,13 +214,13 @@ Public Class CLS_ClientConfiguration
     End Function
 
     Public Function GetLogoFileData() As Byte()
-        Return LogData.GetLogoFileData()
+        Return ConfigData.GetLogoFileData()
     End Function
 
     Public Function InstallLogoImage(LogoFullPath As String) As Boolean
         Try
             If File.Exists(LogoFullPath) Then
-                Dim ConfigInfo = LogData.GetConfig(String.Empty)
+                Dim ConfigInfo = ConfigData.GetConfig(String.Empty)
                 If Not ConfigInfo Is Nothing AndAlso ConfigInfo.Id > 0 Then
                     ' The logo is replaced only while the default logo name is published.
                     If InStr(GetPublishedLogoImageName(ConfigInfo), "logo.jpg") > 0 Then
@@ -241,18 +241,18 @@ Public Class CLS_ClientConfiguration
     End Function
 
     Public Function UpdateTrainingProject(LastProductionProjectId As Integer) As Boolean
-        Return LogData.UpdateTrainingProject(LastProductionProjectId)
+        Return ConfigData.UpdateTrainingProject(LastProductionProjectId)
     End Function
 
     Public Function GetOptionType() As Integer
-        Return LogData.GetOptionType
+        Return ConfigData.GetOptionType
     End Function
 
     Public Function UpdateOptionTypeId() As Integer
-        Return LogData.UpdateOptionTypeId
+        Return ConfigData.UpdateOptionTypeId
     End Function
 
-    Private LogData As New DataLayer.CLS_CONFIG99
+    Private ConfigData As New DataLayer.CLS_CONFIG99
 
 End Class
 End Namespace

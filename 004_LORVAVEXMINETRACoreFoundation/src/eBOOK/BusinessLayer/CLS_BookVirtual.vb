@@ -3,7 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Common.DataLayer
 
 Namespace eBook.BusinessLayer
 Public Class CLS_BookVirtual
-    Private hx As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
+    Private BookData As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
     Private mFieldConfigurations As List(Of CLS_VirtualBookField)
     Public Property BookId As Integer
     Public Property BookName As String = String.Empty
@@ -42,10 +42,10 @@ Public Class CLS_BookVirtual
     Private Sub RetriveBookInfo(ByVal id As Integer)
         Try
             Dim TmpBook As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual(id)
-            hx = TmpBook
+            BookData = TmpBook
             ' A book counts as found only when its Id is positive and it has at least one key
             ' column; otherwise loading fails.
-            If Not (hx.Book.Id > 0 AndAlso hx.KeyCols.Length > 0) Then
+            If Not (BookData.Book.Id > 0 AndAlso BookData.KeyCols.Length > 0) Then
                 Throw New Exception(lp.RetriveBookInfoErrMes)
             End If
         Catch ex As Exception
@@ -61,9 +61,9 @@ Public Class CLS_BookVirtual
     Public Function Save() As Integer
         Try
             'Save book information
-            If hx Is Nothing Then hx = New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
+            If BookData Is Nothing Then BookData = New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
 
-            Dim tmpBook As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual = hx
+            Dim tmpBook As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual = BookData
             ' The name is copied only into a new book record; a loaded book keeps its stored name.
             If tmpBook.Book Is Nothing Then
                 tmpBook.Book = New EntityObjects.CLS_BookInfo
@@ -148,13 +148,13 @@ Public Class CLS_BookVirtual
     Public Function GetSimpleHelpTable() As DataTable
         ' Without a loaded book a fresh data-layer object is used, so this works on an instance
         ' made with the empty constructor.
-        If hx Is Nothing Then hx = New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
-        Return hx.GetSimpleHelpTable
+        If BookData Is Nothing Then BookData = New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual
+        Return BookData.GetSimpleHelpTable
     End Function
 
     Public Shared Function UpdateVirtualBook(ByVal BookId As Integer) As Integer
         Try
-            Dim TmpBook As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual = (New BusinessLayer.CLS_BookVirtual(BookId)).hx
+            Dim TmpBook As LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual = (New BusinessLayer.CLS_BookVirtual(BookId)).BookData
             If TmpBook.Book.IsVirtualBook Then
                 If TmpBook.KeyCols.Length > 0 Then
                     ' The first key column decides the refresh route: UseFile 1 refreshes from the

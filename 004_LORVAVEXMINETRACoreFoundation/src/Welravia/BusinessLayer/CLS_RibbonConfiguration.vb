@@ -61,15 +61,15 @@ Public Class CLS_RibbonConfiguration
 
                     ' Each new page gets one group with the page's own name, and all options go
                     ' under it.
-                    Dim rcfgInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 3, .ParentId = pageId, .ProgramCode = ProgramCode}
-                    Dim groupId As Integer = Me.InsertParent(rcfgInfo)
+                    Dim groupInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 3, .ParentId = pageId, .ProgramCode = ProgramCode}
+                    Dim groupId As Integer = Me.InsertParent(groupInfo)
 
                     Dim optionMenu As DataTable = Me.GetOptionMenu
                     Dim itemOrder As Integer = 0
-                    For Each O In OptionNames
-                        Dim M As Integer = Me.GetMenuOptionId(O, optionMenu)
-                        If M > 0 Then
-                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = O, .ItemType = 5, .MenuOptionId = M, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
+                    For Each optionName In OptionNames
+                        Dim menuOptionId As Integer = Me.GetMenuOptionId(optionName, optionMenu)
+                        If menuOptionId > 0 Then
+                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = optionName, .ItemType = 5, .MenuOptionId = menuOptionId, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
                             Me.InsertChild(childInfo)
                             ' The order only advances for options that resolved, so it stays
                             ' gapless. For A, unknown B and C the orders are 0 and 1.
@@ -139,7 +139,7 @@ Public Class CLS_RibbonConfiguration
     End Function
 
     Public Sub RibbonAddItems(GroupId As Integer, MenuOptions As List(Of String), ProgramCode As String)
-        Dim pageOrder As Integer = 0
+        Dim itemOrder As Integer = 0
         For Each OptionName In MenuOptions
             Dim RibbonConfigurationInfo As New CLS_RibbonConfigurationInfo
             With RibbonConfigurationInfo
@@ -148,7 +148,7 @@ Public Class CLS_RibbonConfiguration
                 .MenuOptionId = Me.RibbonData.GetOptionMenu(OptionName, ProgramCode)
                 .Descripcion = OptionName
                 .ItemType = 5
-                .Order = pageOrder
+                .Order = itemOrder
                 .ParentId = GroupId
                 .ProgramCode = ProgramCode
                 .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
@@ -163,7 +163,7 @@ Public Class CLS_RibbonConfiguration
             End If
             ' This counter advances for every name in the list, so each item's order equals its
             ' index in MenuOptions.
-            pageOrder += 1
+            itemOrder += 1
         Next
     End Sub
 
@@ -277,11 +277,11 @@ Public Class CLS_RibbonConfiguration
         End Try
     End Sub
 
-    Public Sub RibbonRemoveItems(PrograCode As String, ListItems As List(Of Integer))
+    Public Sub RibbonRemoveItems(ProgramCode As String, ListItems As List(Of Integer))
         Try
             If ListItems IsNot Nothing Then
                 If ListItems.Count > 0 Then
-                    RibbonData.RibbonRemoveItems(PrograCode, ListItems)
+                    RibbonData.RibbonRemoveItems(ProgramCode, ListItems)
                 End If
             End If
         Catch ex As Exception

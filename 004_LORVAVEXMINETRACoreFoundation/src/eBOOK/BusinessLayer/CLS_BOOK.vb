@@ -431,7 +431,7 @@ Public Class CLS_Book
     Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String) As Boolean
         Dim Result As Boolean = False
         Try
-            Dim ModuleName As String
+            Dim ExternalBookName As String
             If BookInfo IsNot Nothing Then
                 If BookInfo.projectId <> 0 Then
                     Dim projBl As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
@@ -443,8 +443,8 @@ Public Class CLS_Book
                     ' example, "PROJ.Invoices" gives "Invoices" and "A.B.C" gives "B.C". A name
                     ' without a "." raises an index error, which is rethrown as a wrapped
                     ' exception.
-                    ModuleName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
-                    BookInfo = objBook.GetBook(ModuleName)
+                    ExternalBookName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
+                    BookInfo = objBook.GetBook(ExternalBookName)
                     Result = True
                 End If
             End If
@@ -460,7 +460,7 @@ Public Class CLS_Book
     Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String, MinetraCorpConection As String) As Boolean
         Dim Result As Boolean = False
         Try
-            Dim ModuleName As String
+            Dim ExternalBookName As String
             If BookInfo IsNot Nothing Then
                 If BookInfo.projectId <> 0 Then
                     Dim projBl As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
@@ -468,8 +468,8 @@ Public Class CLS_Book
                     Dim connStrObject As Object = projBl.GetConnectionStringsObject(ProjectInfo)
                     OriginalConnectionString = connStrObject.MinetraCorpConnection
                     Dim objBook = New CLS_Book With {.ConnectionString = OriginalConnectionString}
-                    ModuleName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
-                    BookInfo = objBook.GetBook(ModuleName)
+                    ExternalBookName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
+                    BookInfo = objBook.GetBook(ExternalBookName)
                     Result = True
                 End If
             End If

@@ -457,14 +457,14 @@ Public Class CLS_Book
     ''' Same as the overload above, except the project record is read through the given connection
     ''' instead of the default one.
     ''' </summary>
-    Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String, MinetraCorpConection As String) As Boolean
+    Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String, MinetraCorpConnection As String) As Boolean
         Dim Result As Boolean = False
         Try
             Dim ExternalBookName As String
             If BookInfo IsNot Nothing Then
                 If BookInfo.projectId <> 0 Then
                     Dim projBl As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
-                    Dim ProjectInfo As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = CoreFoundation.Corp.BusinessLayer.CLS_Projects_BAL.GetProject(BookInfo.projectId, MinetraCorpConection)
+                    Dim ProjectInfo As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = CoreFoundation.Corp.BusinessLayer.CLS_Projects_BAL.GetProject(BookInfo.projectId, MinetraCorpConnection)
                     Dim connStrObject As Object = projBl.GetConnectionStringsObject(ProjectInfo)
                     OriginalConnectionString = connStrObject.MinetraCorpConnection
                     Dim objBook = New CLS_Book With {.ConnectionString = OriginalConnectionString}

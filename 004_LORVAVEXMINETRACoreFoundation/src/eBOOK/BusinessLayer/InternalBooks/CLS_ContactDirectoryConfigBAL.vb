@@ -118,25 +118,25 @@ Public Class CLS_ContactDirectoryConfigBAL
         If Not ConfigurationInfo Is Nothing AndAlso ConfigurationInfo.Id > 0 Then
             Return ConfigurationInfo.Id
         Else
-            Dim DirectoryConfigID As Integer
+            Dim DirectoryBookId As Integer
             Dim ConfigurationBloq As New DataLayer.CLS_Conf_Bloq With {.ConnectionString = Me.ConnectionString}
-            DirectoryConfigID = ConfigurationBloq.GetBookId(Global.lb.a(1292764559))
+            DirectoryBookId = ConfigurationBloq.GetBookId(Global.lb.a(1292764559))
 
             ' The book is not registered yet. The result of VerifyBookStruct is used as the book
             ' id.
-            If DirectoryConfigID <= 0 Then
+            If DirectoryBookId <= 0 Then
                 Dim BookBAL As New BusinessLayer.CLS_Book
                 Dim defBooks As New BusinessLayer.DefaultBooks.EndUser
                 Dim BookStruct = defBooks.GetEndUserBookStructure(Global.lb.a(1292865563))
 
-                DirectoryConfigID = BookBAL.VerifyBookStruct(BookStruct, False)
+                DirectoryBookId = BookBAL.VerifyBookStruct(BookStruct, False)
             End If
 
             ' The configuration row is inserted only once a positive book id exists, so it never
             ' refers to a missing book. Otherwise this throws.
-            If DirectoryConfigID > 0 Then
+            If DirectoryBookId > 0 Then
                 ConfigurationInfo = New EntityObjects.InternalBooks.CLS_ContactDirectoryConfigInfo
-                ConfigurationInfo.BookId = DirectoryConfigID
+                ConfigurationInfo.BookId = DirectoryBookId
                 ' This code must stay the same as the lookup key used above and in
                 ' GetDefaultDirectoryConfig. If it differs, later calls will not find this row and
                 ' will insert another one.

@@ -193,10 +193,10 @@ Public Class CLS_ContactDirectoryConfigBAL
     ''' 45, 65, 85, and TabIndex going 0, 5, 10, 15, 35 sets the tab order.
     ''' </summary>
     Function GetTemplateFieldStruct() As BusinessLayer.CLS_Template_Field_Collection Implements Interfaces.IInternalBook.GetTemplateFieldStruct
-        Dim col As New BusinessLayer.CLS_Template_Field_Collection
-        Dim tmp As New BusinessLayer.CLS_Template_Fields
+        Dim Fields As New BusinessLayer.CLS_Template_Field_Collection
+        Dim Field As New BusinessLayer.CLS_Template_Fields
 
-        With tmp
+        With Field
             ' This first field sets no Length, so it keeps whatever value CLS_Template_Fields
             ' starts with.
             .BaseField = 1
@@ -210,11 +210,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 0
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 2
             .Coord_X = 5
             .Coord_Y = 25
@@ -227,11 +227,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 5
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 3
             .Coord_X = 5
             .Coord_Y = 45
@@ -244,11 +244,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 10
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 4
             .Coord_X = 5
             .Coord_Y = 65
@@ -261,11 +261,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 15
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             ' This is the only field with BaseField 0. The others use 1 to 4.
             .BaseField = 0
             .Coord_X = 5
@@ -279,10 +279,10 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 35
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        Return col
+        Return Fields
     End Function
 
 #End Region

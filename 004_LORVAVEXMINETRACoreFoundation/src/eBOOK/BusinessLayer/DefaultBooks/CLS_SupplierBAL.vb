@@ -201,7 +201,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
 
             Dim oBook As New CLS_Book
             Dim _BookId As Integer = oBook.GetId(BookName)
-            Dim _TabEstId As Integer
+            Dim _UsersBookId As Integer
             If _BookId > 0 Then
                 If oInfo Is Nothing Then
                     oInfo = New CLS_IntegradorConfigInfo
@@ -225,16 +225,16 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 ' missing on the first run, the integrator is still saved with an Id. Later calls
                 ' then return early at the Id check and never add the tab, so the users book must
                 ' be created first.
-                _TabEstId = oBook.GetId("t_SA_ADM_0011")
-                If _TabEstId > 0 Then
+                _UsersBookId = oBook.GetId("t_SA_ADM_0011")
+                If _UsersBookId > 0 Then
                     Dim oPestanasBAL As New CLS_IntegradorPestanasBAL
-                    Dim oPestanasInfo As New CLS_IntegradorPestanasInfo With {.BookId = _TabEstId, .IdConfiguracion = oInfo.Id}
+                    Dim oPestanasInfo As New CLS_IntegradorPestanasInfo With {.BookId = _UsersBookId, .IdConfiguracion = oInfo.Id}
                     Dim _List As List(Of CLS_IntegradorPestanasInfo) = oPestanasBAL.FindBy(oPestanasInfo)
                     ' The search filters on both the users book and this integrator, so the tab is
                     ' added at most once per pair, even though this branch can run again.
                     If _List Is Nothing OrElse (_List Is Nothing OrElse Not _List.Count > 0) Then
 
-                        oPestanasInfo.BookId = _TabEstId
+                        oPestanasInfo.BookId = _UsersBookId
                         oPestanasInfo.IdConfiguracion = oInfo.Id
                         oPestanasInfo.OrderIndex = 1
                         oPestanasInfo.PageDescription = "Proveedor"

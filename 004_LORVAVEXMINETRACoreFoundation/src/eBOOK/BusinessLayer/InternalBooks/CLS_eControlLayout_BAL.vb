@@ -67,9 +67,8 @@ Namespace eBOOK.BusinessLayer.InternalBooks
 
             Try
 
-                ' The command text is the book-name not-found message, built once here and passed
-                ' to the structure.
-                Dim sCommandText As String = String.Format(DictMessages.k_ERR_METHOD_NOT_FOUND, m_BookName)
+                ' The book-name not-found message, built once here and passed to the structure.
+                Dim BookNotFoundMessage As String = String.Format(DictMessages.k_ERR_METHOD_NOT_FOUND, m_BookName)
 
                 Dim _BookInfo As New CLS_BookInfo
 
@@ -83,7 +82,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
                 _Template.Description = m_BookName
                 _Template.Fields = Me.GetTemplateFieldStruct
 
-                Return New CLS_BookStructure(AssemblyName, _BookInfo, sCommandText, _Template)
+                Return New CLS_BookStructure(AssemblyName, _BookInfo, BookNotFoundMessage, _Template)
 
             Catch ex As Exception
                 ' Only the message text of the caught error is carried into the new exception, not

@@ -216,7 +216,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         ''' <param name="EntityObject">Objeto a guardar</param>
         ''' <returns>ID del Layout almacenado</returns>
         Public Function SaveUserLayout(ByVal UserName As String, ByVal EntityObject As CLS_eControlLayout_Info) As Integer
-            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado (Ref: CONTABILIDAD-3114 (5.2))
+            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado
                 With EntityObject
                     ' An existing record found here keeps its Id, so SaveLayout updates it instead
                     ' of inserting another row.
@@ -247,7 +247,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         ''' <param name="EntityObject">Objeto a guardar</param>
         ''' <returns>ID del Layout almacenado</returns>
         Public Function SaveDefaultLayout(ByVal EntityObject As CLS_eControlLayout_Info) As Integer
-            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado (Ref: CONTABILIDAD-3114 (5.2))
+            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado
                 With EntityObject
                     ' The lookup uses the same three keys that are saved. Saving twice for one key
                     ' therefore updates the first record.

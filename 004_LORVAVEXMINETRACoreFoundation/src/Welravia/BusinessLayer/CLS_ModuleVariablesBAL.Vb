@@ -64,9 +64,9 @@ Public Class CLS_ModuleVariablesBAL
 #Region "Delete Methods"
 
 
-    Public Function Delete(ByVal ModuleVarianlesInfo As CLS_ModuleVariablesInfo) As Integer
+    Public Function Delete(ByVal ModuleVariablesInfo As CLS_ModuleVariablesInfo) As Integer
 
-        Return objCLS_ModuleVariablesDAL.Delete(ModuleVarianlesInfo)
+        Return objCLS_ModuleVariablesDAL.Delete(ModuleVariablesInfo)
 
 
     End Function

@@ -66,11 +66,9 @@ Public Class CLS_OptionType
         Try
             If ExeConfig IsNot Nothing Then
                 If ExeConfig.Id = 0 Then
-                    Dim result = objCLS_EXEC02DAL.Insert(ExeConfig)
-                    Return result
+                    Return objCLS_EXEC02DAL.Insert(ExeConfig)
                 Else
-                    Dim result = objCLS_EXEC02DAL.Update(ExeConfig)
-                    Return result
+                    Return objCLS_EXEC02DAL.Update(ExeConfig)
                 End If
             Else
                 Throw New Exception("Invalid Argument ExeConfig NULL")

@@ -40,8 +40,7 @@ Public Class CLS_RibbonConfiguration
                     If foundRows.Length > 0 Then
                         ' Column 0 of the first matching row is the id, so when names repeat the
                         ' first row wins.
-                        Dim M As Integer = foundRows(0)(0)
-                        Return M
+                        Return foundRows(0)(0)
                     End If
                 End If
             End If
@@ -199,8 +198,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Function RibbonGetElementById(Id As Integer) As CLS_RibbonConfigurationInfo
         Try
-            Dim RibbonConfigurationInfo As CLS_RibbonConfigurationInfo = RibbonData.RibbonGetElementById(Id)
-            Return RibbonConfigurationInfo
+            Return RibbonData.RibbonGetElementById(Id)
         Catch ex As Exception
             ' The new exception carries only the message of the data-layer exception.
             Throw New Exception(String.Format("Error al obtener Informaci" & Chr(243) & "n del Ribbon: {0}", ex.Message))
@@ -221,8 +219,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Function FindProgramCodeItem(ItemId As Integer) As String
         Try
-            Dim programCode As String = RibbonData.FindProgramCodeItem(ItemId)
-            Return programCode
+            Return RibbonData.FindProgramCodeItem(ItemId)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al obtener Informaci" & Chr(243) & "n del Ribbon: {0}", ex.Message))
         End Try
@@ -236,8 +233,7 @@ Public Class CLS_RibbonConfiguration
                 If RibbonConfigurationInfo.Id > 0 Then
                     Return RibbonData.UpdateParent(RibbonConfigurationInfo)
                 Else
-                    Dim IdElement As Integer = RibbonData.InsertParent(RibbonConfigurationInfo)
-                    Return IdElement
+                    Return RibbonData.InsertParent(RibbonConfigurationInfo)
                 End If
             End If
         Catch ex As Exception
@@ -252,8 +248,7 @@ Public Class CLS_RibbonConfiguration
             If RibbonConfigurationInfo.Id > 0 Then
                 Return RibbonData.UpdateChild(RibbonConfigurationInfo)
             Else
-                Dim IdElement As Integer = Me.InsertChild(RibbonConfigurationInfo)
-                Return IdElement
+                Return Me.InsertChild(RibbonConfigurationInfo)
             End If
 
         Catch ex As Exception

@@ -88,14 +88,13 @@ Public Class CLS_FileAttach
     ''' </returns>
     Public Function Save(ByVal FileAttachInfo As eBook.EntityObjects.CLS_FileAttachInfo) As Integer
         Try
-            Dim temp As eBook.EntityObjects.CLS_FileAttachInfo = FileAttachInfo
             ' An Id greater than zero means the record already exists. It is updated and the
             ' caller's Id is returned unchanged. Zero or negative Ids are inserted, and the id
             ' returned by Insert is passed back. A Nothing argument fails here and is logged and
             ' rethrown.
-            If temp.Id > 0 Then
+            If FileAttachInfo.Id > 0 Then
                 _objCLS_FileAttachDAL.Update(FileAttachInfo)
-                Return temp.Id
+                Return FileAttachInfo.Id
             Else
                 Return _objCLS_FileAttachDAL.Insert(FileAttachInfo)
             End If

@@ -41,8 +41,7 @@ Public Class CLS_BookVirtual
 
     Private Sub RetriveBookInfo(ByVal id As Integer)
         Try
-            Dim TmpBook As New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual(id)
-            BookData = TmpBook
+            BookData = New LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.CLS_BookVirtual(id)
             ' A book counts as found only when its Id is positive and it has at least one key
             ' column; otherwise loading fails.
             If Not (BookData.Book.Id > 0 AndAlso BookData.KeyCols.Length > 0) Then

@@ -220,8 +220,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
                 With EntityObject
                     ' An existing record found here keeps its Id, so SaveLayout updates it instead
                     ' of inserting another row.
-                    Dim OldValue As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, .ExtraKey)
-                    Dim RealObject As CLS_eControlLayout_Info = OldValue
+                    Dim RealObject As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, .ExtraKey)
                     If RealObject Is Nothing Then RealObject = New CLS_eControlLayout_Info
                     RealObject.FormName = .FormName
                     RealObject.LayoutName = .LayoutName
@@ -251,8 +250,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
                 With EntityObject
                     ' The lookup uses the same three keys that are saved. Saving twice for one key
                     ' therefore updates the first record.
-                    Dim OldValue As CLS_eControlLayout_Info = GetDefaultLayout(.FormName, .LayoutName, .ExtraKey)
-                    Dim RealObject As CLS_eControlLayout_Info = OldValue
+                    Dim RealObject As CLS_eControlLayout_Info = GetDefaultLayout(.FormName, .LayoutName, .ExtraKey)
                     If RealObject Is Nothing Then RealObject = New CLS_eControlLayout_Info
                     RealObject.FormName = .FormName
                     RealObject.LayoutName = .LayoutName

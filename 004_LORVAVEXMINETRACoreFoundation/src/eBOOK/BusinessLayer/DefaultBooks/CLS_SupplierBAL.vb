@@ -193,8 +193,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 ' A configuration found with an Id of 0 or less is not returned. It falls through,
                 ' is overwritten with the standard values and is saved again.
                 If oInfo.Id > 0 Then
-                    _return = oInfo
-                    Return _return
+                    Return oInfo
                 End If
 
             End If
@@ -280,9 +279,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 ' Keep this literal equal to TemplateVersion; the two are not linked.
                 oTemplate.Version = "4.1.5.9"
 
-                Dim LibroEstructura As New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
-
-                Return LibroEstructura
+                Return New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
 
 
             Catch ex As Exception
@@ -319,9 +316,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 oTemplate.Fields = EndUser.EndUserFieldCollection()
                 oTemplate.Version = "1.0.0.4"
 
-                Dim LibroEstructura As New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
-
-                Return LibroEstructura
+                Return New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
 
 
             Catch ex As Exception

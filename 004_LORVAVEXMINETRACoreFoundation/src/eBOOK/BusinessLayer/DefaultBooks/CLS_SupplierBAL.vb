@@ -276,8 +276,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 'Descripcion de este formato
                 oTemplate.Description = "Formato para el Proveedor estándar"
                 oTemplate.Fields = Client.ClientsFieldCollection()
-                ' Keep this literal equal to TemplateVersion; the two are not linked.
-                oTemplate.Version = "4.1.5.9"
+                oTemplate.Version = TemplateVersion
 
                 Return New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
 

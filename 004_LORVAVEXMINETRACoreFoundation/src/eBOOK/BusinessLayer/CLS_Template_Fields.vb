@@ -202,14 +202,12 @@ Namespace eBook.BusinessLayer
         ''' their message kept.
         ''' </summary>
         Private Sub Initialize(ByVal FieldType As String, ByVal FieldId As Int32)
-            Dim TEMP_DATA As String
             Dim CMP_TEXT As CLS_DOC_GRL01
             Dim CMP_DATE As CLS_TemplateFieldInfo
             Dim CMP_NUMB As CLS_Doc_Num03
             Try
                 If Not FieldType Is Nothing AndAlso Not FieldType.Trim = String.Empty AndAlso FieldId > 0 Then
-                    TEMP_DATA = (FieldType.Trim.ToUpper)
-                    Select Case TEMP_DATA
+                    Select Case FieldType.Trim.ToUpper
                         ' Ltr_YesPhrase fields live in the CLS_DOC_CVE02 storage. Their record is
                         ' loaded only when its Id is positive.
                         Case My.Resources.Ltr_YesPhrase.ToUpper
@@ -500,8 +498,7 @@ Namespace eBook.BusinessLayer
                 If Me.Read_Only Or Me.Hide Then
                     msg = String.Empty
                 Else
-                    Dim TYPEC As String = Me.FieldType.Trim.ToUpper
-                    Select Case TYPEC
+                    Select Case Me.FieldType.Trim.ToUpper
                         Case My.Resources.Ltr_YesPhrase.ToUpper, eFieldTypes.Texto.ToString.ToUpper
                             ' The return value is ignored here. The check below tests the cached
                             ' mHelp, which can be set even when Help() returned Nothing because
@@ -565,8 +562,7 @@ Namespace eBook.BusinessLayer
                 If Me.Read_Only Or Me.Hide Then
                     msg = String.Empty
                 Else
-                    Dim TYPEC As String = Me.FieldType.Trim.ToUpper
-                    Select Case TYPEC
+                    Select Case Me.FieldType.Trim.ToUpper
                         Case My.Resources.Ltr_YesPhrase.ToUpper, eFieldTypes.Texto.ToString.ToUpper
                             Help(connectionString)
                             If Not Me.Unique Then
@@ -726,8 +722,7 @@ Namespace eBook.BusinessLayer
                         ' then counts as a duplicate, which suits a document that has not been
                         ' saved yet.
                         If IsNumeric(ActualNumDoc) Then
-                            Dim tmp As Int32 = CInt(ActualNumDoc)
-                            ActualNumberDocId = tmp
+                            ActualNumberDocId = CInt(ActualNumDoc)
                         End If
                     End If
                     If Me.Unique AndAlso Not ActualData Is Nothing AndAlso ActualData.Trim <> String.Empty Then
@@ -762,8 +757,7 @@ Namespace eBook.BusinessLayer
                 If Not String.IsNullOrEmpty(TableName) Then
                     If Not ActualNumDoc Is Nothing AndAlso ActualNumDoc.Trim <> String.Empty Then
                         If IsNumeric(ActualNumDoc) Then
-                            Dim tmp As Int32 = CInt(ActualNumDoc)
-                            ActualNumberDocId = tmp
+                            ActualNumberDocId = CInt(ActualNumDoc)
                         End If
                     End If
                     If Me.Unique AndAlso Not ActualData Is Nothing AndAlso ActualData.Trim <> String.Empty Then
@@ -795,8 +789,7 @@ Namespace eBook.BusinessLayer
                 If Not String.IsNullOrEmpty(TableName) Then
                     If Not ActualNumDoc Is Nothing AndAlso ActualNumDoc.Trim <> String.Empty Then
                         If IsNumeric(ActualNumDoc) Then
-                            Dim tmp As Int32 = CInt(ActualNumDoc)
-                            ActualNumberDocId = tmp
+                            ActualNumberDocId = CInt(ActualNumDoc)
                         End If
                     End If
                     If Me.Unique AndAlso Not ActualData Is Nothing AndAlso ActualData.Trim <> String.Empty Then
@@ -831,13 +824,11 @@ Namespace eBook.BusinessLayer
         ''' </summary>
         ''' <param name="ConnString">Cadena de conexión específica con la que se hará la conexión</param>
         Public Function Save(ByVal ConnString As String) As Int32
-            Dim tmp As String
             Try
                 ' Validate throws instead of returning False. A field that fails validation
                 ' therefore surfaces here as the wrapped exception, never as a silent 0.
                 If Validate() Then
-                    tmp = Me.FieldType
-                    Select Case tmp
+                    Select Case Me.FieldType
                         ' Texto, Fecha, Clave and Ltr_NoPhrase share the text storage. They are
                         ' told apart only by the F_Obs code written in InitialiceDataType.
                         Case eFieldTypes.Texto.ToString.ToUpper, eFieldTypes.Fecha.ToString.ToUpper, eFieldTypes.Clave.ToString.ToUpper, My.Resources.Ltr_NoPhrase.ToUpper
@@ -878,12 +869,10 @@ Namespace eBook.BusinessLayer
         ''' An unrecognised FieldType returns Nothing.
         ''' </summary>
         Friend Function InitialiceDataType() As Object
-            Dim TEMP_TEXT As String
             Dim TEMP_DATA As CLS_DOC_GRL01
             Dim RESULT As Object = Nothing
             Try
-                TEMP_TEXT = Me.FieldType
-                Select Case TEMP_TEXT
+                Select Case Me.FieldType
                     Case eFieldTypes.Texto.ToString.ToUpper, eFieldTypes.Fecha.ToString.ToUpper, eFieldTypes.Clave.ToString.ToUpper, My.Resources.Ltr_NoPhrase.ToUpper
                         TEMP_DATA = New CLS_DOC_GRL01
                         With TEMP_DATA
@@ -901,11 +890,10 @@ Namespace eBook.BusinessLayer
                             .Dato_Gen = Me.Description
                             .DefValue = Me.DefaultValue
                             .Documentacion = Me.Documentation
-                            Dim tmpField As String = Me.FieldType.Trim.ToUpper
                             ' The F_Obs codes must stay in step with the loader in
                             ' Initialize(CLS_DOC_GRL01): "0" Texto, "1" Fecha, "2" Clave, "3"
                             ' Ltr_NoPhrase.
-                            Select Case tmpField
+                            Select Case Me.FieldType.Trim.ToUpper
                                 Case eFieldTypes.Texto.ToString.ToUpper
                                     .F_Obs = "0"c
                                 Case eFieldTypes.Fecha.ToString.ToUpper
@@ -1324,10 +1312,8 @@ Namespace eBook.BusinessLayer
             Dim LetterResult As String
             Try
                 If Counter >= 0 AndAlso Counter <= 25 Then
-                    Dim Letter As String
                     ' &H41 is "A" in ASCII. Counters 0 to 25 give the single letters "A" to "Z".
-                    Letter = Chr(&H41 + Counter)
-                    LetterResult = Letter
+                    LetterResult = Chr(&H41 + Counter)
                 Else
                     Dim Repeated As UShort
                     Repeated = Counter \ 26
@@ -1439,10 +1425,8 @@ Namespace eBook.BusinessLayer
         ''' Uses the system connection string.
         ''' </summary>
         Public Shared Function GetFields(ByVal TemplateId As Int32) As List(Of CLS_Template_Fields)
-            Dim con As List(Of CLS_Template_Fields)
             Try
-                con = GetFields(LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString, TemplateId)
-                Return con
+                Return GetFields(LORVAVEX.EVRERA.GLOBAL.CONFIG.SystemConnectionString, TemplateId)
             Catch ex As Exception
                 Dim es As String = String.Format("No se puede obtener los campos de esta plantilla. Error: {0}", ex.Message)
                 Console.WriteLine(es)
@@ -1500,25 +1484,20 @@ Namespace eBook.BusinessLayer
         Private Shared Function DefineType(ByVal type As String) As String
             Dim Typ As String = CLS_Template_Fields.eFieldTypes.Texto.ToString.ToUpper
             Try
-                Dim TypeName As String
-                TypeName = type.Trim.ToUpper
-                Select Case TypeName
+                Select Case type.Trim.ToUpper
                     Case GetType(DateTime).ToString.Trim.ToUpper
-                        Dim DateName As String = CLS_Template_Fields.eFieldTypes.Fecha.ToString.ToUpper
-                        Typ = DateName
+                        Typ = CLS_Template_Fields.eFieldTypes.Fecha.ToString.ToUpper
                     ' Select Case takes the first matching Case. Boolean columns therefore become
                     ' the Ltr_NoPhrase type, and the Boolean entry in the numeric list below is
                     ' never reached.
                     Case GetType(Boolean).ToString.Trim.ToUpper
-                        Dim Bool As String = My.Resources.Ltr_NoPhrase.ToUpper
-                        Typ = Bool
+                        Typ = My.Resources.Ltr_NoPhrase.ToUpper
                     ' Only full .NET type names in upper case match here, such as "SYSTEM.INT32".
                     ' Byte, SByte and any other spelling of a type fall through to Texto.
                     Case GetType(Decimal).ToString.Trim.ToUpper, GetType(Double).ToString.Trim.ToUpper, GetType(Short).ToString.Trim.ToUpper, GetType(Integer).ToString.Trim.ToUpper, _
                          GetType(Long).ToString.Trim.ToUpper, GetType(Int32).ToString.Trim.ToUpper, GetType(Single).ToString.Trim.ToUpper, GetType(UShort).ToString.Trim.ToUpper, GetType(UInteger).ToString.Trim.ToUpper, _
                          GetType(ULong).ToString.Trim.ToUpper, GetType(UInt32).ToString.Trim.ToUpper, GetType(Boolean).ToString.Trim.ToUpper
-                        Dim NumberName As String = CLS_Template_Fields.eFieldTypes.Numero.ToString.ToUpper
-                        Typ = NumberName
+                        Typ = CLS_Template_Fields.eFieldTypes.Numero.ToString.ToUpper
                     Case Else
                         Typ = CLS_Template_Fields.eFieldTypes.Texto.ToString.ToUpper
                 End Select

@@ -1390,8 +1390,8 @@ Namespace eBook.BusinessLayer
             Try
                 Dim cfg As New CLS_Template_Fields
                 With cfg
-                    .Description = Column.ColumnName.ToString.Trim
-                    .FieldName = Column.ColumnName.ToString.Trim
+                    .Description = Column.ColumnName.Trim
+                    .FieldName = Column.ColumnName.Trim
                     .FieldType = DefineType(Column.DataType.ToString.Trim)
                     If .FieldType.Trim.ToUpper = CLS_Template_Fields.eFieldTypes.Numero.ToString.ToUpper Then
                         .Letter = GetLetter(LetterIndex)

@@ -37,20 +37,17 @@ Public Class CLS_Book
 
     ''' <summary>
     ''' Id 0 means the book is new and is inserted; any other Id updates the stored row. The
-    ''' caller's object gets the new Id because CurrentBook refers to the same instance.
+    ''' caller's object gets the new Id.
     ''' </summary>
     Public Function Save(BookInfo As EntityObjects.CLS_BookInfo) As Integer
         Try
             If BookInfo IsNot Nothing Then
-                Dim CurrentBook As EntityObjects.CLS_BookInfo = BookInfo
-                Dim _id As Integer = 0
-                If CurrentBook.Id = 0 Then
-                    _id = _BOOK.Insert(BookInfo)
-                    CurrentBook.Id = _id
+                If BookInfo.Id = 0 Then
+                    BookInfo.Id = _BOOK.Insert(BookInfo)
                 Else
                     ' The Update result is not used; the method returns BookInfo.Id for both
                     ' inserts and updates.
-                    _id = _BOOK.Update(BookInfo)
+                    _BOOK.Update(BookInfo)
                 End If
                 Return BookInfo.Id
             Else

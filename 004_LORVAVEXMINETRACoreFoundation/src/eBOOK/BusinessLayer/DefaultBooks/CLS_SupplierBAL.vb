@@ -261,7 +261,6 @@ Namespace eBook.BusinessLayer.DefaultBooks
         ''' <param name="AssemblyName">RUTA DEL LIBRO</param>
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
-                Dim _BookName = BookName
                 Dim oBookInfo As New CLS_BookInfo
                 oBookInfo.ActualFolio = 1
                 oBookInfo.InitialFolio = 1
@@ -278,7 +277,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 oTemplate.Fields = Client.ClientsFieldCollection()
                 oTemplate.Version = TemplateVersion
 
-                Return New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
+                Return New CLS_BookStructure(AssemblyName, oBookInfo, BookName, oTemplate)
 
 
             Catch ex As Exception

@@ -12,20 +12,20 @@ Public Class CLS_RibbonConfiguration
     ''' <summary>
     ''' Each instance of this class creates its own data-layer object.
     ''' </summary>
-    Private Property CDR As New LORVAVEX.MINETRA.CoreFoundation.Welravia.DataLayer.CLS_RibbonConfiguration
+    Private Property RibbonData As New LORVAVEX.MINETRA.CoreFoundation.Welravia.DataLayer.CLS_RibbonConfiguration
 
 #Region "Ribbon Configuration"
     Public Function GetSimpleTable() As DataTable
-        Return CDR.GetSimpleTable
+        Return RibbonData.GetSimpleTable
     End Function
     Public Function GetUnassignedOptionMenu() As DataTable
-        Return CDR.GetUnassignedOptionMenu
+        Return RibbonData.GetUnassignedOptionMenu
     End Function
     Public Function GetOptionMenu() As DataTable
-        Return CDR.GetOptionMenu
+        Return RibbonData.GetOptionMenu
     End Function
     Public Function PageAlreadyExists(PageName As String) As Boolean
-        Return CDR.PageAlreadyExists(PageName)
+        Return RibbonData.PageAlreadyExists(PageName)
     End Function
     Public Function GetMenuOptionId(OptionName As String, Menu As DataTable) As Integer
         If Menu IsNot Nothing Then
@@ -40,8 +40,7 @@ Public Class CLS_RibbonConfiguration
                     If foundRows.Length > 0 Then
                         ' Column 0 of the first matching row is the id, so when names repeat the
                         ' first row wins.
-                        Dim M As Integer = foundRows(0)(0)
-                        Return M
+                        Return foundRows(0)(0)
                     End If
                 End If
             End If
@@ -61,15 +60,15 @@ Public Class CLS_RibbonConfiguration
 
                     ' Each new page gets one group with the page's own name, and all options go
                     ' under it.
-                    Dim rcfgInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 3, .ParentId = pageId, .ProgramCode = ProgramCode}
-                    Dim groupId As Integer = Me.InsertParent(rcfgInfo)
+                    Dim groupInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = PageName, .ItemType = 3, .ParentId = pageId, .ProgramCode = ProgramCode}
+                    Dim groupId As Integer = Me.InsertParent(groupInfo)
 
                     Dim optionMenu As DataTable = Me.GetOptionMenu
                     Dim itemOrder As Integer = 0
-                    For Each O In OptionNames
-                        Dim M As Integer = Me.GetMenuOptionId(O, optionMenu)
-                        If M > 0 Then
-                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = O, .ItemType = 5, .MenuOptionId = M, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
+                    For Each optionName In OptionNames
+                        Dim menuOptionId As Integer = Me.GetMenuOptionId(optionName, optionMenu)
+                        If menuOptionId > 0 Then
+                            Dim childInfo As New CLS_RibbonConfigurationInfo With {.Descripcion = optionName, .ItemType = 5, .MenuOptionId = menuOptionId, .Order = itemOrder, .ParentId = groupId, .ProgramCode = ProgramCode}
                             Me.InsertChild(childInfo)
                             ' The order only advances for options that resolved, so it stays
                             ' gapless. For A, unknown B and C the orders are 0 and 1.
@@ -85,16 +84,16 @@ Public Class CLS_RibbonConfiguration
     End Function
 
     Public Function InsertChild(RibbonConfigurationInfo As CLS_RibbonConfigurationInfo) As Integer
-        Return CDR.InsertChild(RibbonConfigurationInfo)
+        Return RibbonData.InsertChild(RibbonConfigurationInfo)
     End Function
 
 
     Public Function InsertParent(RibbonConfigurationInfo As CLS_RibbonConfigurationInfo) As Integer
-        Return CDR.InsertParent(RibbonConfigurationInfo)
+        Return RibbonData.InsertParent(RibbonConfigurationInfo)
     End Function
 
     Public Function GetPageConfiguration(PageName As String, Optional ProgramCode As String = Nothing)
-        Return CDR.GetPageConfiguration(PageName, ProgramCode)
+        Return RibbonData.GetPageConfiguration(PageName, ProgramCode)
     End Function
 #End Region
 
@@ -109,7 +108,7 @@ Public Class CLS_RibbonConfiguration
             .ProgramCode = ProgramCode
             ' The lookup key is program code, item type, description and parent, so calling again
             ' returns the existing page instead of adding a duplicate.
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             If .Id <= 0 Then
                 .Id = InsertParent(RibbonConfigurationInfo)
             End If
@@ -125,58 +124,58 @@ Public Class CLS_RibbonConfiguration
             .Order = Order
             .ItemType = 3
             .ProgramCode = ProgramCode
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
         End With
         If RibbonConfigurationInfo.Id <= 0 Then
             RibbonConfigurationInfo.Id = InsertParent(RibbonConfigurationInfo)
         Else
-            Dim currentOrder As Integer = Me.CDR.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
+            Dim currentOrder As Integer = Me.RibbonData.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
             If RibbonConfigurationInfo.Order <> currentOrder Then
-                Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+                Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
             End If
         End If
         Return RibbonConfigurationInfo.Id
     End Function
 
     Public Sub RibbonAddItems(GroupId As Integer, MenuOptions As List(Of String), ProgramCode As String)
-        Dim pageOrder As Integer = 0
+        Dim itemOrder As Integer = 0
         For Each OptionName In MenuOptions
             Dim RibbonConfigurationInfo As New CLS_RibbonConfigurationInfo
             With RibbonConfigurationInfo
                 ' MenuOptionId is stored only when the item is inserted. For an existing item the
                 ' only value that can change is its order.
-                .MenuOptionId = Me.CDR.GetOptionMenu(OptionName, ProgramCode)
+                .MenuOptionId = Me.RibbonData.GetOptionMenu(OptionName, ProgramCode)
                 .Descripcion = OptionName
                 .ItemType = 5
-                .Order = pageOrder
+                .Order = itemOrder
                 .ParentId = GroupId
                 .ProgramCode = ProgramCode
-                .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+                .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             End With
             If RibbonConfigurationInfo.Id <= 0 Then
                 RibbonConfigurationInfo.Id = InsertChild(RibbonConfigurationInfo)
             Else
-                Dim currentOrder As Integer = Me.CDR.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
+                Dim currentOrder As Integer = Me.RibbonData.RibbonGetFieldValue(RibbonConfigurationInfo.Id, "Order")
                 If RibbonConfigurationInfo.Order <> currentOrder Then
-                    Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+                    Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
                 End If
             End If
             ' This counter advances for every name in the list, so each item's order equals its
             ' index in MenuOptions.
-            pageOrder += 1
+            itemOrder += 1
         Next
     End Sub
 
     Public Sub RibbonRemoveEmptyGroups(PageId As Integer)
-        CDR.RibbonRemoveEmptyGroups(PageId)
+        RibbonData.RibbonRemoveEmptyGroups(PageId)
     End Sub
 
     Public Sub RibbonRemoveMissingItems(GroupId As Integer, CurrentOptionsList As List(Of String))
-        CDR.RibbonRemoveMissingItems(GroupId, CurrentOptionsList)
+        RibbonData.RibbonRemoveMissingItems(GroupId, CurrentOptionsList)
     End Sub
 
     Public Sub RibbonFixGroupProgramCode(PageId As Integer, ProgramCode As String)
-        CDR.RibbonFixGroupProgramCode(PageId, ProgramCode)
+        RibbonData.RibbonFixGroupProgramCode(PageId, ProgramCode)
     End Sub
 
     Public Sub RibbonCleanObsoleteGroup(PageId As Integer, GroupName As String, ProgramCode As String)
@@ -188,19 +187,18 @@ Public Class CLS_RibbonConfiguration
             .Order = 9999
             .ProgramCode = ProgramCode
             ' Order is not part of the lookup key, so 9999 only matters for the update below.
-            .Id = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+            .Id = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
         End With
         ' When no such group exists under the page, nothing is removed or reordered.
         If RibbonConfigurationInfo.Id > 0 Then
             Me.RibbonRemoveMissingItems(RibbonConfigurationInfo.Id, Nothing)
-            Me.CDR.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
+            Me.RibbonData.RibbonUpdateOrder(RibbonConfigurationInfo.Id, RibbonConfigurationInfo.Order)
         End If
     End Sub
 
     Public Function RibbonGetElementById(Id As Integer) As CLS_RibbonConfigurationInfo
         Try
-            Dim RibbonConfigurationInfo As CLS_RibbonConfigurationInfo = CDR.RibbonGetElementById(Id)
-            Return RibbonConfigurationInfo
+            Return RibbonData.RibbonGetElementById(Id)
         Catch ex As Exception
             ' The new exception carries only the message of the data-layer exception.
             Throw New Exception(String.Format("Error al obtener Informaci" & Chr(243) & "n del Ribbon: {0}", ex.Message))
@@ -211,7 +209,7 @@ Public Class CLS_RibbonConfiguration
         Dim RibbonId As Integer
         Try
             With RibbonConfigurationInfo
-                RibbonId = CDR.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
+                RibbonId = RibbonData.RibbonGetElementId(.ProgramCode, .ItemType, .Descripcion, .ParentId)
             End With
             Return RibbonId
         Catch ex As Exception
@@ -221,8 +219,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Function FindProgramCodeItem(ItemId As Integer) As String
         Try
-            Dim programCode As String = CDR.FindProgramCodeItem(ItemId)
-            Return programCode
+            Return RibbonData.FindProgramCodeItem(ItemId)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al obtener Informaci" & Chr(243) & "n del Ribbon: {0}", ex.Message))
         End Try
@@ -234,10 +231,9 @@ Public Class CLS_RibbonConfiguration
                 ' A positive Id means the row is already stored and is updated. Otherwise it is
                 ' inserted and the new id is returned.
                 If RibbonConfigurationInfo.Id > 0 Then
-                    Return CDR.UpdateParent(RibbonConfigurationInfo)
+                    Return RibbonData.UpdateParent(RibbonConfigurationInfo)
                 Else
-                    Dim IdElement As Integer = CDR.InsertParent(RibbonConfigurationInfo)
-                    Return IdElement
+                    Return RibbonData.InsertParent(RibbonConfigurationInfo)
                 End If
             End If
         Catch ex As Exception
@@ -250,10 +246,9 @@ Public Class CLS_RibbonConfiguration
             ' Insert or update is chosen by Id, as in SaveParents, but this method has no null
             ' check.
             If RibbonConfigurationInfo.Id > 0 Then
-                Return CDR.UpdateChild(RibbonConfigurationInfo)
+                Return RibbonData.UpdateChild(RibbonConfigurationInfo)
             Else
-                Dim IdElement As Integer = Me.InsertChild(RibbonConfigurationInfo)
-                Return IdElement
+                Return Me.InsertChild(RibbonConfigurationInfo)
             End If
 
         Catch ex As Exception
@@ -269,7 +264,7 @@ Public Class CLS_RibbonConfiguration
             If ListItems IsNot Nothing Then
                 ' A null or empty list never reaches the data layer.
                 If ListItems.Count > 0 Then
-                    CDR.RibbonRemoveItems(ListItems)
+                    RibbonData.RibbonRemoveItems(ListItems)
                 End If
             End If
         Catch ex As Exception
@@ -277,11 +272,11 @@ Public Class CLS_RibbonConfiguration
         End Try
     End Sub
 
-    Public Sub RibbonRemoveItems(PrograCode As String, ListItems As List(Of Integer))
+    Public Sub RibbonRemoveItems(ProgramCode As String, ListItems As List(Of Integer))
         Try
             If ListItems IsNot Nothing Then
                 If ListItems.Count > 0 Then
-                    CDR.RibbonRemoveItems(PrograCode, ListItems)
+                    RibbonData.RibbonRemoveItems(ProgramCode, ListItems)
                 End If
             End If
         Catch ex As Exception
@@ -291,7 +286,7 @@ Public Class CLS_RibbonConfiguration
 
     Public Sub RibbonRemoveEmtyPagesAndGroups()
         Try
-            Me.CDR.RibbonRemoveEmtyPagesAndGroups()
+            Me.RibbonData.RibbonRemoveEmtyPagesAndGroups()
         Catch ex As Exception
             Throw New Exception(String.Format("Error al eliminar: {0}", ex.Message))
         End Try

@@ -37,20 +37,17 @@ Public Class CLS_Book
 
     ''' <summary>
     ''' Id 0 means the book is new and is inserted; any other Id updates the stored row. The
-    ''' caller's object gets the new Id because CurrentBook refers to the same instance.
+    ''' caller's object gets the new Id.
     ''' </summary>
     Public Function Save(BookInfo As EntityObjects.CLS_BookInfo) As Integer
         Try
             If BookInfo IsNot Nothing Then
-                Dim CurrentBook As EntityObjects.CLS_BookInfo = BookInfo
-                Dim _id As Integer = 0
-                If CurrentBook.Id = 0 Then
-                    _id = _BOOK.Insert(BookInfo)
-                    CurrentBook.Id = _id
+                If BookInfo.Id = 0 Then
+                    BookInfo.Id = _BOOK.Insert(BookInfo)
                 Else
                     ' The Update result is not used; the method returns BookInfo.Id for both
                     ' inserts and updates.
-                    _id = _BOOK.Update(BookInfo)
+                    _BOOK.Update(BookInfo)
                 End If
                 Return BookInfo.Id
             Else
@@ -431,7 +428,7 @@ Public Class CLS_Book
     Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String) As Boolean
         Dim Result As Boolean = False
         Try
-            Dim ModuleName As String
+            Dim ExternalBookName As String
             If BookInfo IsNot Nothing Then
                 If BookInfo.projectId <> 0 Then
                     Dim projBl As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
@@ -443,8 +440,8 @@ Public Class CLS_Book
                     ' example, "PROJ.Invoices" gives "Invoices" and "A.B.C" gives "B.C". A name
                     ' without a "." raises an index error, which is rethrown as a wrapped
                     ' exception.
-                    ModuleName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
-                    BookInfo = objBook.GetBook(ModuleName)
+                    ExternalBookName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
+                    BookInfo = objBook.GetBook(ExternalBookName)
                     Result = True
                 End If
             End If
@@ -457,19 +454,19 @@ Public Class CLS_Book
     ''' Same as the overload above, except the project record is read through the given connection
     ''' instead of the default one.
     ''' </summary>
-    Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String, MinetraCorpConection As String) As Boolean
+    Public Function CheckAndGetExternalBookData(ByRef BookInfo As eBOOK.EntityObjects.CLS_BookInfo, ByRef OriginalConnectionString As String, MinetraCorpConnection As String) As Boolean
         Dim Result As Boolean = False
         Try
-            Dim ModuleName As String
+            Dim ExternalBookName As String
             If BookInfo IsNot Nothing Then
                 If BookInfo.projectId <> 0 Then
                     Dim projBl As New CoreFoundation.Chk_Net.BusinessLayer.CLS_Project
-                    Dim ProjectInfo As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = CoreFoundation.Corp.BusinessLayer.CLS_Projects_BAL.GetProject(BookInfo.projectId, MinetraCorpConection)
+                    Dim ProjectInfo As CoreFoundation.CHK_NET.EntityObjects.CLS_ProjectInfo = CoreFoundation.Corp.BusinessLayer.CLS_Projects_BAL.GetProject(BookInfo.projectId, MinetraCorpConnection)
                     Dim connStrObject As Object = projBl.GetConnectionStringsObject(ProjectInfo)
                     OriginalConnectionString = connStrObject.MinetraCorpConnection
                     Dim objBook = New CLS_Book With {.ConnectionString = OriginalConnectionString}
-                    ModuleName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
-                    BookInfo = objBook.GetBook(ModuleName)
+                    ExternalBookName = BookInfo.Name.Split(".", 2, StringSplitOptions.RemoveEmptyEntries)(1)
+                    BookInfo = objBook.GetBook(ExternalBookName)
                     Result = True
                 End If
             End If

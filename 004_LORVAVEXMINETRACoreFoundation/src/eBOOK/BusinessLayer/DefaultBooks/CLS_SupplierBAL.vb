@@ -193,15 +193,14 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 ' A configuration found with an Id of 0 or less is not returned. It falls through,
                 ' is overwritten with the standard values and is saved again.
                 If oInfo.Id > 0 Then
-                    _return = oInfo
-                    Return _return
+                    Return oInfo
                 End If
 
             End If
 
             Dim oBook As New CLS_Book
             Dim _BookId As Integer = oBook.GetId(BookName)
-            Dim _TabEstId As Integer
+            Dim _UsersBookId As Integer
             If _BookId > 0 Then
                 If oInfo Is Nothing Then
                     oInfo = New CLS_IntegradorConfigInfo
@@ -225,16 +224,16 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 ' missing on the first run, the integrator is still saved with an Id. Later calls
                 ' then return early at the Id check and never add the tab, so the users book must
                 ' be created first.
-                _TabEstId = oBook.GetId("t_SA_ADM_0011")
-                If _TabEstId > 0 Then
+                _UsersBookId = oBook.GetId("t_SA_ADM_0011")
+                If _UsersBookId > 0 Then
                     Dim oPestanasBAL As New CLS_IntegradorPestanasBAL
-                    Dim oPestanasInfo As New CLS_IntegradorPestanasInfo With {.BookId = _TabEstId, .IdConfiguracion = oInfo.Id}
+                    Dim oPestanasInfo As New CLS_IntegradorPestanasInfo With {.BookId = _UsersBookId, .IdConfiguracion = oInfo.Id}
                     Dim _List As List(Of CLS_IntegradorPestanasInfo) = oPestanasBAL.FindBy(oPestanasInfo)
                     ' The search filters on both the users book and this integrator, so the tab is
                     ' added at most once per pair, even though this branch can run again.
                     If _List Is Nothing OrElse (_List Is Nothing OrElse Not _List.Count > 0) Then
 
-                        oPestanasInfo.BookId = _TabEstId
+                        oPestanasInfo.BookId = _UsersBookId
                         oPestanasInfo.IdConfiguracion = oInfo.Id
                         oPestanasInfo.OrderIndex = 1
                         oPestanasInfo.PageDescription = "Proveedor"
@@ -262,7 +261,6 @@ Namespace eBook.BusinessLayer.DefaultBooks
         ''' <param name="AssemblyName">RUTA DEL LIBRO</param>
         Public Function GetBookStructure(ByVal AssemblyName As String) As CLS_BookStructure
             Try
-                Dim _BookName = BookName
                 Dim oBookInfo As New CLS_BookInfo
                 oBookInfo.ActualFolio = 1
                 oBookInfo.InitialFolio = 1
@@ -277,12 +275,9 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 'Descripcion de este formato
                 oTemplate.Description = "Formato para el Proveedor estándar"
                 oTemplate.Fields = Client.ClientsFieldCollection()
-                ' Keep this literal equal to TemplateVersion; the two are not linked.
-                oTemplate.Version = "4.1.5.9"
+                oTemplate.Version = TemplateVersion
 
-                Dim LibroEstructura As New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
-
-                Return LibroEstructura
+                Return New CLS_BookStructure(AssemblyName, oBookInfo, BookName, oTemplate)
 
 
             Catch ex As Exception
@@ -319,9 +314,7 @@ Namespace eBook.BusinessLayer.DefaultBooks
                 oTemplate.Fields = EndUser.EndUserFieldCollection()
                 oTemplate.Version = "1.0.0.4"
 
-                Dim LibroEstructura As New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
-
-                Return LibroEstructura
+                Return New CLS_BookStructure(AssemblyName, oBookInfo, _BookName, oTemplate)
 
 
             Catch ex As Exception

@@ -118,25 +118,25 @@ Public Class CLS_ContactDirectoryConfigBAL
         If Not ConfigurationInfo Is Nothing AndAlso ConfigurationInfo.Id > 0 Then
             Return ConfigurationInfo.Id
         Else
-            Dim DirectoryConfigID As Integer
+            Dim DirectoryBookId As Integer
             Dim ConfigurationBloq As New DataLayer.CLS_Conf_Bloq With {.ConnectionString = Me.ConnectionString}
-            DirectoryConfigID = ConfigurationBloq.GetBookId(Global.lb.a(1292764559))
+            DirectoryBookId = ConfigurationBloq.GetBookId(Global.lb.a(1292764559))
 
             ' The book is not registered yet. The result of VerifyBookStruct is used as the book
             ' id.
-            If DirectoryConfigID <= 0 Then
+            If DirectoryBookId <= 0 Then
                 Dim BookBAL As New BusinessLayer.CLS_Book
                 Dim defBooks As New BusinessLayer.DefaultBooks.EndUser
                 Dim BookStruct = defBooks.GetEndUserBookStructure(Global.lb.a(1292865563))
 
-                DirectoryConfigID = BookBAL.VerifyBookStruct(BookStruct, False)
+                DirectoryBookId = BookBAL.VerifyBookStruct(BookStruct, False)
             End If
 
             ' The configuration row is inserted only once a positive book id exists, so it never
             ' refers to a missing book. Otherwise this throws.
-            If DirectoryConfigID > 0 Then
+            If DirectoryBookId > 0 Then
                 ConfigurationInfo = New EntityObjects.InternalBooks.CLS_ContactDirectoryConfigInfo
-                ConfigurationInfo.BookId = DirectoryConfigID
+                ConfigurationInfo.BookId = DirectoryBookId
                 ' This code must stay the same as the lookup key used above and in
                 ' GetDefaultDirectoryConfig. If it differs, later calls will not find this row and
                 ' will insert another one.
@@ -193,10 +193,10 @@ Public Class CLS_ContactDirectoryConfigBAL
     ''' 45, 65, 85, and TabIndex going 0, 5, 10, 15, 35 sets the tab order.
     ''' </summary>
     Function GetTemplateFieldStruct() As BusinessLayer.CLS_Template_Field_Collection Implements Interfaces.IInternalBook.GetTemplateFieldStruct
-        Dim col As New BusinessLayer.CLS_Template_Field_Collection
-        Dim tmp As New BusinessLayer.CLS_Template_Fields
+        Dim Fields As New BusinessLayer.CLS_Template_Field_Collection
+        Dim Field As New BusinessLayer.CLS_Template_Fields
 
-        With tmp
+        With Field
             ' This first field sets no Length, so it keeps whatever value CLS_Template_Fields
             ' starts with.
             .BaseField = 1
@@ -210,11 +210,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 0
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 2
             .Coord_X = 5
             .Coord_Y = 25
@@ -227,11 +227,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 5
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 3
             .Coord_X = 5
             .Coord_Y = 45
@@ -244,11 +244,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 10
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             .BaseField = 4
             .Coord_X = 5
             .Coord_Y = 65
@@ -261,11 +261,11 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 15
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        tmp = New BusinessLayer.CLS_Template_Fields
-        With tmp
+        Field = New BusinessLayer.CLS_Template_Fields
+        With Field
             ' This is the only field with BaseField 0. The others use 1 to 4.
             .BaseField = 0
             .Coord_X = 5
@@ -279,10 +279,10 @@ Public Class CLS_ContactDirectoryConfigBAL
             .Read_Only = False
             .SectionType = "E"c
             .TabIndex = 35
-            col.Add(tmp)
+            Fields.Add(Field)
         End With
 
-        Return col
+        Return Fields
     End Function
 
 #End Region

@@ -67,9 +67,8 @@ Namespace eBOOK.BusinessLayer.InternalBooks
 
             Try
 
-                ' The command text is the book-name not-found message, built once here and passed
-                ' to the structure.
-                Dim sCommandText As String = String.Format(DictMessages.k_ERR_METHOD_NOT_FOUND, m_BookName)
+                ' The book-name not-found message, built once here and passed to the structure.
+                Dim BookNotFoundMessage As String = String.Format(DictMessages.k_ERR_METHOD_NOT_FOUND, m_BookName)
 
                 Dim _BookInfo As New CLS_BookInfo
 
@@ -83,7 +82,7 @@ Namespace eBOOK.BusinessLayer.InternalBooks
                 _Template.Description = m_BookName
                 _Template.Fields = Me.GetTemplateFieldStruct
 
-                Return New CLS_BookStructure(AssemblyName, _BookInfo, sCommandText, _Template)
+                Return New CLS_BookStructure(AssemblyName, _BookInfo, BookNotFoundMessage, _Template)
 
             Catch ex As Exception
                 ' Only the message text of the caught error is carried into the new exception, not
@@ -217,12 +216,11 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         ''' <param name="EntityObject">Objeto a guardar</param>
         ''' <returns>ID del Layout almacenado</returns>
         Public Function SaveUserLayout(ByVal UserName As String, ByVal EntityObject As CLS_eControlLayout_Info) As Integer
-            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado (Ref: CONTABILIDAD-3114 (5.2))
+            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado
                 With EntityObject
                     ' An existing record found here keeps its Id, so SaveLayout updates it instead
                     ' of inserting another row.
-                    Dim OldValue As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, .ExtraKey)
-                    Dim RealObject As CLS_eControlLayout_Info = OldValue
+                    Dim RealObject As CLS_eControlLayout_Info = GetUserLayout(UserName, .FormName, .LayoutName, .ExtraKey)
                     If RealObject Is Nothing Then RealObject = New CLS_eControlLayout_Info
                     RealObject.FormName = .FormName
                     RealObject.LayoutName = .LayoutName
@@ -248,12 +246,11 @@ Namespace eBOOK.BusinessLayer.InternalBooks
         ''' <param name="EntityObject">Objeto a guardar</param>
         ''' <returns>ID del Layout almacenado</returns>
         Public Function SaveDefaultLayout(ByVal EntityObject As CLS_eControlLayout_Info) As Integer
-            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado (Ref: CONTABILIDAD-3114 (5.2))
+            Try 'Se agrega try...catch porque se solicitó validar la limpieza del layout almacenado
                 With EntityObject
                     ' The lookup uses the same three keys that are saved. Saving twice for one key
                     ' therefore updates the first record.
-                    Dim OldValue As CLS_eControlLayout_Info = GetDefaultLayout(.FormName, .LayoutName, .ExtraKey)
-                    Dim RealObject As CLS_eControlLayout_Info = OldValue
+                    Dim RealObject As CLS_eControlLayout_Info = GetDefaultLayout(.FormName, .LayoutName, .ExtraKey)
                     If RealObject Is Nothing Then RealObject = New CLS_eControlLayout_Info
                     RealObject.FormName = .FormName
                     RealObject.LayoutName = .LayoutName

@@ -1,6 +1,6 @@
 Imports LORVAVEX.EVRERA
 
-' The routines that xBook.2, 22, 24 and 25 call and that no file held: the totals that follow each
+' The routines that xBook.FunctionDispatch, xBook.Contracts, xBook.VillaBanquets and xBook.SalesLookups call and that no file held: the totals that follow each
 ' duration-and-price chain, the contract variant of that chain, and the contract's NoFacturar flag.
 Partial Public Class xBook
 

@@ -1,7 +1,7 @@
 Namespace Funciones_xBook
 
     ''' <summary>
-    ''' Piezas de SQL que xBook une en una sola sentencia (xBook.25.vb).
+    ''' Piezas de SQL que xBook une en una sola sentencia (xBook.SalesLookups.vb).
     ''' </summary>
     Public NotInheritable Class ComandosSql
 

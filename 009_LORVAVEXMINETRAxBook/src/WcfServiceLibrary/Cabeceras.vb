@@ -1,7 +1,7 @@
 Namespace Global.LORVAVEX.MINETRA.WcfServiceLibrary
 
     ''' <summary>
-    ''' Piezas de las consultas de ventas (facturas) que xBook.27.vb une con sus parámetros:
+    ''' Piezas de las consultas de ventas (facturas) que xBook.InvoicePayments.vb une con sus parámetros:
     ''' SELECT + TOPSELECT + "@IdFactura " + ALFINAL da el Estado y la moneda (Emitida) de una factura;
     ''' SELECT_IDCLIENTES + FROM_VENTAS + IDVENTAS_IN + "@IdVenta0, ..." + ALFINAL, el cliente y la forma de pago
     ''' de unas ventas. CREDITO es el tipo de pago a crédito, en mayúsculas.

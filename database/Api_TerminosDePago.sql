@@ -1,4 +1,4 @@
--- Payment terms grouped in folders (xBook AssignNextNumber, xBook.25.vb, through ComandosSql.LibrosEvrera):
+-- Payment terms grouped in folders (xBook AssignNextNumber, xBook.SalesLookups.vb, through ComandosSql.LibrosEvrera):
 -- a folder row (EsCarpeta 1) of a contract keeps the next consecutive number given to a new book.
 CREATE TABLE Api_TerminosDePago (
     Contrato INT,

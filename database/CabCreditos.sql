@@ -1,4 +1,4 @@
--- Credit notes on invoices in dollars (xBook ShowInvoicePayment, xBook.27.vb: the latest one's voucher type)
+-- Credit notes on invoices in dollars (xBook ShowInvoicePayment, xBook.InvoicePayments.vb: the latest one's voucher type)
 -- and in a customer's balances (ComandosSql.CxC). Columns from the given SQL.
 CREATE TABLE CabCreditos (
     IdCabCredito INT IDENTITY(1,1) PRIMARY KEY,

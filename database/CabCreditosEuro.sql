@@ -1,4 +1,4 @@
--- Credit notes on invoices in euros and dollars (xBook ShowInvoicePayment, xBook.27.vb). Columns from the
+-- Credit notes on invoices in euros and dollars (xBook ShowInvoicePayment, xBook.InvoicePayments.vb). Columns from the
 -- given SQL.
 CREATE TABLE CabCreditosEuro (
     IdCabCredito INT IDENTITY(1,1) PRIMARY KEY,

@@ -1,4 +1,4 @@
--- Customers (xBook cxcObtenerFacturasDelCliente, xBook.25.vb, through ComandosSql.CxC): the description
+-- Customers (xBook cxcObtenerFacturasDelCliente, xBook.SalesLookups.vb, through ComandosSql.CxC): the description
 -- and receivables account shown with each balance.
 CREATE TABLE Clientes (
     idClientes INT PRIMARY KEY,

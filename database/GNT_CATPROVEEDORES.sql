@@ -1,4 +1,4 @@
--- Suppliers of a contract's concepts (xBook FillCellFromQuery, xBook.22.vb): a row's supplier by its
+-- Suppliers of a contract's concepts (xBook FillCellFromQuery, xBook.Contracts.vb): a row's supplier by its
 -- row key and part of its name. Columns from the given SQL.
 CREATE TABLE GNT_CATPROVEEDORES (
     ROWNUMSFORGE INT,

@@ -1,4 +1,4 @@
--- Pre-invoices (xBook ObtenPaisEstadoDePrefactura and ObtenerCuentasReferenciadas, xBook.25.vb), found by
+-- Pre-invoices (xBook ObtenPaisEstadoDePrefactura and ObtenerCuentasReferenciadas, xBook.SalesLookups.vb), found by
 -- their reference. Columns from the given SQL.
 CREATE TABLE PreFactura (
     Referencia INT,

@@ -1,4 +1,4 @@
--- Banquet halls by tariff keys (xBook VillBanqRentaSalon, xBook.24.vb): the days a stay may last at the
+-- Banquet halls by tariff keys (xBook VillBanqRentaSalon, xBook.VillaBanquets.vb): the days a stay may last at the
 -- normal price (diasAdicional) for the umt/umb pair. Columns from the given SQL.
 CREATE TABLE Salon (
     umt NVARCHAR(50),

@@ -1,4 +1,4 @@
--- Banquet orders (xBook GetProjectOrderDescription, xBook.25.vb): each service plan finds its order by
+-- Banquet orders (xBook GetProjectOrderDescription, xBook.SalesLookups.vb): each service plan finds its order by
 -- another key (PPASO IdVente, ACCOR NumeroReserva, SOL Contrato, ESMIE llave). Columns from the given SQL.
 CREATE TABLE VillasBanquetes (
     IdVente INT,

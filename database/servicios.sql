@@ -1,4 +1,4 @@
--- Services and their banquet tariffs (xBook CamBanqRentaSalon, xBook.23.vb): the services chosen in the
+-- Services and their banquet tariffs (xBook CamBanqRentaSalon, xBook.CamBanquets.vb): the services chosen in the
 -- event's ComboTipoEvento cell, priced per room count (1-4 adultBanket, 5-8 adultCoktail, priceAdditional
 -- for each one over 8). Columns from the given SQL.
 CREATE TABLE servicios (

@@ -1,4 +1,4 @@
--- Sales, that is invoices (IdVenta is the invoice's id), of xBook.25.vb and xBook.27.vb: status, currency
+-- Sales, that is invoices (IdVenta is the invoice's id), of xBook.SalesLookups.vb and xBook.InvoicePayments.vb: status, currency
 -- (Emitida), payment form and net amount (liquido); Consignacion marks a sale on consignment.
 -- Columns from the given SQL, ComandosSql.CxC and Cabeceras.
 CREATE TABLE ventas (

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.CoreFoundation
 
 ''' <summary>
-''' X1 (the catalogues) and X2: the functions by name, through Funcion_Avanzada_ as the book screens call
+''' The catalogues, and the functions by name through Funcion_Avanzada_ as the book screens call
 ''' it, on host objects that hold only what each routine reads and writes.
 ''' </summary>
 Public Class FuncionesTests

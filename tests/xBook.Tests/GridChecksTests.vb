@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.CoreFoundation
 
 ''' <summary>
-''' X3: the grid checks of the measurements (xBook.Measurements) and of the fixed assets' accounting books
+''' The grid checks of the measurements (xBook.Measurements) and of the fixed assets' accounting books
 ''' (xBook.FixedAssets) on a grid the test fills, the current row being the last one. Their labels are hidden
 ''' strings: each is reached by the text the ResourceStrings stand-in gives its key.
 ''' </summary>

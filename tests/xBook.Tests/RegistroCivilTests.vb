@@ -4,7 +4,7 @@ Imports LORVAVEX.MINETRA.xBook
 Imports LORVAVEX.MINETRA.xBook.WSConsultaCiudadano
 
 ''' <summary>
-''' X3/X4 clinic: Clinica_RegistroCivil_ValidaCedula, through Validacion_Avanzada_ as the book screens call
+''' The clinic's Clinica_RegistroCivil_ValidaCedula, through Validacion_Avanzada_ as the book screens call
 ''' it, looks the book's id up in the citizen registry (its stand-in, on the address of xBook's setting)
 ''' and writes the citizen into the book.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports LORVAVEX.EVRERA.BusinessLayer
 
 ''' <summary>
-''' X3: the validations by name, through Validacion_Avanzada_ as the book screens call it. A routine
+''' The validations by name, through Validacion_Avanzada_ as the book screens call it. A routine
 ''' whose label is a hidden string is reached by the text the ResourceStrings stand-in gives its key.
 ''' </summary>
 Public Class ValidacionesTests

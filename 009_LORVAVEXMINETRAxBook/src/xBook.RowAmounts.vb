@@ -45,7 +45,7 @@ Partial Public Class xBook
             If String.IsNullOrEmpty(CStr(CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249368)))) = False Then _ValorAjuste = CDbl(CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249368)))
             Dim _VrUnitario As Double = 0
             Dim _Cantidad As Double = 0
-            Dim _Vritofant As Double = 0
+            Dim _VrLinea As Double = 0
 
             ' Nothing is computed unless the price and quantity cells both hold values.
             If Convert.ToString(_Grid.CurrentRow.Cells(ResourceStrings.a(1443273427)).Value).Trim <> String.Empty AndAlso Convert.ToString(_Grid.CurrentRow.Cells(ResourceStrings.a(1443272800)).Value).Trim <> String.Empty AndAlso
@@ -63,13 +63,13 @@ Partial Public Class xBook
                 End If
                 _Cantidad = CDbl(_Grid.CurrentRow.Cells(ResourceStrings.a(1443272800)).Value)
 
-                Dim _ValpAnt As String = CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249427)).ToString.Trim
-                Dim _PCampoorAnt As Double
+                Dim _TipoAnticipo As String = CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249427)).ToString.Trim
+                Dim _PorcAnticipo As Double
                 ' An unreadable percentage or advance counts as 0 rather than aborting.
                 Try
-                    _PCampoorAnt = CDbl(CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249411)).ToString.Trim)
+                    _PorcAnticipo = CDbl(CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249411)).ToString.Trim)
                 Catch
-                    _PCampoorAnt = 0
+                    _PorcAnticipo = 0
                 End Try
                 Try
                     _VrAnticipo = CDbl(CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443273238), CallType.Get, ResourceStrings.a(1443249470)).ToString.Trim)
@@ -78,22 +78,22 @@ Partial Public Class xBook
                 End Try
 
                 ' For example, price 12.5 and quantity 4 give 50.
-                _Vritofant = _VrUnitario * _Cantidad
-                _Grid.CurrentRow.Cells(ResourceStrings.a(1443274170)).Value = Math.Round(_Vritofant, 5)
+                _VrLinea = _VrUnitario * _Cantidad
+                _Grid.CurrentRow.Cells(ResourceStrings.a(1443274170)).Value = Math.Round(_VrLinea, 5)
 
                 Dim _VrPorcanticipo As Double = 0
-                Dim _VrPoramortizaczion As Double = 0
+                Dim _VrPorAmortizacion As Double = 0
                 If Not IsDBNull(_Grid.CurrentRow.Cells(ResourceStrings.a(1443273202)).Value) Then
                     _VrPorcanticipo = CDbl(_Grid.CurrentRow.Cells(ResourceStrings.a(1443273202)).Value)
                 End If
                 If Not IsDBNull(_Grid.CurrentRow.Cells(ResourceStrings.a(1443274263)).Value) Then
-                    _VrPoramortizaczion = CDbl(_Grid.CurrentRow.Cells(ResourceStrings.a(1443274263)).Value)
+                    _VrPorAmortizacion = CDbl(_Grid.CurrentRow.Cells(ResourceStrings.a(1443274263)).Value)
                 End If
 
                 ' Percentages apply to the line value, so 10 on 50 gives 5. Values are rounded
                 ' to 5 places.
                 _Vrporcantic = Math.Round(_VrPorcanticipo / 100 * (_VrUnitario * _Cantidad), 5)
-                _Vrporamortant = Math.Round(_VrPoramortizaczion / 100 * (_VrUnitario * _Cantidad), 5)
+                _Vrporamortant = Math.Round(_VrPorAmortizacion / 100 * (_VrUnitario * _Cantidad), 5)
                 ' These cells are written before the loop so that the sums below include this
                 ' row's new values.
                 _Grid.CurrentRow.Cells(ResourceStrings.a(1443274088)).Value = _Vrporcantic
@@ -140,18 +140,18 @@ Partial Public Class xBook
 
                 ' The advance is a percentage of the total after adjustment: (1000 − 50) × 10%
                 ' = 95.
-                If _ValpAnt = ResourceStrings.a(1443247725) Then
-                    _VrAnticipo = (_Total - _Ajuste) * (_PCampoorAnt / 100)
+                If _TipoAnticipo = ResourceStrings.a(1443247725) Then
+                    _VrAnticipo = (_Total - _Ajuste) * (_PorcAnticipo / 100)
                     CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443272861), CallType.Method, ResourceStrings.a(1443249470), True)
                 End If
                 ' Here the advance is instead the summed percentage amounts of all rows.
-                If _ValpAnt = ResourceStrings.a(1443247765) Then
+                If _TipoAnticipo = ResourceStrings.a(1443247765) Then
                     _VrAnticipo = _AcumuladoPa
                     CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443272861), CallType.Method, ResourceStrings.a(1443249470), True)
                 End If
                 ' This mode calls the same member with False and keeps the advance that was
                 ' read.
-                If _ValpAnt = ResourceStrings.a(1443247773) Then
+                If _TipoAnticipo = ResourceStrings.a(1443247773) Then
                     CallByName(CallByName(i_Fila, ResourceStrings.a(1443272486), CallType.Get), ResourceStrings.a(1443272861), CallType.Method, ResourceStrings.a(1443249470), False)
                 End If
 

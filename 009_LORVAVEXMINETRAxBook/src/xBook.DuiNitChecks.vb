@@ -163,7 +163,7 @@ Partial Public Class xBook
                 Dim lnsuma2 As Integer = 0
                 Dim i As Integer
                 Dim lndigit1 As Integer
-                Dim lbval As Integer
+                Dim lnsumaTotal As Integer
                 Dim dv As Integer
 
                 ' The first two digits must be 01 to 22; anything else fails before any digit
@@ -185,11 +185,11 @@ Partial Public Class xBook
                     For i = 2 To 8 Step 2
                         lnsuma2 += Val(Mid(lcNit, i, 1))
                     Next
-                    lbval = lnsuma2 + lnsuma1
+                    lnsumaTotal = lnsuma2 + lnsuma1
                     ' Rounds the sum up to the next multiple of ten and takes the difference;
                     ' a sum of 35 gives 40 - 35 = 5, while 40 gives 10, which is then mapped
                     ' to 0.
-                    dv = (Fix(lbval / 10) * 10) + 10 - lbval
+                    dv = (Fix(lnsumaTotal / 10) * 10) + 10 - lnsumaTotal
                     If dv = 10 Then
                         dv = 0
                     End If

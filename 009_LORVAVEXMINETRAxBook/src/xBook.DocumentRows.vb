@@ -7,7 +7,7 @@ Partial Public Class xBook
         Dim i As Integer
         Dim rows() As DataRow
         Dim BookDoc As BusinessLayer.CLS_Book_Document
-        Dim gris As DataGridView = pParent.grData
+        Dim grid As DataGridView = pParent.grData
 
         Try
             Dim dtD As DataTable
@@ -38,7 +38,7 @@ Partial Public Class xBook
 
                     ' The grid's DataSource must be a DataTable. Any other binding fails here and
                     ' reaches the error message.
-                    dtD = gris.DataSource
+                    dtD = grid.DataSource
 
                     ' Select returns an array separate from the table, so deleting rows inside the
                     ' loop does not shift the indexes. Rows added since the last AcceptChanges are

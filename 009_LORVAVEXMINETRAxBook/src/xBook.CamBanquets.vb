@@ -189,9 +189,9 @@ Partial Public Class xBook
                     precio = dtConfig.Rows(0)("adultCoktail")
                 End If
                 DoNothing("numero salones convenio " & numSalones & " precio: " & precio)
-                Dim tmpnumsalones As Integer = numSalones - 8
-                If tmpnumsalones >= 0 Then
-                    precio = precio + (dtConfig.Rows(0)("priceAdditional") * tmpnumsalones)
+                Dim salonesAdicionales As Integer = numSalones - 8
+                If salonesAdicionales >= 0 Then
+                    precio = precio + (dtConfig.Rows(0)("priceAdditional") * salonesAdicionales)
                 End If
                 DoNothing("numero salones convenio " & numSalones & " precio: " & precio)
                 ' If the Convenção or SyncTrain control was not found, this throws and is

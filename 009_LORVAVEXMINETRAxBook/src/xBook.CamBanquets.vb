@@ -133,8 +133,7 @@ Partial Public Class xBook
                                 Select Case contrl.Parent.Name.ToString.Trim
 
                                     Case "ComboTipoEvento"
-                                        Dim valor As String = CStr(contrl.Parent.Name.ToString.Trim)
-                                        DoNothing(valor)
+                                        DoNothing(CStr(contrl.Parent.Name.ToString.Trim))
                                         salones = CStr(contrl.Range.Value.ToString)
 
                                     Case "B5"

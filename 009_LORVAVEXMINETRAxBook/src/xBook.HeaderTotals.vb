@@ -115,11 +115,9 @@ Partial Public Class xBook
                 Dim oBook As New LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.CLS_Book_Document(New CoreFoundation.eBOOK.BusinessLayer.CLS_Book().GetBook(ResourceStrings.GetString(1443274588)))
                 ' The number below is read from dtEnc after SetNumDocto(1) has run.
                 oBook.SetNumDocto(1)
-                Dim Dtenc = oBook.dtEnc
                 ' Rows(0) needs at least one header row; an empty table throws and ends in the
                 ' outer handler.
-                Dim drenc = Dtenc.Rows(0)
-                Numdocto = drenc(ResourceStrings.GetString(1443274598))
+                Numdocto = oBook.dtEnc.Rows(0)(ResourceStrings.GetString(1443274598))
                 Dim oDown As New CoreFoundation.eBOOK.DataLayer.Datasets.CLS_BookDataset(ResourceStrings.GetString(1443251154), String.Format(ResourceStrings.GetString(1443251145), Sel, Numdocto.ToString))
                 If oDown.HeaderTable IsNot Nothing AndAlso oDown.HeaderTable.Rows.Count > 0 Then
                     ' Each field is set under the same name as the source column of the first

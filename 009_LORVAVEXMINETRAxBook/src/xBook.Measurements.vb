@@ -26,8 +26,7 @@ Partial Public Class xBook
         Try
             ' If bin is not a DataGridView, the cast throws and validation is skipped by returning
             ' True.
-            Dim dgv1 As DataGridView = CType(bin, DataGridView)
-            dgv = dgv1
+            dgv = CType(bin, DataGridView)
         Catch ex As Exception
             Return True
         End Try
@@ -113,8 +112,7 @@ Partial Public Class xBook
     Private Shared Function ValidateQuantity(ByVal sender As Object, ByVal bin As Object) As Boolean
         Dim dgv As DataGridView
         Try
-            Dim dgv1 As DataGridView = CType(bin, DataGridView)
-            dgv = dgv1
+            dgv = CType(bin, DataGridView)
         Catch ex As Exception
 
             Return True

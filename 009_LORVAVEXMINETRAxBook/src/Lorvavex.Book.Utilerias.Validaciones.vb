@@ -60,7 +60,7 @@ Partial Public Class xBook
          Case ResourceStrings.a(1443289343) : R = ValidateGridBookRow(Book, sender)
          Case ResourceStrings.a(1443289361) : R = PopulateGridRow(Book, sender)
          Case ResourceStrings.a(1443289393) : R = AddRoundedAmount(Book, sender)
-         Case ResourceStrings.a(1443289431) : R = ValidatePageRange(Book, sender)
+         Case ResourceStrings.a(1443289431) : R = ValidateContractedQuantity(Book, sender)
          Case ResourceStrings.a(1443289459) : R = ValidateRowValues(Book, sender)
          Case ResourceStrings.a(1443289500) : R = ValidateRowAmount(Book, sender)
          Case ResourceStrings.a(1443289530) : R = RefreshRowValue(Book, sender)

@@ -21,7 +21,7 @@ Partial Public Class xBook
     ''' runs only when the row's code matches the first row of the measurement-edit document.
     ''' Returns False only when the value is rejected.
     ''' </summary>
-    Private Shared Function ValidatePageRange(ByVal sender As Object, ByVal bin As Object) As Boolean
+    Private Shared Function ValidateContractedQuantity(ByVal sender As Object, ByVal bin As Object) As Boolean
         Dim dgv As DataGridView
         Try
             ' If bin is not a DataGridView, the cast throws and validation is skipped by returning

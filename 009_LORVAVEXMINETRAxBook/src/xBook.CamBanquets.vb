@@ -133,8 +133,7 @@ Partial Public Class xBook
                                 Select Case contrl.Parent.Name.ToString.Trim
 
                                     Case "ComboTipoEvento"
-                                        Dim valor As String = CStr(contrl.Parent.Name.ToString.Trim)
-                                        DoNothing(valor)
+                                        DoNothing(CStr(contrl.Parent.Name.ToString.Trim))
                                         salones = CStr(contrl.Range.Value.ToString)
 
                                     Case "B5"
@@ -189,9 +188,9 @@ Partial Public Class xBook
                     precio = dtConfig.Rows(0)("adultCoktail")
                 End If
                 DoNothing("numero salones convenio " & numSalones & " precio: " & precio)
-                Dim tmpnumsalones As Integer = numSalones - 8
-                If tmpnumsalones >= 0 Then
-                    precio = precio + (dtConfig.Rows(0)("priceAdditional") * tmpnumsalones)
+                Dim salonesAdicionales As Integer = numSalones - 8
+                If salonesAdicionales >= 0 Then
+                    precio = precio + (dtConfig.Rows(0)("priceAdditional") * salonesAdicionales)
                 End If
                 DoNothing("numero salones convenio " & numSalones & " precio: " & precio)
                 ' If the Convenção or SyncTrain control was not found, this throws and is

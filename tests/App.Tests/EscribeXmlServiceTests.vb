@@ -6,7 +6,7 @@ Imports System.Net.Sockets
 Imports System.Threading
 Imports EscribeXmlStandIn
 
-' A2: the XML report service client, through the stand-in over HTTP on 127.0.0.1.
+' The XML report service client, through the stand-in over HTTP on 127.0.0.1.
 Public Class EscribeXmlServiceTests
     Implements IDisposable
 

@@ -1,4 +1,4 @@
-' A1: the tokenizer.
+' The tokenizer.
 Public Class TokenizerTests
 
     <Fact>

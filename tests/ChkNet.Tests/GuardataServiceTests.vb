@@ -1,7 +1,7 @@
 Imports GuardataStandIn
 Imports LORVAVEX.MINETRA.WinForms.Chk_Net.GuardataService
 
-' K4: the Guardata client (endpoint from the configuration file) through the Guardata stand-in.
+' The Guardata client (endpoint from the configuration file) through the Guardata stand-in.
 ' The runner (xunit -noappdomain) reads only its own configuration file, so the test runs in an
 ' application domain whose configuration file is this assembly's, as Chk_Net.exe reads its own.
 Public Class GuardataServiceTests

@@ -3,7 +3,7 @@ Imports System.Web.Services.Protocols
 Imports LicenseStandIn
 Imports LORVAVEX.MINETRA.WinForms.Chk_Net.LicenseService2012
 
-' K3: the licence client, over HTTP to the licence stand-in at the address of Chk_Net's setting.
+' The licence client, over HTTP to the licence stand-in at the address of Chk_Net's setting.
 Public Class LicenseServiceTests
     Implements IDisposable
 

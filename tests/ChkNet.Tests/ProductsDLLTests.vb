@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.WinForms.Chk_Net.Classes
 Imports LORVAVEX.MINETRA.WinForms.Chk_Net.ProductsService
 
-' K2: the module register (DDLProducts.xml in the current folder).
+' The module register (DDLProducts.xml in the current folder).
 Public Class ProductsDLLTests
     Implements IDisposable
 

@@ -2,7 +2,7 @@ Imports System.Diagnostics
 Imports System.IO
 Imports System.Threading
 
-' K1: Chk_Net.exe started as the README starts it (mono, on the display of xvfb-run) reads its
+' Chk_Net.exe started as the README starts it (mono, on the display of xvfb-run) reads its
 ' configuration, records its files in the register and opens its main window.
 Public Class StartTests
 

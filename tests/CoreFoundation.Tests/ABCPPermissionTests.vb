@@ -1,7 +1,7 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 
-' C3, C4, C5, C7: systems, their permissions, project permissions and login retries, through the
+' Systems, their permissions, project permissions and login retries, through the
 ' ABCP business classes and the SQL Server stand-in.
 Public Class ABCPPermissionTests
 

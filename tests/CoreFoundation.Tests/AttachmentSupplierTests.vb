@@ -4,7 +4,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.DefaultBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.InternalBooks
 
-' C19, C20 and C24: record and field attachments (FileAttach, FileFieldAttach) and the suppliers' book
+' Record and field attachments (FileAttach, FileFieldAttach) and the suppliers' book
 ' eSupplier with its default subset and integrator, through the SQL Server stand-in and files the
 ' tests write.
 Public Class AttachmentSupplierTests

@@ -3,8 +3,8 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.InternalBooks
 
-' C30 report session workspaces (CLS_SessWorkSpace), C31 the small book helpers over book header
-' tables, C32 the relational ids (CLS_IDRELACIONAL and its stored procedures), through the SQL Server
+' Report session workspaces (CLS_SessWorkSpace), the small book helpers over book header
+' tables, the relational ids (CLS_IDRELACIONAL and its stored procedures), through the SQL Server
 ' stand-in. Alone: CLS_IDRELACIONAL reads CONN_STRING_BOOK from [GLOBAL].CONFIG, which other classes replace.
 <Collection("Sin paralelo")>
 Public Class BookHelperTests

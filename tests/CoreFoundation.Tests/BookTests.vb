@@ -6,7 +6,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.Datasets
 
-' C15, C17, C22, C27 and xBook's book document: books, templates, views, a book's header and detail
+' The book classes and xBook's book document: books, templates, views, a book's header and detail
 ' rows, through the book registry, the book tables and the SQL Server stand-in. The session user (gUsuario) is shared with UserTests.
 ' SqlHelper.CHKConnections is shared too: while a test holds a transaction there, no other test runs.
 <Collection("gUsuario")>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports LORVAVEX.EVRERA.BusinessLayer
 
-' C33: parameterised SQL through CLS_BaseDataObject and the SQL Server stand-in.
+' Parameterised SQL through CLS_BaseDataObject and the SQL Server stand-in.
 Public Class CLS_BaseDataObjectTests
 
     <Fact>

@@ -3,7 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 
-' C6: internal messages, flags and e-mail through ABCP CLS_Message, on the SQL Server stand-in and the
+' Internal messages, flags and e-mail through ABCP CLS_Message, on the SQL Server stand-in and the
 ' SMTP stand-in that test.sh starts (127.0.0.1:2525, each mail a file in /tmp/minetra-smtp/new).
 Public Class CLS_MessageTests
 

@@ -2,7 +2,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 
-' C25: the contact directories' configurations in the internal book iDirectoryConfig, and the default
+' The contact directories' configurations in the internal book iDirectoryConfig, and the default
 ' directory with its book of end users, through the business class, the book registry and the SQL Server
 ' stand-in. Its names come from the lb.a stand-in, so they are the keys' numbers. In the collection of
 ' the other book tests, which hold a transaction in the shared SqlHelper.CHKConnections.

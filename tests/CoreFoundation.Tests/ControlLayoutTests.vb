@@ -2,7 +2,7 @@ Imports LORVAVEX.EVRERA.Classes
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.BusinessLayer.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
 
-' C26: control layouts in the internal book eControlLayout (its fixed header table), through the
+' Control layouts in the internal book eControlLayout (its fixed header table), through the
 ' business class, Functions.InsertinBook/UpdateinBook and the SQL Server stand-in. The session user
 ' (gUsuario) is shared with UserTests and BookTests.
 <Collection("gUsuario")>

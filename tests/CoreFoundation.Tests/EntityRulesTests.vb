@@ -2,7 +2,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.CRM.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.DefaultBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects.InternalBooks
 
-' C35: entity rules.
+' Entity rules.
 Public Class EntityRulesTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.CHK_NET.DataLayer
 
-' C36 the satellite programs' licences (CHK_NET.DataLayer.CLS_SatelliteDAL) on the SQL Server stand-in.
+' The satellite programs' licences (CHK_NET.DataLayer.CLS_SatelliteDAL) on the SQL Server stand-in.
 Public Class SatelliteTests
 
     Public Sub New()

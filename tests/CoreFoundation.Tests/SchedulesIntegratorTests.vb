@@ -4,7 +4,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer.InternalBooks
 Imports LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks
 Imports Sched = LORVAVEX.MINETRA.CoreFoundation.eBOOK.EntityObjects.InternalBooks.CLS_eSchedulesConfig_Info
 
-' C28 and C29: the schedules' configuration and feeds, and the integrator's configuration, through the
+' The schedules' configuration and feeds, and the integrator's configuration, through the
 ' internal books eSchedulesConfig and eIntegratorConfig (database/) and the SQL Server stand-in.
 Public Class SchedulesIntegratorTests
 

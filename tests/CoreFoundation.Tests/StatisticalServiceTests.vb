@@ -1,7 +1,7 @@
 Imports LORVAVEX.MINETRA.CoreFoundation.Services
 Imports LORVAVEX.MINETRA.CoreFoundation.StatisticalService
 
-' C38 statistics and product verification (Services.CLS_StatisticalService, WCF) through the
+' Statistics and product verification (Services.CLS_StatisticalService, WCF) through the
 ' statistics service's stand-in, on the address from EVRERA's CLS_SupportServiceModel.
 Public Class StatisticalServiceTests
     Implements IDisposable

@@ -4,7 +4,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects
 
-' C16 and C21: template fields stored by type (DOC_GRL01, DOC_CVE02, BK_3_TMPL_NUM), their validation
+' Template fields stored by type (DOC_GRL01, DOC_CVE02, BK_3_TMPL_NUM), their validation
 ' against numeric rules and the help dictionary (TAB_EST), duplicates in a book's table, and the filter
 ' rows of a template, through the SQL Server stand-in.
 Public Class TemplateFieldTests

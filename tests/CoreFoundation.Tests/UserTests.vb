@@ -3,7 +3,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.ABCP.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects
 Imports LORVAVEX.MINETRA.CoreFoundation.Common.EntityObjects.CLS_EnvironmentVariables
 
-' C1 users and their groups (CLS_User), C2 super users (CLS_SuperUser), C34 the session user's
+' Users and their groups (CLS_User), super users (CLS_SuperUser), the session user's
 ' environment variables, on the SQL Server stand-in.
 <Collection("gUsuario")>
 Public Class UserTests

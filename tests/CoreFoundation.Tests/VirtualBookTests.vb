@@ -2,8 +2,8 @@ Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.EntityObjects
 Imports DAL = LORVAVEX.MINETRA.CoreFoundation.eBOOK.DataLayer
 
-' C18 virtual books (CLS_BookVirtual) over a table of the SQL Server stand-in and over an MS Access file
-' read through MDBTools' ODBC driver; C23 a dBase file read through CLS_DBF_INTERFACE.
+' Virtual books (CLS_BookVirtual) over a table of the SQL Server stand-in and over an MS Access file
+' read through MDBTools' ODBC driver; a dBase file read through CLS_DBF_INTERFACE.
 Public Class VirtualBookTests
 
     Private ReadOnly Data As New CLS_BaseDataObject()

@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-' C39 the wait dialog (WaitForm1 on the DevExpress stand-in), shown under Xvfb.
+' The wait dialog (WaitForm1 on the DevExpress stand-in), shown under Xvfb.
 Public Class WaitFormTests
 
     Private Shared Function Shown(ByVal parent As Control) As IEnumerable(Of String)

@@ -4,7 +4,7 @@ Imports LORVAVEX.EVRERA.DataAccess
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 
-' C9, C14: the client configuration with its images, and the ribbon tree, through the Welravia
+' The client configuration with its images, and the ribbon tree, through the Welravia
 ' business classes and the SQL Server stand-in. Alone: a test holds a transaction in the shared
 ' SqlHelper.CHKConnections.
 <Collection("Sin paralelo")>

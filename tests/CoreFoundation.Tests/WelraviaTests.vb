@@ -5,7 +5,7 @@ Imports LORVAVEX.MINETRA.CoreFoundation.Chk_Net.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.Welravia.EntityObjects
 
-' C8, C10-C13: the activity log and its statistics, menu permissions, module variables, option types
+' The activity log and its statistics, menu permissions, module variables, option types
 ' and the product version, through the Welravia business classes and the SQL Server stand-in.
 Public Class WelraviaTests
 

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports LORVAVEX.EVRERA.BusinessLayer
 
-' E2: plug-in loading.
+' Plug-in loading.
 Public Class CLS_AssemblyManagerTests
 
     Private ReadOnly PluginPath As String = GetType(SamplePlugin.CLS_PLUGIN).Assembly.Location

@@ -1,7 +1,7 @@
 Imports System.Threading
 Imports LORVAVEX.EVRERA.BackgroundTask
 
-' E6: background tasks.
+' Background tasks.
 Public Class CLS_BackgroundCallBackTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports LORVAVEX.EVRERA.BusinessLayer
 
-' E4: bank helpers.
+' Bank helpers.
 Public Class CLS_BancoTests
 
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports LORVAVEX.EVRERA.BusinessLayer
 
-' E1: configuration file.
+' Configuration file.
 Public Class CLS_Config99Tests
 
     Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))

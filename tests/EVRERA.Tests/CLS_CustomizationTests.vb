@@ -1,7 +1,7 @@
 Imports System.Globalization
 Imports System.Threading
 
-' E3: look and culture.
+' Look and culture.
 Public Class CLS_CustomizationTests
 
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports LORVAVEX.EVRERA.Classes
 
-' E5: item permissions saved for a group and read back, and a user's permissions for an option,
+' Item permissions saved for a group and read back, and a user's permissions for an option,
 ' through the SQL Server stand-in.
 Public Class CLS_ITEM_PERMITSTests
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports LORVAVEX.EVRERA.BusinessLayer
 Imports LORVAVEX.EVRERA.DataAccess
 
-' E7: data access through SqlHelper, System.Data.SqlClient and the SQL Server stand-in.
+' Data access through SqlHelper, System.Data.SqlClient and the SQL Server stand-in.
 Public Class SqlHelperTests
 
     ''' <summary>The configuration file that ships with the program; it points at the stand-in.</summary>

@@ -2,7 +2,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.BusinessLayer
 Imports LORVAVEX.MINETRA.CoreFoundation.eBook.Interfaces
 Imports LORVAVEX.MINETRA.WinForms.eBook.Controls
-' W2 the book grid columns: the detail column with its field definition, the link column with its field.
+' The book grid columns: the detail column with its field definition, the link column with its field.
 Public Class GridColumnTests
 
     <Fact>

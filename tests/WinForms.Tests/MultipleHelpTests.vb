@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports LORVAVEX.MINETRA.WinForms
-' W1 the multiple-choice help dialog on its base form frm_eBook_Grl2, shown under Xvfb.
+' The multiple-choice help dialog on its base form frm_eBook_Grl2, shown under Xvfb.
 Public Class MultipleHelpTests
 
     Private Shared Function Dialogo() As frmSimpleMultipleHelp

@@ -145,13 +145,13 @@ Namespace BusinessLayer
 #Region " Publicos "
       Public Sub LoadAssembly(ByVal AssemblyPath As String)
         ' Repeats the file checks inside whichever domain this loader lives in.
-        Dim AssecmblyInfo = GetAssemblyInfo(AssemblyPath)
+        Dim AssemblyInfo = GetAssemblyInfo(AssemblyPath)
         ' BaseDirectory ends in "\". The comparison is case-sensitive. Files in the base directory
         ' are loaded by name, and all others by path.
-        If String.Equals(AssecmblyInfo.DirectoryName & "\", AppDomain.CurrentDomain.BaseDirectory) Then
-          mAssembly = [Assembly].Load(Path.GetFileNameWithoutExtension(AssecmblyInfo.Name))
+        If String.Equals(AssemblyInfo.DirectoryName & "\", AppDomain.CurrentDomain.BaseDirectory) Then
+          mAssembly = [Assembly].Load(Path.GetFileNameWithoutExtension(AssemblyInfo.Name))
         Else
-          mAssembly = [Assembly].LoadFrom(AssecmblyInfo.FullName)
+          mAssembly = [Assembly].LoadFrom(AssemblyInfo.FullName)
         End If
       End Sub
       Public Sub VerifyImplementations()

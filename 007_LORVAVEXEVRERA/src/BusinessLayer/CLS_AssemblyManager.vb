@@ -200,19 +200,19 @@ Namespace BusinessLayer
           Dim Results = (From t In mAssembly.DefinedTypes Where t.Name.Equals("CLS_PLUGIN", StringComparison.OrdinalIgnoreCase)).ToArray()
           If Results.Length <= 0 Then Throw New Exception(String.Format("No se pudo encontrar el tipo 'CLS_PLUGIN' en el archivo [{0}].", mAssembly.Location))
           Return Results(0)
-        Catch t As Reflection.ReflectionTypeLoadException
-          If t.LoaderExceptions IsNot Nothing Then
-            If t.LoaderExceptions.Length > 0 Then
+        Catch ex As Reflection.ReflectionTypeLoadException
+          If ex.LoaderExceptions IsNot Nothing Then
+            If ex.LoaderExceptions.Length > 0 Then
               Dim errors As New System.Text.StringBuilder("Loader Exceptions:")
               errors.AppendLine()
-              For Each i In t.LoaderExceptions
+              For Each LoaderException In ex.LoaderExceptions
                 ' Repeated loader messages are listed once.
-                If Not errors.ToString().Contains(i.Message) Then errors.AppendLine(i.Message)
+                If Not errors.ToString().Contains(LoaderException.Message) Then errors.AppendLine(LoaderException.Message)
               Next
-              Throw New Exception(errors.ToString(), t)
+              Throw New Exception(errors.ToString(), ex)
             End If
           End If
-          Throw t
+          Throw ex
         End Try
       End Function
       Private Function LoadRunMethod(ByVal RunType As Type) As MethodInfo

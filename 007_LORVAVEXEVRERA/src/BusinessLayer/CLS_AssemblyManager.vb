@@ -106,8 +106,7 @@ Namespace BusinessLayer
         If mDynamicLoader Is Nothing Then Throw New Exception("El objeto DynamicLoader no existe.")
         ' Across domains, the returned object must be serializable or a MarshalByRefObject to
         ' reach the caller.
-        Dim [Return] = mDynamicLoader.Execute(Key, Params)
-        Return [Return]
+        Return mDynamicLoader.Execute(Key, Params)
       Catch ex As Exception
         Throw New Exception(String.Format("Ocurrió un error al tratar de ejecutar el assembly y el evento deseado." & vbNewLine & "{0}" & vbNewLine, ex.Message))
       End Try
@@ -158,7 +157,7 @@ Namespace BusinessLayer
         'Carga la clase
         Dim RunType = LoadRunType()
         'Carga el método
-        Dim RunMethod = LoadRunMethod(RunType)
+        LoadRunMethod(RunType)
       End Sub
       ''' <summary>
       ''' Each call builds a new instance, so no state survives between runs. The plugin needs a
@@ -171,10 +170,8 @@ Namespace BusinessLayer
         Dim RunMethod = LoadRunMethod(RunType)
         'Crea una instancia de la clase
         Dim RunClassInstance As Object = RunType.GetConstructor(Type.EmptyTypes).Invoke(New Object() {})
-        'Ejecuta el método
-        Dim Salida As Object = RunMethod.Invoke(RunClassInstance, New Object() {Key, Params, Path.GetDirectoryName(mAssembly.Location)})
-        'Retorna el resultado
-        Return Salida
+        'Ejecuta el método y retorna el resultado
+        Return RunMethod.Invoke(RunClassInstance, New Object() {Key, Params, Path.GetDirectoryName(mAssembly.Location)})
       End Function
       ''' <summary>
       ''' "Plugins\Foo" becomes "Plugins\Foo.dll". Any extension other than .dll, in any case, is

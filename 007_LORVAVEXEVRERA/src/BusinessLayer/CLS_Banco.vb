@@ -21,10 +21,8 @@ Namespace BusinessLayer
         Throw New ArgumentException(String.Format("La cuenta {0} no es valida.", If(CuentaClabe Is Nothing, "", New String(CuentaClabe))))
       End If
 
-      Dim Digito As Integer = DigitoVerificadorClabeRGSP(CuentaClabe)
-
       ' The 18th character is compared with the digit computed from the first 17.
-      Return Val(CuentaClabe(17)) = Digito
+      Return Val(CuentaClabe(17)) = DigitoVerificadorClabeRGSP(CuentaClabe)
 
     End Function
 

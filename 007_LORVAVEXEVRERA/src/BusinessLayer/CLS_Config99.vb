@@ -763,8 +763,7 @@ Public Class CLS_Config99
     ''' </summary>
     Private Function DecryptValue(value As String) As String
         Try
-            Dim result As String = CLS_Encryption.Decrypt(value)
-            Return result
+            Return CLS_Encryption.Decrypt(value)
         Catch ex As Exception
             Return String.Empty
         End Try

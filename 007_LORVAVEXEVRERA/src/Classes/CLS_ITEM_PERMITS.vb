@@ -269,8 +269,7 @@ Public Class CLS_ITEM_PERMITS
             sbdData.AppendLine("SELECT * FROM #PERMISOS")
 
             ' The whole script runs as one batch, and the final SELECT supplies the table.
-            Dim dtbData As DataTable = DataAccess.SqlHelper.ExecuteDatatable(sbdData.ToString, PassConnectionString)
-            Return dtbData
+            Return DataAccess.SqlHelper.ExecuteDatatable(sbdData.ToString, PassConnectionString)
 
         Catch ex As Exception
             Throw New Exception(String.Format("Error al obtener permisos de menú de opciones: {0}", ex.Message))

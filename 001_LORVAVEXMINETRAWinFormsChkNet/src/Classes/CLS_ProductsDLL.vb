@@ -89,7 +89,6 @@ Public Class CLS_ProductsDLL
                 Dim x As New XmlSerializer(Satelite.GetType())
                 x.Serialize(sw, Satelite)
 
-                Dim str As String = System.Text.Encoding.UTF8.GetString(ms.ToArray())
                 File.WriteAllBytes(IO.Path.Combine(Environment.CurrentDirectory, filename), ms.ToArray())
             End Using
         Catch ex As Exception

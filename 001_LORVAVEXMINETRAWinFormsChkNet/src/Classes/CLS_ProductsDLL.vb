@@ -113,9 +113,9 @@ Public Class CLS_ProductsDLL
             Dim di As New DirectoryInfo(Application.StartupPath)
             Dim files = di.GetFiles()
             Dim vers = "1.0.0.0"
-            Dim exeversion As String = $"{Application.StartupPath}\Chk_Net.exe"
-            If File.Exists(exeversion) Then
-                vers = FileVersionInfo.GetVersionInfo(exeversion).FileVersion
+            Dim exePath As String = $"{Application.StartupPath}\Chk_Net.exe"
+            If File.Exists(exePath) Then
+                vers = FileVersionInfo.GetVersionInfo(exePath).FileVersion
             End If
             For Each chk_f In files
                 Dim newsat As New SateliteInfo

@@ -541,9 +541,7 @@ Public Class CLS_Config99
 
     Public Sub Save()
         UpdateConfig()
-        Dim xml As String = _xd.InnerXml
-        Dim notencryptXml As String = CLS_Encryption.AES256_Encrypt(xml)
-        File.WriteAllText(_ConfigFileName, xml)
+        File.WriteAllText(_ConfigFileName, _xd.InnerXml)
     End Sub
 
 #Region " Xml Schema Methods "

@@ -106,8 +106,7 @@ Namespace BusinessLayer
         If mDynamicLoader Is Nothing Then Throw New Exception("El objeto DynamicLoader no existe.")
         ' Across domains, the returned object must be serializable or a MarshalByRefObject to
         ' reach the caller.
-        Dim [Return] = mDynamicLoader.Execute(Key, Params)
-        Return [Return]
+        Return mDynamicLoader.Execute(Key, Params)
       Catch ex As Exception
         Throw New Exception(String.Format("Ocurrió un error al tratar de ejecutar el assembly y el evento deseado." & vbNewLine & "{0}" & vbNewLine, ex.Message))
       End Try
@@ -145,20 +144,20 @@ Namespace BusinessLayer
 #Region " Publicos "
       Public Sub LoadAssembly(ByVal AssemblyPath As String)
         ' Repeats the file checks inside whichever domain this loader lives in.
-        Dim AssecmblyInfo = GetAssemblyInfo(AssemblyPath)
+        Dim AssemblyInfo = GetAssemblyInfo(AssemblyPath)
         ' BaseDirectory ends in "\". The comparison is case-sensitive. Files in the base directory
         ' are loaded by name, and all others by path.
-        If String.Equals(AssecmblyInfo.DirectoryName & "\", AppDomain.CurrentDomain.BaseDirectory) Then
-          mAssembly = [Assembly].Load(Path.GetFileNameWithoutExtension(AssecmblyInfo.Name))
+        If String.Equals(AssemblyInfo.DirectoryName & "\", AppDomain.CurrentDomain.BaseDirectory) Then
+          mAssembly = [Assembly].Load(Path.GetFileNameWithoutExtension(AssemblyInfo.Name))
         Else
-          mAssembly = [Assembly].LoadFrom(AssecmblyInfo.FullName)
+          mAssembly = [Assembly].LoadFrom(AssemblyInfo.FullName)
         End If
       End Sub
       Public Sub VerifyImplementations()
         'Carga la clase
         Dim RunType = LoadRunType()
         'Carga el método
-        Dim RunMethod = LoadRunMethod(RunType)
+        LoadRunMethod(RunType)
       End Sub
       ''' <summary>
       ''' Each call builds a new instance, so no state survives between runs. The plugin needs a
@@ -171,10 +170,8 @@ Namespace BusinessLayer
         Dim RunMethod = LoadRunMethod(RunType)
         'Crea una instancia de la clase
         Dim RunClassInstance As Object = RunType.GetConstructor(Type.EmptyTypes).Invoke(New Object() {})
-        'Ejecuta el método
-        Dim Salida As Object = RunMethod.Invoke(RunClassInstance, New Object() {Key, Params, Path.GetDirectoryName(mAssembly.Location)})
-        'Retorna el resultado
-        Return Salida
+        'Ejecuta el método y retorna el resultado
+        Return RunMethod.Invoke(RunClassInstance, New Object() {Key, Params, Path.GetDirectoryName(mAssembly.Location)})
       End Function
       ''' <summary>
       ''' "Plugins\Foo" becomes "Plugins\Foo.dll". Any extension other than .dll, in any case, is
@@ -200,19 +197,19 @@ Namespace BusinessLayer
           Dim Results = (From t In mAssembly.DefinedTypes Where t.Name.Equals("CLS_PLUGIN", StringComparison.OrdinalIgnoreCase)).ToArray()
           If Results.Length <= 0 Then Throw New Exception(String.Format("No se pudo encontrar el tipo 'CLS_PLUGIN' en el archivo [{0}].", mAssembly.Location))
           Return Results(0)
-        Catch t As Reflection.ReflectionTypeLoadException
-          If t.LoaderExceptions IsNot Nothing Then
-            If t.LoaderExceptions.Length > 0 Then
+        Catch ex As Reflection.ReflectionTypeLoadException
+          If ex.LoaderExceptions IsNot Nothing Then
+            If ex.LoaderExceptions.Length > 0 Then
               Dim errors As New System.Text.StringBuilder("Loader Exceptions:")
               errors.AppendLine()
-              For Each i In t.LoaderExceptions
+              For Each LoaderException In ex.LoaderExceptions
                 ' Repeated loader messages are listed once.
-                If Not errors.ToString().Contains(i.Message) Then errors.AppendLine(i.Message)
+                If Not errors.ToString().Contains(LoaderException.Message) Then errors.AppendLine(LoaderException.Message)
               Next
-              Throw New Exception(errors.ToString(), t)
+              Throw New Exception(errors.ToString(), ex)
             End If
           End If
-          Throw t
+          Throw ex
         End Try
       End Function
       Private Function LoadRunMethod(ByVal RunType As Type) As MethodInfo

@@ -9,5 +9,5 @@ dotnet build MINETRA.sln -nologo -v q -clp:ErrorsOnly || exit 1
 mono stubs/LicenseService/bin/Debug/net48/LicenseService.exe & licencias=$!
 mono stubs/Guardata/bin/Debug/net48/Guardata.exe & guardata=$!
 trap 'kill $licencias $guardata 2>/dev/null' EXIT
-cd 001_LORVAVEXMINETRAWinFormsChkNet/src/bin/Debug/net48
+cd LORVAVEX.MINETRA.WinForms.Chk_Net/src/bin/Debug/net48
 xvfb-run -a "$@" mono Chk_Net.exe

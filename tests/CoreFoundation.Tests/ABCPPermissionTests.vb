@@ -12,7 +12,7 @@ Public Class ABCPPermissionTests
     <Fact>
     Public Sub SavesSystemsAndTheirPermissionsAndCreatesASystemPermissionOnce()
         Dim systems As New CLS_System()
-        Dim code As String = "C4" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim code As String = "SY" & Guid.NewGuid().ToString("N").Substring(0, 10)
         Dim systemId As Integer = systems.Save(New CLS_SystemInfo With {.Code = code, .Description = "Nómina", .WorkingPath = "C:\Nomina"})
         Dim system As CLS_SystemInfo = systems.GetEntityObject(code)
         Assert.Equal(systemId, system.Id)
@@ -41,7 +41,7 @@ Public Class ABCPPermissionTests
     <Fact>
     Public Sub UserMayOpenPermittedProjectsOnlyOnceTheMapHoldsAny()
         Dim projectPermit As New CLS_ProjectPermit()
-        Dim iniciales As String = "C5" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim iniciales As String = "US" & Guid.NewGuid().ToString("N").Substring(0, 10)
         Assert.True(projectPermit.UserHasPermitionToProject(iniciales, 7))
 
         Assert.True(projectPermit.SaveProjectPermitions(iniciales, New Hashtable From {{7, True}, {8, False}}))
@@ -57,7 +57,7 @@ Public Class ABCPPermissionTests
 
     <Fact>
     Public Sub ReadsGroupProjectPermissionsByGroupAndByProject()
-        Dim group As String = "C5" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim group As String = "GR" & Guid.NewGuid().ToString("N").Substring(0, 10)
         Dim data As New CLS_BaseDataObject()
         For Each row In {("P1", group, True), ("P2", group, False), ("P1", group & "B", False)}
             data.ExecuteNonQuery("INSERT INTO PERMISOS_PROYECTO_GRUPO (PROJECT_CODE, GROUP_CODE, PERMIT) VALUES (@Project, @Group, @Permit)", {"@Project", "@Group", "@Permit"}, {row.Item1, row.Item2, row.Item3})

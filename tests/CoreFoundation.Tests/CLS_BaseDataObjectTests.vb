@@ -8,7 +8,7 @@ Public Class CLS_BaseDataObjectTests
     Public Sub RunsStatementsWithTheirParameters()
         UseShippedConfig()
         Dim data As New CLS_BaseDataObject()
-        Dim table As String = "C33_" & Guid.NewGuid().ToString("N")
+        Dim table As String = "TAB_" & Guid.NewGuid().ToString("N")
         data.ExecuteNonQuery("CREATE TABLE " & table & " (Clave INT, Nombre NVARCHAR(50))", Nothing, Nothing)
 
         Assert.Equal(1, data.ExecuteNonQuery("INSERT INTO " & table & " (Clave, Nombre) VALUES (@Clave, @Nombre)", {"@Clave", "@Nombre"}, {7, "Siete"}))
@@ -25,7 +25,7 @@ Public Class CLS_BaseDataObjectTests
         Dim data As New CLS_BaseDataObject()
         ' One pooled connection: a call that keeps it makes the next one wait and fail.
         data.ConnectionString = New SqlConnectionStringBuilder(data.ConnectionString) With {.MaxPoolSize = 1, .ConnectTimeout = 5}.ConnectionString
-        Dim missing As String = "SELECT * FROM C33_" & Guid.NewGuid().ToString("N")
+        Dim missing As String = "SELECT * FROM TAB_" & Guid.NewGuid().ToString("N")
         Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteNonQuery(missing, Nothing, Nothing))
         Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteScalar(missing, Nothing, Nothing))
         Assert.ThrowsAny(Of SqlException)(Function() data.ExecuteDatatable(missing, Nothing, Nothing))

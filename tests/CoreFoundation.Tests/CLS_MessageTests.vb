@@ -65,7 +65,7 @@ Public Class CLS_MessageTests
     <Fact>
     Public Sub MailReachesTheSmtpServer()
         Dim messages As New CLS_Message With {.ConnectionString = ConnectionString}
-        Dim subject As String = "C6 " & Guid.NewGuid().ToString("N")
+        Dim subject As String = "Msg " & Guid.NewGuid().ToString("N")
         Assert.True(messages.SendByMail("127.0.0.1", "2525", "", "", "avisos@minetra.test", "Avisos", New List(Of String) From {"ana@minetra.test"}, subject, "Hola Ana", False, False, Nothing, False))
         Dim mail As String = ReceivedMail(subject)
         Assert.Contains("To: ana@minetra.test", mail)

@@ -44,7 +44,7 @@ Public Class WelraviaConfigurationTests
         Assert.Equal(("Office 2019", "es-ES", True), (read.Theme, read.CultureFormat, read.IsTraining))
         Assert.Equal((CLS_WelraviaConfigurationInfo.backupsFrecuency.PorDia, True), (read.BackupFrecuency, read.BackupNotification))
 
-        Dim user As String = "c9" & Suffix
+        Dim user As String = "cf" & Suffix
         Assert.Equal(1, Config.Save(New CLS_WelraviaConfigurationInfo With {.UserName = user, .SmtpServer = "smtp.usuario", .CultureFormat = "", .ProxyServer = "", .ProxyDomain = ""}))
         Dim own As CLS_WelraviaConfigurationInfo = Config.GetConfig(user)
         Assert.Equal(("smtp.usuario", user, "DevExpress Style"), (own.SmtpServer, own.UserName, own.Theme))
@@ -109,7 +109,7 @@ Public Class WelraviaConfigurationTests
     <Fact>
     Public Sub RibbonTreeIsBuiltOnceReadBackAndItsEmptyGroupsAndPagesRemoved()
         Dim ribbon As New CLS_RibbonConfiguration()
-        Dim code As String = "C14" & Suffix
+        Dim code As String = "RIB" & Suffix
         Dim page As Integer = ribbon.RibbonAddPage("Ventas", code)
         Dim group As Integer = ribbon.RibbonAddGroup(page, 0, "Facturas", code)
         ribbon.RibbonAddItems(group, New List(Of String) From {"Alta", "Consulta"}, code)

@@ -17,9 +17,9 @@ Public Class WelraviaTests
 
     <Fact>
     Public Sub BitacoraWritesTheLogAndStatisticsRowsReadsThemByDateAndCleansOldOnes()
-        Dim user As New CLS_ELEMENTO With {.Id = New Random().Next(1000000, Integer.MaxValue), .Login = "c8" & Suffix, .Iniciales = "C8"}
+        Dim user As New CLS_ELEMENTO With {.Id = New Random().Next(1000000, Integer.MaxValue), .Login = "lg" & Suffix, .Iniciales = "LG"}
         Dim bitacora As New CLS_Bitacora()
-        Dim message As String = "C8 " & Suffix
+        Dim message As String = "Log " & Suffix
         Dim id As Integer = bitacora.PushBitacora(user, CLS_BitacoraInfo.eType.Form, message, "frmPrueba", CLS_OptionTypeInfo.eMinetraElement.Vista)
 
         Dim entry As CLS_BitacoraInfo = Assert.Single(bitacora.GetBitacora(Today, Today, CLS_BitacoraInfo.eType.Form, Suffix))
@@ -66,7 +66,7 @@ Public Class WelraviaTests
     <Fact>
     Public Sub ModuleVariablesAreSavedFoundAndDeleted()
         Dim variables As New CLS_ModuleVariablesBAL()
-        Dim moduleName As String = "C11" & Suffix
+        Dim moduleName As String = "MOD" & Suffix
         Assert.Equal(1, variables.Insert(New CLS_ModuleVariablesInfo With {.ModuleName = moduleName, .VariableName = "Folio", .Description = "Folio", .Type = "Numero", .Mode = "Entrada"}))
         variables.Insert(New CLS_ModuleVariablesInfo With {.ModuleName = moduleName, .VariableName = "Total", .Type = "Numero", .Mode = "Salida"})
         Assert.Equal(1, variables.Update(New CLS_ModuleVariablesInfo With {.ModuleName = moduleName, .VariableName = "Folio", .Description = "Folio de venta", .Type = "Texto", .Mode = "Entrada"}))
@@ -81,7 +81,7 @@ Public Class WelraviaTests
     <Fact>
     Public Sub OptionTypesAreSavedFoundAndReadByIdOrName()
         Dim optionTypes As New CLS_OptionType()
-        Dim name As String = "C12" & Suffix
+        Dim name As String = "OPT" & Suffix
         Dim id As Integer = optionTypes.Save(New CLS_OptionTypeInfo With {.OptionType = name, .Path = "C:\Minetra\Libros", .Icon = "libro.ico"})
         Assert.Equal(id, optionTypes.GetId(name))
         Dim saved As CLS_OptionTypeInfo = optionTypes.GetEntityObject(id)
@@ -90,7 +90,7 @@ Public Class WelraviaTests
         Assert.Equal("D:\Libros", optionTypes.GetEntityObject(name).Path)
         Assert.Equal(id, Assert.Single(optionTypes.FindBy(New CLS_OptionTypeInfo With {.OptionType = name, .Icon = "libro.ico"})).Id)
         Assert.Empty(optionTypes.FindBy(New CLS_OptionTypeInfo With {.OptionType = name, .Icon = "otro.ico"}))
-        Assert.Equal(0, optionTypes.GetId("C12 ninguno"))
+        Assert.Equal(0, optionTypes.GetId("OPT ninguno"))
         Assert.Contains("Invalid Argument", Assert.Throws(Of Exception)(Function() optionTypes.Save(Nothing)).Message)
     End Sub
 
@@ -109,9 +109,9 @@ Public Class WelraviaTests
             Assert.True(id > 0)
             Assert.Matches("^\d+\.\d+\.\d+\.\d+$", products.GetEntityObject().WelraviaVersion)
             Dim info = products.GetEntityObject()
-            info.WelraviaVersion = "C13." & Suffix
+            info.WelraviaVersion = "VER." & Suffix
             Assert.Equal(1, products.Save(info))
-            Assert.Equal((CLng(id), "C13." & Suffix), (products.GetEntityObject().Id, products.GetEntityObject().WelraviaVersion))
+            Assert.Equal((CLng(id), "VER." & Suffix), (products.GetEntityObject().Id, products.GetEntityObject().WelraviaVersion))
         Finally
             servicio.Stop()
         End Try

@@ -15,7 +15,7 @@ Public Class SqlHelperTests
     <Fact>
     Public Sub WritesAndReadsRowsAndRollsBackATransaction()
         Dim cs As String = ShippedConfig().SystemConnectionString
-        Dim table As String = "E7_" & Guid.NewGuid().ToString("N")
+        Dim table As String = "SH_" & Guid.NewGuid().ToString("N")
         SqlHelper.ExecuteNonQuery("CREATE TABLE " & table & " (Id INT IDENTITY(1,1) PRIMARY KEY, Nombre NVARCHAR(50), Monto DECIMAL(18,2), Fecha DATETIME, Activo BIT)", cs)
         Using conn As New SqlConnection(cs), cmd As New SqlCommand("INSERT INTO " & table & " (Nombre, Monto, Fecha, Activo) VALUES (@Nombre, @Monto, @Fecha, @Activo)", conn)
             conn.Open()

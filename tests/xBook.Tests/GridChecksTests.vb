@@ -26,7 +26,7 @@ Public Class GridChecksTests
     ''' </summary>
     Friend Shared Function NewBook(Nombre As String, Columnas As String(), Valores As String()) As Integer
         Dim Base = FuncionesTests.Datos()
-        Dim Tabla As String = "X3_" & Guid.NewGuid().ToString("N")
+        Dim Tabla As String = "GC_" & Guid.NewGuid().ToString("N")
         Dim Nombres As String() = Columnas.Select(Function(c, i) "@V" & i).ToArray()
         Base.ExecuteNonQuery(String.Format("CREATE TABLE {0}_H (NUM_DOC INT, RowId INT, {1} VARCHAR(50))", Tabla, String.Join(" VARCHAR(50), ", Columnas)), Nothing, Nothing)
         Base.ExecuteNonQuery("CREATE TABLE " & Tabla & "_D (RowId INT)", Nothing, Nothing)
@@ -44,7 +44,7 @@ Public Class GridChecksTests
         Assert.Equal(0, Saldo.CurrentRow.Cells("SLD_MED_ITE_ATE").Value)
 
         ' The book of the form (FormBase.cod_bok) holds the edited item's code in its document 1.
-        FormBase.cod_bok = NewBook("X3_" & Guid.NewGuid().ToString("N"), {"cod_doc_ate"}, {"ITEM7"})
+        FormBase.cod_bok = NewBook("GC_" & Guid.NewGuid().ToString("N"), {"cod_doc_ate"}, {"ITEM7"})
         Dim Columnas As String() = {"COD_EMD_ITEM_TAB", "QTD_CTR_DOC_ATE", "SLD_MED_ITE_ATE", "QTD_CTR_TIT_ATU", "QTD_DOC_ATU", "SLD_DOC_ATU"}
 
         Dim Medidas As DataGridView = Grid(Columnas, {"ITEM7", 30.0, 50.0, 100.0, Nothing, Nothing})

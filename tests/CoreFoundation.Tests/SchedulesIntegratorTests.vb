@@ -93,6 +93,11 @@ Public Class SchedulesIntegratorTests
 
         Info.OutOfInterval = True
         Assert.Equal({"Abierta", "Mañana"}, Dal.GetAppointments(Info, "ASUNTO <> 'Lejana'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EVRERA_AptSubject"))).OrderBy(Function(s) s))
+
+        Info.OutOfInterval = False
+        Info.StartDateInfo = New Sched.CLS_StartDate_Info With {.Type = Sched.eDateType.INTERVAL, .IntervalType = Sched.eIntervalType.DAYS, .IntervalValue = -3}
+        Info.EndDateInfo.IntervalValue = 1
+        Assert.Equal({"Abierta", "Pasada"}, Dal.GetAppointments(Info, Nothing).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EVRERA_AptSubject"))).OrderBy(Function(s) s))
     End Sub
 
     <Fact>

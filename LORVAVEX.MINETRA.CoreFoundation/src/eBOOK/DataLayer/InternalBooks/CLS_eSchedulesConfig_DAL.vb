@@ -316,7 +316,7 @@ Namespace eBOOK.DataLayer.InternalBooks
                 Dim StartDate, EndDate As Date
                 StartDate = Today.Date
                 StartDate = Me.GetStartDate(StartDate, SchedulesConfigInfo.StartDateInfo)
-                EndDate = Me.GetEndDate(StartDate, SchedulesConfigInfo.EndDateInfo)
+                EndDate = Me.GetEndDate(Today.Date, SchedulesConfigInfo.EndDateInfo)
                 If EndDate < StartDate Then EndDate = StartDate
 
                 Dim SqlQuery As System.Text.StringBuilder

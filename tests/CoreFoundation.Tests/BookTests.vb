@@ -184,13 +184,18 @@ Public Class BookTests
     End Sub
 
     <Fact>
-    Public Sub TemplateWhoseFieldsFailIsStillSavedAndSaysSo()
+    Public Sub TemplateWhoseFieldsFailIsStillSavedAndSaysSoButOneWithNothingToRunDoesNot()
         Dim Template As CLS_Template = NewTemplate(Unique("PLANTILLA"), "1.0")
         Template.Fields.Add(New CLS_Template_Fields With {.FieldName = "X", .FieldType = "Desconocido", .SectionType = "E"c})
         Dim FieldNotCreated As Boolean
         Dim Id As Integer = Template.VerifyTemplateStruct(Data.ConnectionString, FieldNotCreated)
         Assert.True(FieldNotCreated)
         Assert.Equal(Template.Description, New DAL.CLS_Template(Id).Desc_Doc)
+
+        Dim Plain As CLS_Template = NewTemplate(Unique("PLANTILLA"), "1.0")
+        Plain.Fields.Add(New CLS_Template_Fields With {.FieldName = "SI", .FieldType = "1", .SectionType = "E"c})
+        Plain.VerifyTemplateStruct(Data.ConnectionString, FieldNotCreated)
+        Assert.False(FieldNotCreated)
     End Sub
 
     <Fact>

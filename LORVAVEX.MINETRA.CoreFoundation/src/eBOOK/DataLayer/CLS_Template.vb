@@ -114,9 +114,9 @@ Partial Public Class CLS_Template
                 ' building fails partway, scriptString is still empty and an empty file is
                 ' written.
                 scriptString = sbScript.ToString
-                ' Items that add nothing are skipped silently, so this script can be empty. It is
-                ' still sent to the database.
-                Return SqlHelper.ExecuteNonQuery(sbScript.ToString, ConnString)
+                ' Items that add nothing are skipped silently, so this script can be empty. An
+                ' empty script is not run and, as with no fields, the function yields 0.
+                If sbScript.Length > 0 Then Return SqlHelper.ExecuteNonQuery(sbScript.ToString, ConnString)
             End If
 
         Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public Class CLS_Template
                     End If
                 Next
                 scriptString = sbScript.ToString
-                Return SqlHelper.ExecuteNonQuery(sbScript.ToString, ConnString)
+                If sbScript.Length > 0 Then Return SqlHelper.ExecuteNonQuery(sbScript.ToString, ConnString)
             End If
         Catch ex As Exception
             Dim localErrMessage As String = String.Format("VerifyTemplateFields() fails.{1}Details:{1}{0}{1}Script:{1}{2}", ex.Message, vbNewLine, scriptString)

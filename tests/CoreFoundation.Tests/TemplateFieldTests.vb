@@ -66,6 +66,12 @@ Public Class TemplateFieldTests
         Quantity.Validation = "2,4"
         Assert.Equal("", Quantity.dataIsValid("4"))
         Assert.Contains("[2,4]", Quantity.dataIsValid("3"))
+        Quantity.Validation = "<100"
+        Assert.Equal("", Quantity.dataIsValid("5"))
+        Assert.Contains("menor o igual 100", Quantity.dataIsValid("101"))
+        Quantity.Validation = ">10"
+        Assert.Equal("", Quantity.dataIsValid("20"))
+        Assert.Equal("El número debe ser mayor o igual 10", Quantity.dataIsValid("9"))
         Assert.Equal("La fecha no es válida.", New CLS_Template_Fields With {.FieldType = "Fecha"}.dataIsValid("31/02/x"))
         Assert.Contains("obligatorio", New CLS_Template_Fields With {.FieldType = "Texto", .isMandatory = True}.dataIsValid(" "))
 

@@ -631,10 +631,10 @@ Namespace eBook.BusinessLayer
                                 Else
                                     chr = Me.Validation.Trim.ToCharArray(1, Me.Validation.Trim.Length - 1)
                                 End If
-                                ' The number is rejected when it is at or below the bound, whether
-                                ' or not the rule ends in "=". With the rule "<100", 100 and 5
-                                ' produce the message and 101 passes.
-                                If Double.Parse(number.Trim) <= Double.Parse(New String(chr)) Then
+                                ' The number is rejected when it is above the bound, whether or
+                                ' not the rule ends in "=". With the rule "<100", 100 and 5 pass
+                                ' and 101 produces the message.
+                                If Double.Parse(number.Trim) > Double.Parse(New String(chr)) Then
                                     msg = "El número debe ser mayor que cero y menor o igual " & New String(chr)
                                     Return msg
                                 End If
@@ -645,11 +645,11 @@ Namespace eBook.BusinessLayer
                                 Else
                                     chr = Me.Validation.Trim.ToCharArray(1, Me.Validation.Trim.Length - 1)
                                 End If
-                                ' Mirror of the "<" case. With the rule ">10", 10 and 20 produce
-                                ' the message and 9 passes. The trailing "=" only changes how many
+                                ' Mirror of the "<" case. With the rule ">10", 10 and 20 pass and
+                                ' 9 produces the message. The trailing "=" only changes how many
                                 ' characters are cut.
-                                If Double.Parse(number.Trim) >= Double.Parse(New String(chr)) Then
-                                    msg = "El número debe ser menor que cero y mayor o igual " & New String(chr)
+                                If Double.Parse(number.Trim) < Double.Parse(New String(chr)) Then
+                                    msg = "El número debe ser mayor o igual " & New String(chr)
                                     Return msg
                                 End If
                             ElseIf Me.Validation.Trim.LastIndexOf("~") > -1 Then

@@ -80,10 +80,9 @@ Partial Public Class xBook
             Dim unidadPos As Integer = Mid(DUI, 9, 1)
             ' Weights 3,2,7,6,5,4,3,2 apply to digits 1 to 8, and digit 9 must equal 11 minus
             ' the remainder. For 12345678 the sum is 138, 138 Mod 11 = 6, so digit 9 must be
-            ' 5. A remainder of 0 gives 0; a remainder of 1 gives 10, which no single digit
-            ' can match.
+            ' 5. A remainder of 0 or 1 gives 0, as 10 does in the registration check below.
             Dim NumeroTotal As Integer = (MILES + MILLONES + ACDM + DEMILES + CENTENAS + DECENAS + UNIDAD + sumamiles) Mod 11
-            Dim resultado As Integer = (11 - NumeroTotal) Mod 11
+            Dim resultado As Integer = If(NumeroTotal < 2, 0, 11 - NumeroTotal)
 
             If unidadPos = resultado Then
                 Return True
@@ -111,10 +110,10 @@ Partial Public Class xBook
             Dim unidadPos As Integer = Mid(NIT, 10, 1)
             ' Weights 4,3,2,7,6,5,4,3,2 apply to digits 1 to 9, and digit 10 must equal 11
             ' minus the remainder. For 123456789 the sum is 174, 174 Mod 11 = 9, so digit 10
-            ' must be 2. A remainder of 0 gives 0; a remainder of 1 gives 10, which no single
-            ' digit can match.
+            ' must be 2. A remainder of 0 or 1 gives 0, as 10 does in the registration check
+            ' below.
             Dim NumeroTotal As Integer = (MILLONES + ACDM + DEMILES + CENTENAS + DECENAS + UNIDAD + SUMAMILES + SUMMILLON + SUMCMILES) Mod 11
-            Dim resultado As Integer = (11 - NumeroTotal) Mod 11
+            Dim resultado As Integer = If(NumeroTotal < 2, 0, 11 - NumeroTotal)
 
             If unidadPos = resultado Then
                 Return True

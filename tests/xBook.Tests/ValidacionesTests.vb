@@ -84,9 +84,9 @@ Public Class ValidacionesTests
         ' DUI/NIT of 13 digits: the third digit 0 asks the NIT check digit too; 1 the DUI's.
         Assert.True(Valida(DocumentForm("DuiNitTxt", "1000000198123", "1"), Nothing, "1443289574", Mensajes))
         Assert.True(Valida(DocumentForm("DuiNitTxt", "1010000014123", "1"), Nothing, "1443289574", Mensajes))
-        ' A weighted sum that divides by 11 asks check digit 0, the NIT's as the DUI's.
+        ' A weighted sum that leaves 0 or 1 over 11 asks check digit 0, the NIT's as the DUI's.
         Assert.True(Valida(DocumentForm("DuiNitTxt", "1000001410001", "1"), Nothing, "1443289574", Mensajes))
-        Assert.True(Valida(DocumentForm("DuiNitTxt", "1010000600001", "1"), Nothing, "1443289574", Mensajes))
+        Assert.True(Valida(DocumentForm("DuiNitTxt", "1010008009001", "1"), Nothing, "1443289574", Mensajes))
         Assert.False(Valida(DocumentForm("DuiNitTxt", "", "1"), Nothing, "1443289574", Mensajes))
         Assert.Equal({"El campo es obligatorio"}, Mensajes.ToArray())
         Assert.False(Valida(DocumentForm("DuiNitTxt", "1000000197123", "1"), Nothing, "1443289574", Mensajes))

@@ -43,8 +43,8 @@ Partial Public Class xBook
 
                 If Not String.IsNullOrEmpty(strFile) Then
                     Dim strArgumentos As String = String.Empty
-                    strArgumentos = [GLOBAL].gUsuario.Login + ResourceStrings.a(1443277468) + [GLOBAL].gUsuario.Password + ResourceStrings.a(1443337246) + strFile
-                    Shell(ResourceStrings.a(1443337268) + strArgumentos, AppWinStyle.NormalFocus, False, -1)
+                    strArgumentos = QuoteArgument([GLOBAL].gUsuario.Login) + ResourceStrings.a(1443277468) + QuoteArgument([GLOBAL].gUsuario.Password) + ResourceStrings.a(1443337246) + QuoteArgument(strFile)
+                    Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(ResourceStrings.a(1443337268).Trim, strArgumentos) With {.UseShellExecute = False})
                 Else
                     MessageBox.Show("No se ha definido ningun archivo valido", String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -52,6 +52,14 @@ Partial Public Class xBook
         Catch ex As Exception
             MessageBox.Show(String.Format("InsertCustomMethod3 {0}", ex.Message))
         End Try
+    End Function
+
+    ''' <summary>
+    ''' One argument of a command line, in quotes: a quote in the value is escaped and the backslashes
+    ''' before it, or at its end, are doubled, so that the program reads the value back whole.
+    ''' </summary>
+    Private Shared Function QuoteArgument(ByVal value As String) As String
+        Return """" + Text.RegularExpressions.Regex.Replace(Text.RegularExpressions.Regex.Replace(value, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") + """"
     End Function
 
     Private Shared Function LoadSqlValueIntoProperty(param1 As Object, param2 As Object) As Boolean

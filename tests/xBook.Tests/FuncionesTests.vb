@@ -364,4 +364,32 @@ Public Class FuncionesTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub LaunchWithCredentials_GivesTheProgramAPathWithASpaceWhole()
+        ' The program is the text the ResourceStrings stand-in gives its key, found in PATH; it writes its arguments.
+        Dim Carpeta As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim Salida As String = IO.Path.Combine(Carpeta, "args.txt"), Archivo As String = IO.Path.Combine(Carpeta, "mi archivo.xml")
+        IO.Directory.CreateDirectory(Carpeta)
+        IO.File.WriteAllText(IO.Path.Combine(Carpeta, "1443337268"), String.Format("#!/bin/sh{0}printf '%s\n' ""$@"" > ""{1}.tmp"" && mv ""{1}.tmp"" ""{1}""{0}", vbLf, Salida))
+        Diagnostics.Process.Start("chmod", "+x """ & IO.Path.Combine(Carpeta, "1443337268") & """").WaitForExit()
+        Dim Ruta As String = Environment.GetEnvironmentVariable("PATH")
+        Dim Usuario = LORVAVEX.EVRERA.GLOBAL.gUsuario
+        Try
+            Environment.SetEnvironmentVariable("PATH", Carpeta & IO.Path.PathSeparator & Ruta)
+            LORVAVEX.EVRERA.GLOBAL.gUsuario = New LORVAVEX.EVRERA.Classes.CLS_ELEMENTO With {.Login = "ana", .Password = "clave"}
+            Dim Mensajes As New List(Of String)
+            Funcion(New With {.WindowTag = New With {.Campos = New Dictionary(Of String, Object) From {{"Path_File", Archivo}}}}, Nothing, "calculovalormx", Mensajes)
+            Assert.Empty(Mensajes)
+            For i As Integer = 1 To 100
+                If IO.File.Exists(Salida) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal({"ana1443277468clave1443337246" & Archivo}, IO.File.ReadAllLines(Salida))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", Ruta)
+            LORVAVEX.EVRERA.GLOBAL.gUsuario = Usuario
+            IO.Directory.Delete(Carpeta, True)
+        End Try
+    End Sub
+
 End Class

@@ -107,7 +107,7 @@ Partial Public Class xBook
                         ' A header with no detail rows has nothing to match against, so the entry
                         ' is accepted.
                         If dt_Validaciones.Rows.Count = 0 Then Return True
-                        Dim Dr_Validacion() As DataRow = dt_Validaciones.Select("Codigo=" + Codigo)
+                        Dim Dr_Validacion() As DataRow = dt_Validaciones.Select("Codigo='" + Codigo.Replace("'", "''") + "'")
                         If Not Dr_Validacion Is Nothing AndAlso Dr_Validacion.Length <= 0 Then
                             MessageBox.Show("Esta despliega cuentas contables en Ventas" + vbCrLf +
                                          "Por favor asocie al menos una cuenta a la Estructura a Auxiliares",
@@ -196,7 +196,7 @@ Partial Public Class xBook
                         If dt_Validaciones.Rows.Count = 0 Then Return True
 
                         Dim Dr_Validacion() As DataRow
-                        Dr_Validacion = dt_Validaciones.Select("Codigo=" + NomTablaDetalle)
+                        Dr_Validacion = dt_Validaciones.Select("Codigo='" + NomTablaDetalle.Replace("'", "''") + "'")
 
                         If Not Dr_Validacion Is Nothing AndAlso Dr_Validacion.Length <= 0 Then
                             MessageBox.Show("Esta despliega cuentas contables en Ventas" + vbCrLf +

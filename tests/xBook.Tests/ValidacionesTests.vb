@@ -200,13 +200,15 @@ Public Class ValidacionesTests
         Dim Base = FuncionesTests.Datos()
         Dim Abierta As String = "A" & Guid.NewGuid().ToString("N").Substring(0, 8), Cerrada As String = Abierta & "X"
         Base.ExecuteNonQuery("INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES (@Abierta, 'A'); INSERT INTO C_AUXILIARES (Codigo, Titulo) VALUES (@Cerrada, 'N')", {"@Abierta", "@Cerrada"}, {Abierta, Cerrada})
-        Base.ExecuteNonQuery("INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, '101' FROM C_AUXILIARES WHERE Codigo = @Abierta", {"@Abierta"}, {Abierta})
+        Base.ExecuteNonQuery("INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, '101' FROM C_AUXILIARES WHERE Codigo = @Abierta; INSERT INTO C_AUXILIARES_DETALLE (IdPrincipal, Codigo) SELECT Id, 'CAJA' FROM C_AUXILIARES WHERE Codigo = @Abierta", {"@Abierta"}, {Abierta})
         Dim Registro As New FuncionesTests.Valores()
         Dim Parametro = New With {.Registro = New With {.Valores = Registro}}
         Dim Objeto = New With {.Tabla = New TextBox With {.Text = "VENTAS"}}
         Dim Mensajes As List(Of String) = Nothing
 
         Registro("Tipo") = Abierta : Registro("Codigo") = "101"
+        Assert.True(Valida(Parametro, Objeto, "1443289829", Mensajes))
+        Registro("Codigo") = "CAJA"
         Assert.True(Valida(Parametro, Objeto, "1443289829", Mensajes))
         Registro("Codigo") = "102"
         Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
@@ -217,6 +219,23 @@ Public Class ValidacionesTests
         Assert.False(Valida(Parametro, Objeto, "1443289829", Mensajes))
         Assert.Equal({"Existen transacciones asociadas, por tal motivo no se puede Eliminar"}, Mensajes.ToArray())
         Assert.Equal(String.Empty, Registro("Tipo"))
+    End Sub
+
+    <Fact>
+    Public Sub BookRelation_TakesTheAccountsOfTheRelatedBooksStructure()
+        ' The book AccountingSystem's system 1 (NUM_DOC) relates a book whose structure VENTAS holds the account CAJA.
+        Dim Base = FuncionesTests.Datos()
+        Dim Tabla As String = "BR_" & Guid.NewGuid().ToString("N")
+        Base.ExecuteNonQuery(String.Format("CREATE TABLE {0}_H (Id INT, Codigo VARCHAR(50)); CREATE TABLE {0}_D (Id INT, IdPrincipal INT, Codigo VARCHAR(50)); INSERT INTO {0}_H VALUES (1, 'VENTAS'); INSERT INTO {0}_D VALUES (1, 1, 'CAJA')", Tabla), Nothing, Nothing)
+        Base.ExecuteNonQuery("INSERT INTO CONF_BLOQ (Name, Status, HeaderTableName, DetailTableName) VALUES (@Tabla, 0, @Cabecera, @Detalle)", {"@Tabla", "@Cabecera", "@Detalle"}, {Tabla, Tabla & "_H", Tabla & "_D"})
+        GridChecksTests.NewBook("AccountingSystem", {"BookRelCuentaDepto"}, {CStr(Base.ExecuteScalar("SELECT Id FROM CONF_BLOQ WHERE Name = @Tabla", {"@Tabla"}, {Tabla}))})
+        Dim Registro As New FuncionesTests.Valores From {{"Tipo", "VENTAS"}, {"Codigo", "CAJA"}}
+        Dim Parametro = New With {.Id = 1, .Registro = New With {.Valores = Registro}}
+        Dim Mensajes As List(Of String) = Nothing
+
+        Assert.True(Valida(Parametro, New With {.Tabla = New TextBox()}, "1443289863", Mensajes))
+        Registro("Codigo") = "BANCO"
+        Assert.False(Valida(Parametro, New With {.Tabla = New TextBox()}, "1443289863", Mensajes))
     End Sub
 
     <Fact>

@@ -86,6 +86,7 @@ Partial Public Class xBook
                             Return False
                         End If
                     End If
+                    Return True
                 End If
             End If
         End If

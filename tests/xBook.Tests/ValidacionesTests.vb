@@ -239,6 +239,16 @@ Public Class ValidacionesTests
     End Sub
 
     <Fact>
+    Public Sub EmployeeNumber_TakesAnEmployeeWhoseStoredNumberIsTheOneTyped()
+        FuncionesTests.Datos().ExecuteNonQuery("CREATE TABLE Empleados (numeroEmpleado VARCHAR(20), numeroEmpleadoRAF INT); INSERT INTO Empleados VALUES ('E100', 7)", Nothing, Nothing)
+        Dim Campos As New Controles()
+        Campos.Valores("BusquedaAF") = "E100" : Campos.Valores("IdEmpleadoAF") = 7
+        Dim Mensajes As List(Of String) = Nothing
+        Assert.True(Valida(New With {.Controles = Campos}, Nothing, "1443289788", Mensajes))
+        Assert.Empty(Mensajes)
+    End Sub
+
+    <Fact>
     Public Sub AnUnknownValidationReturnsTrue()
         Assert.True(xBook.Validacion_Avanzada_(Nothing, Nothing, "NoExiste"))
     End Sub

@@ -1215,7 +1215,7 @@ Namespace eBook.BusinessLayer
                     End If
                     If Not BackupField.IsEmail = ExamineField.IsEmail Then
                         With SearchField
-                            .Field_is_Email = IIf(BackupField.IsEmail, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
+                            .Field_is_Email = IIf(BackupField.IsEmail, 1, 0)
                         End With
                     End If
                     If Not BackupField.isKeyField = ExamineField.isKeyField Then
@@ -1234,7 +1234,7 @@ Namespace eBook.BusinessLayer
                             .O_Dato = IIf(BackupField.isMandatory, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
                         End With
                         With DateField
-                            .IsMandatory = IIf(BackupField.isMandatory, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
+                            .IsMandatory = BackupField.isMandatory
                         End With
                         With NumberField
                             .O_Num = IIf(BackupField.isMandatory, My.Resources.Ltr_YesPhrase, My.Resources.Ltr_NoPhrase)
